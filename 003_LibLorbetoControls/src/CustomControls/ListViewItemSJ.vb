@@ -1,0 +1,10 @@
+Namespace CustomControls
+''' <summary>
+''' Adds no members and behaves exactly like clsRow.
+''' </summary>
+Public Class ListViewItemSJ
+    Inherits clsRow
+
+End Class
+
+End Namespace

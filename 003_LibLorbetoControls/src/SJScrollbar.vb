@@ -1,0 +1,4 @@
+''' <summary>A three button scrollbar</summary>
+Friend Class SJScrollbar
+
+End Class

@@ -1,0 +1,55 @@
+using System;
+using Microsoft.VisualBasic.CompilerServices;
+namespace LibLorbeto
+{
+
+	public class clsArray
+	{
+		public clsArray() : base()
+		{
+		}
+
+		/// <summary>
+		/// Sorts the array in place with a binary string comparison; any exception is logged and
+		/// swallowed, so the caller gets no error.
+		/// </summary>
+		public void SortStrings(ref string[] sArr)
+		{
+			try
+            {
+                clsCompareStrings v = new clsCompareStrings();
+                System.Array.Sort(sArr, v);
+			}
+			catch (Exception ex)
+			{
+				ProjectData.SetProjectError(ex);
+				var ex2 = ex;
+				Globals.modGlobals.cLog.AddAction(ex2, System.Reflection.MethodBase.GetCurrentMethod());
+				ProjectData.ClearProjectError();
+			}
+
+		}
+
+		/// <summary>
+		/// Sorts the array in place in ascending order; exceptions are logged and swallowed.
+		/// </summary>
+		public void SortNumbers(ref int[] sArr)
+		{
+			try
+            {
+                clsCompareInts v = new clsCompareInts();
+
+                    System.Array.Sort(sArr, v);
+
+			}
+			catch (Exception ex)
+			{
+				ProjectData.SetProjectError(ex);
+				var ex2 = ex;
+				Globals.modGlobals.cLog.AddAction(ex2, System.Reflection.MethodBase.GetCurrentMethod());
+				ProjectData.ClearProjectError();
+			}
+		}
+	}
+
+}

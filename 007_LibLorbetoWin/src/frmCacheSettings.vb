@@ -1,0 +1,113 @@
+Imports LibLorbetoWin.Globals
+
+Public Class frmCacheSettings
+
+    ''' <summary>
+    ''' Both stay 0 until SavedOK accepts input.
+    ''' </summary>
+    Private _FileSize As Integer
+    Private _CacheMem As Integer
+    Private MAXCACHEFILE_MB As Double = 1
+    Private MAXMEM_MB As Double = Math.Round(My.Computer.Info.TotalPhysicalMemory / 20, 2)
+
+    ReadOnly Property FileSize As Integer
+        Get
+            FileSize = _FileSize
+        End Get
+    End Property
+
+    ReadOnly Property CacheMem As Integer
+        Get
+            CacheMem = _CacheMem
+        End Get
+    End Property
+
+    Public Sub New(ByVal CurrentMaxCacheFileSizeMB As Double, ByVal CurrentMaxCacheMemMB As Double, ByVal JustToForceCodeUpdate As Boolean)
+        ' Call this constructor -ONLY- from outside
+
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        If CurrentMaxCacheFileSizeMB > MAXCACHEFILE_MB Then CurrentMaxCacheFileSizeMB = MAXCACHEFILE_MB
+        If CurrentMaxCacheMemMB > MAXMEM_MB Then CurrentMaxCacheMemMB = MAXMEM_MB
+
+        txtFileSizeMB.Text = CStr(CurrentMaxCacheFileSizeMB)
+        txtCacheMemMB.Text = CStr(CurrentMaxCacheMemMB)
+
+        ' This runs after the clamp above, so the starting text can exceed the 1000 that the label
+        ' and SavedOK use.
+        If MAXMEM_MB > 1000 Then
+            ' As an arbitrary, lets keep the text format as in megabytes..
+            MAXMEM_MB = 1000
+        End If
+
+        lblMaxFile.Text = Replace(lblMaxFile.Text, "MAXFILE", CStr(MAXCACHEFILE_MB))
+        lblMaxMem.Text = Replace(lblMaxMem.Text, "MAXMEM", CStr(MAXMEM_MB))
+
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
+        Me.Hide()
+    End Sub
+
+
+    Private Sub cmdOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOk.Click
+
+        If SavedOK() = True Then
+            ' Set only after validation passes, so a rejected entry leaves the dialog open.
+            Me.DialogResult = Windows.Forms.DialogResult.OK
+            Me.Hide()
+        End If
+
+    End Sub
+
+    Private Function SavedOK() As Boolean
+        Try
+            SavedOK = True
+
+            ' CInt rounds to the nearest whole number, halves to even, so "0.5" becomes 0 and
+            ' "1.5" becomes 2; with a file limit of 1, only 1 passes. Text that is not a number
+            ' throws and goes to the Catch, which shows no message.
+            Dim xx As Integer = CInt(txtFileSizeMB.Text)
+            Dim yy As Integer = CInt(txtCacheMemMB.Text)
+
+            If xx < 0.1 Or xx > MAXCACHEFILE_MB Then
+                MsgBox("Maximum cache file size must be between 0.1Mb and " & MAXCACHEFILE_MB & "Mb")
+                SavedOK = False
+                Exit Function
+            End If
+
+            If yy < 1 Or yy > MAXMEM_MB Then
+                MsgBox("Max memory must be between 1 and " & CStr(MAXMEM_MB) & " (mb)")
+                SavedOK = False
+                Exit Function
+            End If
+
+            _FileSize = xx
+            _CacheMem = yy
+
+            Return True
+        Catch ex As Exception
+            modGlobals.cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod())
+            Return False
+
+        End Try
+
+    End Function
+
+    Private Sub cmdDefaults_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDefaults.Click
+        Try
+            txtFileSizeMB.Text = CStr(MAXCACHEFILE_MB)
+            txtCacheMemMB.Text = CStr(MAXMEM_MB)
+            ' This also stores the defaults into FileSize and CacheMem without closing the dialog.
+            SavedOK()
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub frmCacheSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        modGlobals.cFormFont.SetFormFont(Me, modGlobals.cUIFont.UIFont)
+    End Sub
+End Class

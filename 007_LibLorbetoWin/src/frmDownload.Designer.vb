@@ -1,0 +1,125 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class frmDownload
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+	
+	Private components As System.ComponentModel.IContainer
+	'NOTE: The following procedure is required by the Windows Form Designer
+	'It can be modified using the Windows Form Designer.  
+	'Do not modify it using the code editor.
+	<System.Diagnostics.DebuggerStepThrough()>
+	Private Sub InitializeComponent()
+		Me.lblSiteAndPath = New System.Windows.Forms.Label
+		Me.lblPath = New System.Windows.Forms.Label
+		Me.lblFileOnly = New System.Windows.Forms.Label
+		Me.lblMbDone = New System.Windows.Forms.Label
+		Me.lblFileXofY = New System.Windows.Forms.Label
+		Me.ProgressBar1 = New System.Windows.Forms.ProgressBar
+		Me.JobProgress = New System.Windows.Forms.ProgressBar
+		Me.SuspendLayout()
+		'
+		'lblSiteAndPath
+		'
+		Me.lblSiteAndPath.AutoSize = True
+		Me.lblSiteAndPath.Location = New System.Drawing.Point(33, 22)
+		Me.lblSiteAndPath.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
+		Me.lblSiteAndPath.Name = "lblSiteAndPath"
+		Me.lblSiteAndPath.Size = New System.Drawing.Size(150, 19)
+		Me.lblSiteAndPath.TabIndex = 8
+		Me.lblSiteAndPath.Text = "Site name, upload path"
+		'
+		'lblPath
+		'
+		Me.lblPath.AutoSize = True
+		Me.lblPath.Location = New System.Drawing.Point(66, 97)
+		Me.lblPath.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
+		Me.lblPath.Name = "lblPath"
+		Me.lblPath.Size = New System.Drawing.Size(82, 19)
+		Me.lblPath.TabIndex = 4
+		Me.lblPath.Text = "Source Path"
+		'
+		'lblFileOnly
+		'
+		Me.lblFileOnly.AutoSize = True
+		Me.lblFileOnly.Location = New System.Drawing.Point(66, 131)
+		Me.lblFileOnly.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
+		Me.lblFileOnly.Name = "lblFileOnly"
+		Me.lblFileOnly.Size = New System.Drawing.Size(63, 19)
+		Me.lblFileOnly.TabIndex = 5
+		Me.lblFileOnly.Text = "Filename"
+		'
+		'lblMbDone
+		'
+		Me.lblMbDone.AutoSize = True
+		Me.lblMbDone.Location = New System.Drawing.Point(66, 167)
+		Me.lblMbDone.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
+		Me.lblMbDone.Name = "lblMbDone"
+		Me.lblMbDone.Size = New System.Drawing.Size(67, 19)
+		Me.lblMbDone.TabIndex = 6
+		Me.lblMbDone.Text = "MB Done"
+		'
+		'lblFileXofY
+		'
+		Me.lblFileXofY.AutoSize = True
+		Me.lblFileXofY.Location = New System.Drawing.Point(66, 63)
+		Me.lblFileXofY.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
+		Me.lblFileXofY.Name = "lblFileXofY"
+		Me.lblFileXofY.Size = New System.Drawing.Size(66, 19)
+		Me.lblFileXofY.TabIndex = 7
+		Me.lblFileXofY.Text = "File x of y"
+		'
+		'ProgressBar1
+		'
+		Me.ProgressBar1.Location = New System.Drawing.Point(37, 217)
+		Me.ProgressBar1.Margin = New System.Windows.Forms.Padding(2, 4, 2, 4)
+		Me.ProgressBar1.Name = "ProgressBar1"
+		Me.ProgressBar1.Size = New System.Drawing.Size(376, 11)
+		Me.ProgressBar1.TabIndex = 3
+		'
+		'JobProgress
+		'
+		Me.JobProgress.Location = New System.Drawing.Point(37, 236)
+		Me.JobProgress.Margin = New System.Windows.Forms.Padding(2, 4, 2, 4)
+		Me.JobProgress.Name = "JobProgress"
+		Me.JobProgress.Size = New System.Drawing.Size(376, 10)
+		Me.JobProgress.TabIndex = 3
+		'
+		'frmDownload
+		'
+	Me.AutoScaleDimensions = New System.Drawing.SizeF(7!, 17!)
+	Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+	Me.ClientSize = New System.Drawing.Size(454, 268)
+		Me.Controls.Add(Me.lblSiteAndPath)
+		Me.Controls.Add(Me.lblPath)
+		Me.Controls.Add(Me.lblFileOnly)
+		Me.Controls.Add(Me.lblMbDone)
+		Me.Controls.Add(Me.lblFileXofY)
+		Me.Controls.Add(Me.JobProgress)
+		Me.Controls.Add(Me.ProgressBar1)
+		Me.Font = New System.Drawing.Font("Segoe UI", 10.0!)
+		Me.Margin = New System.Windows.Forms.Padding(4)
+		Me.Name = "frmDownload"
+		Me.Text = "Download"
+		Me.ResumeLayout(False)
+		Me.PerformLayout()
+
+	End Sub
+	Friend WithEvents lblSiteAndPath As System.Windows.Forms.Label
+	Friend WithEvents lblPath As System.Windows.Forms.Label
+	Friend WithEvents lblFileOnly As System.Windows.Forms.Label
+	Friend WithEvents lblMbDone As System.Windows.Forms.Label
+	Friend WithEvents lblFileXofY As System.Windows.Forms.Label
+	Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+	Friend WithEvents JobProgress As System.Windows.Forms.ProgressBar
+End Class

@@ -1,0 +1,192 @@
+Imports LibLorbeto
+Imports LibYW7
+Imports LibLorbetoWin
+
+Public Class frmEditGlobalRecords
+
+    ''' <summary>
+    ''' Starts True so combo events raised while the form is still being built are ignored.
+    ''' </summary>
+    Private SuppressChange As Boolean = True
+
+    Private ShowWhat As eRecord_Static
+
+    Private Sub frmEditGlobalRecords_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        LibLorbetoWin.Globals.modGlobals.StandardFormSetup(Me, "GlobalRecords", LibLorbetoWin.Globals.modGlobals.CurrentTheme)
+        ' Cleared before setting the index so the combos respond once the view handler has filled
+        ' them.
+        SuppressChange = False
+        cmbViewWhat.SelectedIndex = 0
+    End Sub
+
+    ''' <summary>
+    ''' Calls Load before rebuilding both sides, so any edits not yet saved with Save Fields are
+    ''' dropped from the form.
+    ''' </summary>
+    Private Sub cmbViewWhat_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbViewWhat.SelectedIndexChanged
+        cGlobalRecords.Load(GLOBALRECORDS_FILE)
+        ' Index 1 is Locations and 2 is Items; anything else, including -1, falls back to
+        ' Characters. This must follow the order of the cmbViewWhat items.
+        If cmbViewWhat.SelectedIndex = 1 Then
+            ShowWhat = eRecord_Static.Location
+        ElseIf cmbViewWhat.SelectedIndex = 2 Then
+            ShowWhat = eRecord_Static.Item
+        Else
+            ShowWhat = eRecord_Static.Character
+        End If
+        ' Blank records clear both panels so nothing from the previous record type stays on
+        ' screen.
+        DataBToForm(New clsGlobalRecord)
+        DataAToForm(New clsGlobalRecord)
+        FillCombos()
+    End Sub
+    Private Sub FillCombos()
+        ' Clearing Items changes the selection, so the record handlers are muted until both lists
+        ' are refilled.
+        SuppressChange = True
+        cmbRecordA.Items.Clear()
+        cmbRecordB.Items.Clear()
+        cmbRecordA.DisplayMember = "DisplayMember"
+        cmbRecordB.DisplayMember = "DisplayMember"
+        For Each cGC As clsGlobalRecord In cGlobalRecords
+            If cGC.OwnerType = ShowWhat Then
+                cmbRecordA.Items.Add(cGC)
+                cmbRecordB.Items.Add(cGC)
+            End If
+        Next
+        SuppressChange = False
+    End Sub
+
+    Private Sub cmbRecordB_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbRecordB.SelectedIndexChanged
+        If SuppressChange Then Exit Sub
+
+        Dim cGC As clsGlobalRecord
+        cGC = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
+        If IsNothing(cGC) Then Exit Sub
+
+        ' On a duplicate the combo keeps the new selection, but the B panel still shows the
+        ' previous record.
+        If cGC.Equals(cmbRecordA.SelectedItem) Then
+            MsgBox("You can't select the same record on both sides", MsgBoxStyle.OkOnly)
+            Exit Sub
+        End If
+        DataBToForm(cGC)
+    End Sub
+    Private Sub DataBToForm(cGC As clsGlobalRecord)
+        lblAKAB.Text = cGC.AKA
+        lblFullNameB.Text = cGC.FullTitle
+        lblNameB.Text = cGC.ShortName
+        lblProjectB.Text = cGC.ProjectTitle
+        rtbBioB.Text = cGC.Bio
+        rtbDescB.Text = cGC.Desc
+        rtbNotesB.Text = cGC.Notes
+        lblParentB.Text = cGC.ParentKey
+        lblRecTypeB.Text = CStr(cGC.OwnerType)
+    End Sub
+
+    Private Sub cmbRecordA_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbRecordA.SelectedIndexChanged
+        If SuppressChange Then Exit Sub
+
+        Dim cGC As clsGlobalRecord
+        cGC = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
+        If IsNothing(cGC) Then Exit Sub
+
+        If cGC.Equals(cmbRecordB.SelectedItem) Then
+            MsgBox("You can't select the same record on both sides", MsgBoxStyle.OkOnly)
+            Exit Sub
+        End If
+        DataAToForm(cGC)
+    End Sub
+    Private Sub DataAToForm(cGC As clsGlobalRecord)
+        lblAKAA.Text = cGC.AKA
+        lblFullNameA.Text = cGC.FullTitle
+        lblNameA.Text = cGC.ShortName
+        lblRecTypeA.Text = CStr(cGC.OwnerType)
+        lblProjectA.Text = cGC.ProjectTitle
+        rtbBioA.Text = cGC.Bio
+        rtbDescA.Text = cGC.Desc
+        rtbNotesA.Text = cGC.Notes
+        lblParentA.Text = cGC.ParentKey
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        MsgBox("All global records are COPIES of those from your project(s). Changing things here does not alter the original." + vbNewLine +
+               "However, when viewing a character/item/location record in your project, the 'global' tabs will show details from the *primary* record " + vbNewLine +
+               "you nominated on this form. Therefore, for each record you should define a primary that all your projects will use.", MsgBoxStyle.OkOnly)
+    End Sub
+
+    Private Sub optMakeBPrimary_CheckedChanged(sender As Object, e As EventArgs)
+        If SuppressChange Then Exit Sub
+    End Sub
+
+    Private Sub optMakeAPrimary_CheckedChanged(sender As Object, e As EventArgs)
+        If SuppressChange Then Exit Sub
+    End Sub
+
+    Private Sub cmdMakeBParent_Click(sender As Object, e As EventArgs) Handles cmdMakeAChildOfB.Click
+
+        ' cRecordA holds the record chosen in the B combo and cRecordB the one chosen in the A
+        ' combo. The same swap applies in the handlers below.
+        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
+        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
+
+        If IsNothing(cRecordA) Then Exit Sub
+        If IsNothing(cRecordB) Then Exit Sub
+
+        ' The "Make Parent of A" button lands here: the A-side record gets the B-side record's key
+        ' as its parent.
+        cRecordB.ParentKey = cRecordA.Key
+        lblParentA.Text = cRecordA.Key
+
+        cGlobalRecords.Save(GLOBALRECORDS_FILE)
+    End Sub
+
+    Private Sub cmdUnlink_Click(sender As Object, e As EventArgs) Handles cmdUnlink.Click
+
+        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
+        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
+
+        If IsNothing(cRecordA) Then Exit Sub
+        If IsNothing(cRecordB) Then Exit Sub
+
+        ' Both parent links are cleared, whichever side held the link.
+        cRecordA.ParentKey = ""
+        cRecordB.ParentKey = ""
+        lblParentA.Text = ""
+        lblParentB.Text = ""
+
+        cGlobalRecords.Save(GLOBALRECORDS_FILE)
+    End Sub
+
+    Private Sub cmdMakeAParent_Click(sender As Object, e As EventArgs) Handles cmdMakeBChildOfA.Click
+
+        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
+        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
+
+        If IsNothing(cRecordA) Then Exit Sub
+        If IsNothing(cRecordB) Then Exit Sub
+
+        cRecordA.ParentKey = cRecordB.Key
+        lblParentB.Text = cRecordB.Key
+
+        cGlobalRecords.Save(GLOBALRECORDS_FILE)
+    End Sub
+
+    Private Sub cmdSaveFields_Click(sender As Object, e As EventArgs) Handles cmdSaveFields.Click
+        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
+        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
+
+        ' A side with no selection is skipped, but Save still writes the whole collection.
+        If Not IsNothing(cRecordA) Then
+            cRecordA.Bio = rtbBioB.Text
+            cRecordA.Desc = rtbDescB.Text
+            cRecordA.Notes = rtbNotesB.Text
+        End If
+        If Not IsNothing(cRecordB) Then
+            cRecordB.Bio = rtbBioA.Text
+            cRecordB.Desc = rtbDescA.Text
+            cRecordB.Notes = rtbNotesA.Text
+        End If
+        cGlobalRecords.Save(GLOBALRECORDS_FILE)
+    End Sub
+End Class

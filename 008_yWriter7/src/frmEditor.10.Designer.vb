@@ -1,0 +1,50 @@
+Partial Class frmEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tssFilename As ToolStripStatusLabel
+    Friend WithEvents mnuMarkKnownLocations As ToolStripMenuItem
+    Friend WithEvents mnuMarkKnownItems As ToolStripMenuItem
+    Friend WithEvents KeyboardShortcutsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents chkAppendToPrev As CheckBox
+    Friend WithEvents tssPrintStatus As ToolStripStatusLabel
+    Friend WithEvents ClickableHyperlinksToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents InsertLinkToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CustomColoursToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SetCharacterHighlightToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SetLocationsColourToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SetItemsColourToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As ToolStripSeparator
+    Friend WithEvents SetSpellCheckColourToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DefaultsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tsmDefaultSpellColour As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As ToolStripSeparator
+    Friend WithEvents TypewriterSoundsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TiledEditorWindowsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents lblUnusedIndicator As Label
+    Friend WithEvents ctxCharFromSelection As ToolStripMenuItem
+    Friend WithEvents ctxLocationFromSelection As ToolStripMenuItem
+    Friend WithEvents ctxItemFromSelection As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As ToolStripSeparator
+    Friend WithEvents tssToday As ToolStripStatusLabel
+    Friend WithEvents ctxReplaceWith As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As ToolStripSeparator
+    Friend WithEvents tsbCopy As ToolStripButton
+    Friend WithEvents tsbCut As ToolStripButton
+    Friend WithEvents tsbPaste As ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As ToolStripSeparator
+    Friend WithEvents tsmAddListItem As ToolStripMenuItem
+    Friend WithEvents tsbLeftAlign As ToolStripButton
+    Friend WithEvents tsbAlignRight As ToolStripButton
+    Friend WithEvents tsbAlignCentre As ToolStripButton
+    Friend WithEvents ToolStripSeparator21 As ToolStripSeparator
+    Public WithEvents cmdClear As Button
+    Friend WithEvents tssSpeed As ToolStripStatusLabel
+    Friend WithEvents TimerSpeed As Timer
+    Friend WithEvents TabExporting As TabPage
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents PanelExportCondAll As Panel
+    Friend WithEvents Label3 As Label
+    Friend WithEvents PanelSpecificExportOpts As Panel
+    Friend WithEvents chkWhenHTML As CheckBox
+    Friend WithEvents chkWhenText As CheckBox
+End Class

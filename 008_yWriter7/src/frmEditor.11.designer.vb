@@ -1,0 +1,51 @@
+Partial Class frmEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkWhenRTF As CheckBox
+    Friend WithEvents chkWhenLatex As CheckBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents optConditions As RadioButton
+    Friend WithEvents optAlways As RadioButton
+    Friend WithEvents SpecialCodesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tssClearSelectedFormatting As ToolStripButton
+    Friend WithEvents ViewInReverseOrderToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents chkWhenRTFChapters As CheckBox
+    Friend WithEvents PanelMainTextPadding As Panel
+    Friend WithEvents PanelTabs As Panel
+    Private WithEvents MainMenu1 As MenuStrip
+    Friend WithEvents CapitaliseFirstLetterOfSentenceToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AlwaysCapitaliseIToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tabTime As TabPage
+    Public WithEvents txtDesc As RichTextBox
+    Friend WithEvents cmdComment As ToolStripButton
+    Public WithEvents txtTitle As TextBox
+    Friend WithEvents ChangeThirdToFirstToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tabMarkup As TabPage
+    Friend WithEvents rtbMarkup As RichTextBox
+    Friend WithEvents rtbRawRTF As RichTextBox
+    Friend WithEvents LineSpacingToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SingleToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tsbOnePointFiveSpacing As ToolStripMenuItem
+    Friend WithEvents DoubleToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReloadTheDictionaryFilesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TimerBackup As System.Windows.Forms.Timer
+    Friend WithEvents ParagraphSpacingToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents DisplayTextRighttoleftToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ConfigurePronunciationsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PanelDescMain As Panel
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents lblRawMarkup As Label
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents Label9 As Label
+    Friend WithEvents cmdStore As Button
+    Friend WithEvents rtbGenRTF As RichTextBox
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Label13 As Label
+    Friend WithEvents RealtimeSpellCheckingToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tssToCursor As ToolStripStatusLabel
+    Friend WithEvents rtbPlainText As RichTextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents SpecialKeywordshelpToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As ToolStripSeparator
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripFontbar As ToolStrip
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents TableChapterSceneSelect As TableLayoutPanel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents cmbChapter As ComboBox
+    Friend WithEvents cmbScene As ComboBox
+    Friend WithEvents tssStatus As ToolStripStatusLabel
+    Friend WithEvents tssSceneWordCount As ToolStripStatusLabel
+    Friend WithEvents tssChaptername As ToolStripStatusLabel
+    Friend WithEvents tsbBold As ToolStripButton
+    Friend WithEvents tsbItalic As ToolStripButton
+    Friend WithEvents tsbUnderline As ToolStripButton
+    Public WithEvents cmbStatus As ComboBox
+    Public WithEvents cmbField0 As ComboBox
+    Public WithEvents lblField1 As Label
+    Public WithEvents cmbField2 As ComboBox
+    Public WithEvents cmbField3 As ComboBox
+    Public WithEvents lblField0 As Label
+    Public WithEvents cmbField1 As ComboBox
+    Public WithEvents lblField3 As Label
+    Public WithEvents lblField2 As Label
+    Public WithEvents fraDHM As GroupBox
+    Public WithEvents cmbHour As ComboBox
+    Public WithEvents txtDay As TextBox
+    Public WithEvents cmbMinute As ComboBox
+    Public WithEvents _Label7_0 As Label
+    Public WithEvents _Label7_1 As Label
+    Public WithEvents _Label7_2 As Label
+    Public WithEvents fraLasts As GroupBox
+    Public WithEvents cmbLastsHours As ComboBox
+    Public WithEvents txtLastsDays As TextBox
+    Public WithEvents cmbLastsMinutes As ComboBox
+    Public WithEvents _Label7_5 As Label
+    Public WithEvents _Label7_4 As Label
+    Public WithEvents _Label7_3 As Label
+    Public WithEvents cmbViewpoint As ComboBox
+    Public WithEvents cmdEditChar As Button
+    Friend WithEvents TableLayoutPanel3 As TableLayoutPanel
+    Public WithEvents lblGoal As Label
+    Public WithEvents txtOutcome As TextBox
+    Public WithEvents txtConflict As TextBox
+    Public WithEvents txtGoal As TextBox
+    Public WithEvents lblConflict As Label
+    Public WithEvents lblOutcome As Label
+    Friend WithEvents TableLayoutPanel4 As TableLayoutPanel
+    Friend WithEvents ctxListsRC As ContextMenuStrip
+    Public WithEvents tsmEditListItem As ToolStripMenuItem
+    Friend WithEvents ctxRC As ContextMenuStrip
+    Public WithEvents ctxCut As ToolStripMenuItem
+    Public WithEvents ctxCopy As ToolStripMenuItem
+    Public WithEvents ctxPaste As ToolStripMenuItem
+    Public WithEvents ToolStripSeparator5 As ToolStripSeparator
+End Class

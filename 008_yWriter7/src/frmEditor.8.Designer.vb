@@ -1,0 +1,52 @@
+Partial Class frmEditor
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents ctxCutAsTitle As ToolStripMenuItem
+    Public WithEvents ctxCutAsDesc As ToolStripMenuItem
+    Public WithEvents tsbSepDict As ToolStripSeparator
+    Public WithEvents ctxAddToDict As ToolStripMenuItem
+    Public WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Public WithEvents ctxDictLookup As ToolStripMenuItem
+    Public WithEvents ctxThesLookup As ToolStripMenuItem
+    Public WithEvents ToolStripSeparator8 As ToolStripSeparator
+    Public WithEvents ctxFGColour As ToolStripMenuItem
+    Public WithEvents ctxBGColour As ToolStripMenuItem
+    Friend WithEvents cmdPrev As Button
+    Friend WithEvents cmdSaveAndExit As Button
+    Friend WithEvents cmdSave As Button
+    Friend WithEvents cmdNext As Button
+    Friend WithEvents TabControlMain As TabControl
+    Friend WithEvents TabContent As TabPage
+    Friend WithEvents TabCharacters As TabPage
+    Friend WithEvents TabDetails As TabPage
+    Friend WithEvents Label5 As Label
+    Friend WithEvents lblSelectedCharFullName As Label
+    Friend WithEvents lblSelectedCharTitle As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents TableLayoutPanel5 As TableLayoutPanel
+    Public WithEvents txtCharNotes As RichTextBox
+    Public WithEvents txtCharDesc As RichTextBox
+    Friend WithEvents tabImage As TabPage
+    Public WithEvents Picture1 As PictureBox
+    Public WithEvents txtImageFile As TextBox
+    Public WithEvents cmdSelectImage As Button
+    Public WithEvents Image2 As PictureBox
+    Public WithEvents lblImageData As Label
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents SetFontColourToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SetBackgroundColourToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ColorDialog1 As ColorDialog
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents SetParagraphIndentToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents UseRightctrlForDBCSEntryToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SplitterDesc As Splitter
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents FullScreenEditorToolStripMenu As ToolStripMenuItem
+    Friend WithEvents SettingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents HideFontBarToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents FullScreenEditorWithMarginsToolStripMenuItem As ToolStripMenuItem
+End Class

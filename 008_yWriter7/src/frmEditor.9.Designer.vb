@@ -1,0 +1,54 @@
+Partial Class frmEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblSelectedCharID As Label
+    Friend WithEvents ManualToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents tsbReadAloud As ToolStripButton
+    Friend WithEvents tsbStopReading As ToolStripButton
+    Friend WithEvents tsbSetupSpeech As ToolStripButton
+    Public WithEvents fraSpecificDateTime As GroupBox
+    Friend WithEvents lblSpecificTime As Label
+    Friend WithEvents lblSpecificDate As Label
+    Friend WithEvents cmdSwitchDateMode1 As Button
+    Friend WithEvents cmdSwitchDateMode2 As Button
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents ClearImageToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AllowTABInEditorWindowToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents ClearSelectedHighlightToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Label12 As Label
+    Friend WithEvents txtTags As TextBox
+    Friend WithEvents TabNotes As TabPage
+    Public WithEvents txtNotes As RichTextBox
+    Friend WithEvents ToolStripSeparator12 As ToolStripSeparator
+    Friend WithEvents tsmHighlight As ToolStripDropDownButton
+    Friend WithEvents ClearSelectedHighlightToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
+    Friend WithEvents TableLayoutPanel6 As TableLayoutPanel
+    Friend WithEvents TimerFillFontCombo As Timer
+    Friend WithEvents UndoCtrlZToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RedoCtrlYToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As ToolStripSeparator
+    Friend WithEvents TabLocations As TabPage
+    Friend WithEvents TableLayoutPanel7 As TableLayoutPanel
+    Friend WithEvents TabItems As TabPage
+    Friend WithEvents TableLayoutPanel9 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel8 As TableLayoutPanel
+    Public WithEvents ListView1 As ListView
+    Public WithEvents ColumnHeader2 As ColumnHeader
+    Public WithEvents ListView2 As ListView
+    Public WithEvents ColumnHeader4 As ColumnHeader
+    Public WithEvents lblStatus As Label
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents optReaction As RadioButton
+    Friend WithEvents optAction As RadioButton
+    Friend WithEvents optSubplot As RadioButton
+    Friend WithEvents optPlot As RadioButton
+    Friend WithEvents StatusRatingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents GroupBox4 As GroupBox
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents tssStrikeThru As ToolStripButton
+End Class

@@ -1,0 +1,6 @@
+Imports LibLorbetoControls.CustomControls
+
+Partial Friend Class frmMain
+	Inherits Form
+
+End Class

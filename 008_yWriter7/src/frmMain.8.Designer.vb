@@ -1,0 +1,56 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControlScene As TabControl
+    Friend WithEvents tabSceneDescription As TabPage
+    Friend WithEvents tabSceneContent As TabPage
+    Friend WithEvents tabSceneCharacters As TabPage
+    Friend WithEvents tabSceneLocations As TabPage
+    Friend WithEvents tabSceneItems As TabPage
+    Friend WithEvents tabSceneGoals As TabPage
+    Friend WithEvents tabSceneNotes As TabPage
+    Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents TableLayoutGoals As TableLayoutPanel
+    Friend WithEvents TabControlMain As TabControl
+    Friend WithEvents TabChapterScenes As TabPage
+    Friend WithEvents tabProjectNotes As TabPage
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents TableLayoutPanel4 As TableLayoutPanel
+    Friend WithEvents Splitter1 As Splitter
+    Friend WithEvents Splitter2 As Splitter
+    Friend WithEvents Splitter3 As Splitter
+    Friend WithEvents ctxAllListsRCOLD As ContextMenuStrip
+    Friend WithEvents ctxAddToAllSel As ToolStripMenuItem
+    Friend WithEvents ctxRemoveFromAllSel As ToolStripMenuItem
+    Friend WithEvents ctxListsRCOLD As ContextMenuStrip
+    Friend WithEvents ctxEditListItem As ToolStripMenuItem
+    Friend WithEvents ctxRemoveFromScene As ToolStripMenuItem
+    Friend WithEvents ctxSetVP As ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents tssStatus As ToolStripStatusLabel
+    Friend WithEvents tssWordcount As ToolStripStatusLabel
+    Friend WithEvents tssVersion As ToolStripStatusLabel
+    Friend WithEvents tssPrintProgress As ToolStripStatusLabel
+    Friend WithEvents ctxScenes As ContextMenuStrip
+    Friend WithEvents ctxAddNewScene As ToolStripMenuItem
+    Friend WithEvents ctxEditSelected As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ctxSetStatus As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ctxRemoveSelected As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents CombineSelectedChaptersToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DeleteDuplicateScenesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents ctxChapters As ContextMenuStrip
+    Friend WithEvents ctxChapNew As ToolStripMenuItem
+    Friend WithEvents ctxChapEdit As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents tssBackupButton As ToolStripSplitButton
+    Friend WithEvents mnuSceneList As ToolStripMenuItem
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents mnuConvYW2Scn As ToolStripMenuItem
+    Friend WithEvents mnuPrint As ToolStripMenuItem
+End Class

@@ -1,0 +1,42 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+    Friend WithEvents mnuPrintWorkSched As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrintOnStatus0 As ToolStripMenuItem
+    Friend WithEvents mnuPrintOnStatus1 As ToolStripMenuItem
+    Friend WithEvents mnuPrintOnStatus2 As ToolStripMenuItem
+    Friend WithEvents mnuPrintOnStatus3 As ToolStripMenuItem
+    Friend WithEvents mnuPrintOnStatus4 As ToolStripMenuItem
+    Friend WithEvents mnuPrintSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrintSynopsis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrintFullSynopsis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrintProject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrintScene As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrintSceneCards As ToolStripMenuItem
+    Friend WithEvents mnuPrintLocationList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrintChar As ToolStripMenuItem
+    Friend WithEvents mnuPrintItemList As ToolStripMenuItem
+    Friend WithEvents mnuProject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLoadProj As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOpenRecent As ToolStripMenuItem
+    Friend WithEvents mnuSaveProj As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCloseProject As ToolStripMenuItem
+    Friend WithEvents pbarcreatetext As ToolStripSeparator
+    Friend WithEvents mnuNewProj As ToolStripMenuItem
+    Friend WithEvents mnuProjectWizard As ToolStripMenuItem
+    Friend WithEvents pbart As ToolStripSeparator
+    Friend WithEvents pbarm As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuExportProj As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExportHTML As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCombineFiles As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExportToRTF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExportNano As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExportOutline As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveSynopsis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExportTimeline As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExportDesc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnubar33 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuConfirmExit As System.Windows.Forms.ToolStripMenuItem
+End Class
