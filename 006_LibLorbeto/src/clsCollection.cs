@@ -11,7 +11,7 @@ namespace LibLorbeto
     /// The positions in this collection start at 1 and are converted to the 0-based inner list by
     /// subtracting 1.
     /// </summary>
-    public class clsCollection<T>
+    public class clsCollection<T> : IEnumerable<T>
     {
         public clsCollection()
         {
@@ -209,7 +209,7 @@ namespace LibLorbeto
             }
         }
 
-        public T get_ByID(int ID)
+        public T ByID(int ID)
         {
             try
             {
@@ -223,7 +223,7 @@ namespace LibLorbeto
             }
         }
 
-        public T get_ByKey(string Key)
+        public T ByKey(string Key)
         {
             try
             {
@@ -237,7 +237,7 @@ namespace LibLorbeto
             }
         }
 
-        public T get_Item(int Index)
+        public T Item(int Index)
         {
             try
             {
@@ -251,7 +251,7 @@ namespace LibLorbeto
             }
         }
 
-        public T get_Item(string Key)
+        public T Item(string Key)
         {
             try
             {
@@ -297,7 +297,7 @@ namespace LibLorbeto
         /// Copies the items into a new list first, so changing the collection during enumeration
         /// does not affect the loop.
         /// </summary>
-        public IEnumerator GetEnumerator()
+        public IEnumerator<T> GetEnumerator()
         {
             Collection<T> cReturn = new Collection<T>();
 
@@ -310,5 +310,42 @@ namespace LibLorbeto
             return cReturn.GetEnumerator();
         }
 
+        IEnumerator IEnumerable.GetEnumerator()
+        {
+            return GetEnumerator();
+        }
+
+        /// <summary>Positions are 1-based, so the first position is always 1.</summary>
+        public int FirstIndex
+        {
+            get { return 1; }
+        }
+
+        /// <summary>The last 1-based position, which equals Count (0 when empty).</summary>
+        public int LastIndex
+        {
+            get { return cCol.Count; }
+        }
+
+        public bool ContainsKey(string Key)
+        {
+            return Key != null && cCol.Contains(Key);
+        }
+
+        /// <summary>Looks up the string form of ID as a key, as ByID does.</summary>
+        public bool ContainsID(int ID)
+        {
+            return cCol.Contains(ID.ToString());
+        }
+
+        /// <summary>Adds the item only if no item has that key yet; returns false if the key was present.</summary>
+        public bool AddUnique(T Item, string Key)
+        {
+            if (ContainsKey(Key))
+            {
+                return false;
+            }
+            return Add(Item, Key);
+        }
     }
 }

@@ -5,7 +5,8 @@ namespace LibLorbeto.Compat
         /// <summary>
         /// Platform checks and process details kept to match an older API.
         /// </summary>
-        public sealed class App
+        [Microsoft.VisualBasic.CompilerServices.StandardModule]
+        public static class App
         {
 
             /// <summary>
@@ -121,7 +122,8 @@ namespace LibLorbeto.Compat
         /// <summary>
         /// These mouse-cursor methods do nothing.
         /// </summary>
-        public sealed class cSubs
+        [Microsoft.VisualBasic.CompilerServices.StandardModule]
+        public static class cSubs
         {
             public static void BusyMouse()
             {

@@ -1,0 +1,16 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Reflection;
+using System.Runtime.CompilerServices;
+
+namespace LibLorbeto
+{
+    public enum InternetState
+    {
+        SKTCLOSED,
+        SKTERR,
+        ErrorState,
+        Finished
+    }
+}
