@@ -39,6 +39,17 @@ Public Enum ChapterOrSceneType
     Normal = 0
     Note = 1
     Todo = 2
+    Regular = Normal
+    Notes = Note
+    NotesScene = Note
+    TodoScene = Todo
+End Enum
+
+''' <summary>
+''' The scene type whose scenes an included project's chapter contributes.
+''' </summary>
+Public Enum eSceneType
+    ChapterHeading = ChapterOrSceneType.Normal
 End Enum
 
 

@@ -122,6 +122,15 @@ Public Class clsCharacter
       End Set
    End Property
 
+   ''' <summary>
+   ''' The roles the character plays, one a line of its Roles field.
+   ''' </summary>
+   Public ReadOnly Property RolesArray As List(Of String)
+      Get
+         Return New List(Of String)(cFields.Str("Roles", "").Split(New String() {vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
+      End Get
+   End Property
+
    Public Sub Clear()
       BaseClear()
       mvarBio = ""

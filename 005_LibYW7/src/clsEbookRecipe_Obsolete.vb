@@ -33,7 +33,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("RecipeTitle", "The Book RecipeTitle")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("RecipeTitle") = value
     End Set
   End Property
 
@@ -47,7 +47,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("Title", "The Book Title")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("Title") = value
     End Set
   End Property
 
@@ -56,7 +56,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("Author", "First Last")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("Author") = value
     End Set
   End Property
 
@@ -65,7 +65,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("AuthorSort", "Last,First")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("AuthorSort") = value
     End Set
   End Property
 
@@ -74,7 +74,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("Blurb", "Book Description")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("Blurb") = value
     End Set
   End Property
 
@@ -83,7 +83,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("CoverFile", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("CoverFile") = value
     End Set
   End Property
 
@@ -92,7 +92,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("EpubISBN", "-")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("EpubISBN") = value
     End Set
   End Property
 
@@ -101,7 +101,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("EpubParam", DefaultEpubParam)
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("EpubParam") = value
     End Set
   End Property
 
@@ -110,7 +110,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("EpubVarPrefix", "epub_")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("EpubVarPrefix") = value
     End Set
   End Property
 
@@ -119,7 +119,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("ExcludeEpubTags", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("ExcludeEpubTags") = value
     End Set
   End Property
 
@@ -128,7 +128,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("ExcludeMobiTags", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("ExcludeMobiTags") = value
     End Set
   End Property
 
@@ -137,7 +137,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("ExportName", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("ExportName") = value
     End Set
   End Property
 
@@ -146,7 +146,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Bool("ExportToEpub", False)
     End Get
     Set(value As Boolean)
-      cFields.Bool(, , value)
+      cFields.Bool("ExportToEpub") = value
     End Set
   End Property
 
@@ -155,7 +155,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Bool("ExportToMobi", False)
     End Get
     Set(value As Boolean)
-      cFields.Bool(, , value)
+      cFields.Bool("ExportToMobi") = value
     End Set
   End Property
 
@@ -164,7 +164,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("Language", "English")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("Language") = value
     End Set
   End Property
 
@@ -173,7 +173,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("MobiISBN", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("MobiISBN") = value
     End Set
   End Property
 
@@ -182,7 +182,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("MobiParam", DefaultMobiParam)
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("MobiParam") = value
     End Set
   End Property
 
@@ -191,7 +191,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("MobiVarPrefix", "mobi_")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("MobiVarPrefix") = value
     End Set
   End Property
 
@@ -200,7 +200,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Bool("OverrideEpubCMDLine", False)
     End Get
     Set(value As Boolean)
-      cFields.Bool(, , value)
+      cFields.Bool("OverrideEpubCMDLine") = value
     End Set
   End Property
 
@@ -209,7 +209,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Bool("OverrideMobiCMDLine", False)
     End Get
     Set(value As Boolean)
-      cFields.Bool(, , value)
+      cFields.Bool("OverrideMobiCMDLine") = value
     End Set
   End Property
 
@@ -220,7 +220,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("PubDate", Date.Now.Date.ToString)
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("PubDate") = value
     End Set
   End Property
 
@@ -229,7 +229,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("Publisher", "Published By")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("Publisher") = value
     End Set
   End Property
 
@@ -238,7 +238,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("SeriesName", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("SeriesName") = value
     End Set
   End Property
 
@@ -248,7 +248,7 @@ Public Class clsEbookRecipe_Obsolete
     End Get
     Set(value As String)
       ' The field is named here, unlike the other setters.
-      cFields.Str("BookTags", , value)
+      cFields.Str("BookTags") = value
     End Set
   End Property
 
@@ -257,7 +257,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("SeriesNumber", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("SeriesNumber") = value
     End Set
   End Property
 
@@ -266,7 +266,7 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("TitleSort", "Book Title,The")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("TitleSort") = value
     End Set
   End Property
 

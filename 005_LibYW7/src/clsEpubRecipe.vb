@@ -30,7 +30,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("Author", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("Author") = value
     End Set
   End Property
 
@@ -39,7 +39,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("AuthorSort", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("AuthorSort") = value
     End Set
   End Property
 
@@ -48,7 +48,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("Blurb", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("Blurb") = value
     End Set
   End Property
 
@@ -57,7 +57,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("CoverFile", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("CoverFile") = value
     End Set
   End Property
 
@@ -66,7 +66,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("ISBN", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("ISBN") = value
     End Set
   End Property
 
@@ -75,7 +75,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("Language", "English")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("Language") = value
     End Set
   End Property
 
@@ -84,7 +84,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("Publisher", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("Publisher") = value
     End Set
   End Property
 
@@ -98,7 +98,7 @@ Public Class clsEpubRecipe
     End Get
     Set(value As String)
       ' The field name differs from the property name, so it must be passed here.
-      cFields.Str("PubDate", , value)
+      cFields.Str("PubDate") = value
     End Set
   End Property
 
@@ -107,7 +107,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("PubDateISO", "")
     End Get
     Set(value As String)
-      cFields.Str("PubDateISO", , value)
+      cFields.Str("PubDateISO") = value
     End Set
   End Property
 
@@ -116,7 +116,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("SeriesName", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("SeriesName") = value
     End Set
   End Property
 
@@ -125,7 +125,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("SeriesNumber", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("SeriesNumber") = value
     End Set
   End Property
 
@@ -134,7 +134,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("TitleSort", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("TitleSort") = value
     End Set
   End Property
 
@@ -143,7 +143,7 @@ Public Class clsEpubRecipe
       Return cFields.Str("BookTags", "")
     End Get
     Set(value As String)
-      cFields.Str(, , value)
+      cFields.Str("BookTags") = value
     End Set
   End Property
 

@@ -11,6 +11,7 @@ Partial Public Class clsExportToDocX
 	Private EditorFontName As String = cSettings.sGet("EditorFontName", "Segoe UI")
 	Private EditorFontSize As Single = cSettings.sGet("EditorFontSize", 10.0F)
 	Private SaveUnused As Boolean
+	Private colVars As clsCollection(Of clsVar)
 	Private cProject As clsProject
 	Private CW As New clsWriteDocX()
 
@@ -93,7 +94,7 @@ Partial Public Class clsExportToDocX
 				sb.AppendLine() : sb.AppendLine() : sb.AppendLine() : sb.AppendLine() : sb.AppendLine()
 				With Chapter
 					For i = 1 To .SceneCount
-						SceneID = .Scene(i)
+						SceneID = .SceneIDByIndex(i)
 						CurScene = cProject.SceneByID(SceneID)
 
 						If (SaveUnused = True Or CurScene.Unused = False) Then

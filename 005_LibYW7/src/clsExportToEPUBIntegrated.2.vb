@@ -10,16 +10,15 @@ Imports LibLorbeto
 ''' Builds an EPUB from the picked chapters of one project. Progress is raised once per exported
 ''' chapter, and EpubChkResult holds epubcheck output from the most recent single-pick export.
 ''' </summary>
-Public Class clsExportToEPUBIntegrated
+Partial Public Class clsExportToEPUBIntegrated
     Private cPreserve As New clsPreserveHTM
     Private cExporter As clsSettings
-    Private colActiveTags As New clsCollection(Of String)
     Private cProject As clsProject
-    Public Event Progress(ProgressString As String, Count As Integer, Max As Integer)
     Public EpubChkResult As String = ""
     Private strPageBreak As String = "<h2 class='pagebreak'> &nbsp; </h2>"    'should be made a config file setting
-    Private strCSS As String = My.Resources.CSSEbook
-    Private cEpub As New Epub.clsCreateEpub
+
+    Public Sub New()
+    End Sub
 
     Public Function ExportToEpub(ProjectClass As clsProject, ExportSettings As clsEbookExportSettings, cOpt As clsPickOpts, ExporterNameOrBlank As String) As Boolean
         cProject = ProjectClass
@@ -77,7 +76,7 @@ Public Class clsExportToEPUBIntegrated
                     Else
                         strPath = IO.Path.Combine(cProject.ExportFolder, "Epub", strPath & ".epub")
                     End If
-                    colChIDs = cProject.SelectedChapterIDs(el.ChIDsSemiColonSeparated, cOpt.WithUnused)
+                    colChIDs = cProject.SelectedChapterIDsInOrder(el.ChIDsSemiColonSeparated, cOpt.WithUnused)
                     cLog.AddAction("Exporting " & strPath, Reflection.MethodBase.GetCurrentMethod())
                     DoExport(strPath, ExportSettings, colChIDs)
                 Next
@@ -355,41 +354,6 @@ Public Class clsExportToEPUBIntegrated
             cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod())
             Throw ex
         End Try
-
-    End Function
-
-    Private Function PassesExportFilters(Scene As clsScene) As Boolean
-        Dim IncludeScene As Boolean = False
-        Dim IncludeSceneUsingTags As Boolean = False
-
-        ' A tagged scene passes only if one of its tags matches an exporter tag. With a blank
-        ' exporter that has no tags, such scenes never pass.
-        If Scene.UseExporterTags Then
-            Dim strTemp As String
-            For i As Integer = 1 To cExporter.SetCount("ExporterTags")
-                strTemp = cExporter.ReadFromSet("ExporterTags", i).ToString
-                For a As Integer = 1 To Scene.ActiveExporterTags.Count
-                    If Scene.ActiveExporterTags.Item(a).ToString = strTemp Then
-                        IncludeSceneUsingTags = True
-                        Exit For
-                    End If
-                Next
-            Next
-        Else
-            IncludeSceneUsingTags = True
-        End If
-
-        ' Result: tags match, and the scene is either not export-specific or has ExportWhenHTML
-        ' set.
-        If Scene.ExportCondSpecific = False Then
-            IncludeScene = IncludeSceneUsingTags
-        Else
-            If Scene.ExportWhenHTML Then
-                IncludeScene = IncludeSceneUsingTags
-            End If
-        End If
-
-        Return IncludeScene
 
     End Function
 

@@ -11,7 +11,7 @@ Imports LibLorbeto.Epub
 Imports LibLorbeto.Globals
 Imports LibLorbeto
 
-Public Class clsExportToEPUBIntegrated
+Partial Public Class clsExportToEPUBIntegrated
 
         Private mvarRecipe As clsEbookRecipe_Obsolete
         ''' <summary>

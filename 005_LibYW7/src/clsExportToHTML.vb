@@ -135,7 +135,7 @@ Public Class clsExportToHTML
                                             ' The divider is never written after the last scene.
                                             ' It depends on the scene from SceneID(i) passing the
                                             ' same filter as above.
-                                            cScene2 = cProject.SceneByID(cCh.SceneID(i))
+                                            cScene2 = cProject.SceneByID(cCh.SceneIDByIndex(i))
                                             If (Not cScene2.Unused Or cOpt.WithUnused) AndAlso (Not cScene2.ExportCondSpecific Or cScene2.ExportWhenHTML) Then
                                                 sLine.AppendLine(ssceneDivider)
                                                 sLine.AppendLine("")

@@ -650,7 +650,7 @@ Public Class clsExportToLaTeX
             Dim HasNonAppendScene As Boolean = False
 
             For i As Integer = 1 To Ch.SceneCount
-                sID = Ch.item(i)
+                sID = Ch.SceneIDByIndex(i)
                 cScene = cProject.SceneByID(sID)
                 If cScene.Unused = False Then
                     If cScene.ExportCondSpecific = False Then

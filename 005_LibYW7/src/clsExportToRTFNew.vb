@@ -23,6 +23,7 @@ Public Class clsExportToRTFNew
     ''' rather than cOpt.WithUnused.
     ''' </summary>
     Private SaveUnused As Boolean
+    Private colVars As clsCollection(Of clsVar)
     Private cProject As clsProject
 
 
@@ -140,7 +141,7 @@ Public Class clsExportToRTFNew
                 sb.AppendLine()
 
                 For intCount = 1 To cCh.SceneCount
-                    intCh = cCh.SceneAtPosition(intCount)
+                    intCh = cCh.SceneIDByIndex(intCount)
 
                     cSc = cProject.SceneByID(intCh)
 

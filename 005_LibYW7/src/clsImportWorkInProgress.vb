@@ -22,17 +22,17 @@ Public Class clsImportWorkInProgress
         ' read" message; the inner exception is not passed on.
         Try
             ' The extension is lowercased, so "RTF" and "Rtf" both reach the rtf branch.
-            Select Case modGlobals.cFile.ExtOnly(ImportFilename).ToLower
+            Select Case LibLorbeto.Globals.modGlobals.cFile.ExtOnly(ImportFilename).ToLower
                 Case "rtf"
                     Dim strRTF As String
-                    cRTF.DebugPath = modGlobals.cFile.PathOnly(ImportFilename)
-                    strRTF = modGlobals.cFile.ReadAsciiForcedF(ImportFilename)
+                    cRTF.DebugPath = LibLorbeto.Globals.modGlobals.cFile.PathOnly(ImportFilename)
+                    strRTF = LibLorbeto.Globals.modGlobals.cFile.ReadAsciiForcedF(ImportFilename)
                     Return Me.ExtractWorkInProgressFromRTF(cProject, strRTF, ChapterHeading, SceneSep)
 
                 Case "txt"
                     Dim strTEXT As String
                     ' Plain text is not converted; it goes to the markup parser as it stands.
-                    strTEXT = modGlobals.cFile.ReadAsciiForcedF(ImportFilename)
+                    strTEXT = LibLorbeto.Globals.modGlobals.cFile.ReadAsciiForcedF(ImportFilename)
                     Return Me.ExtractWorkInProgressFromText(cProject, strTEXT, ChapterHeading, SceneSep)
 
                 Case "docx"

@@ -30,6 +30,8 @@ Public Class clsPickOpts
     Public RunCalibre As Boolean = False
     Public RecipeFilenameForPreset As String = ""
     Public EbookRecipeName As String = ""
+    Public EbookExporterName As String = ""     'Ebook exporter settings file picked (blank: none)
+    Public PickedFilename As String = ""        'Bare name of the file to export to (blank: the project's)
 	Public PauseBatch As Boolean = False
 	Public FirstFile As Integer
 	Public LastFile As Integer

@@ -76,7 +76,7 @@ Public Class clsPrintBriefSynopsis
                     cReport.CloseRow()
                 End If
                 For intScene = 1 To cChapter.SceneCount
-                    cScene = cProject.SceneByID(cChapter.SceneID(intScene))
+                    cScene = cProject.SceneByID(cChapter.SceneIDByIndex(intScene))
                     ' A scene prints only if all three filters pass. Unused scenes need
                     ' WithUnused. A VPID of 0 or less accepts any viewpoint. An empty tag list
                     ' means no tag filter.

@@ -90,7 +90,7 @@ Public Class clsPrintChapter
             Report.OpenRow("")
             Report.OpenCell("")
             For intScene = 1 To cChapter.SceneCount
-                intID = cChapter.SceneID(intScene)
+                intID = cChapter.SceneIDByIndex(intScene)
                 cScene = cProject.SceneByID(intID)
                 ' Scenes are filtered by tags and viewpoint. WithUnused is not checked here.
                 If cScene.PassesTagFilter(cOpts.Tags) Then

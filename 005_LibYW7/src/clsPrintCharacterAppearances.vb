@@ -55,7 +55,7 @@ Public Class clsPrintCharacterAppearances
                     ' Splitting on CR, LF and the three end marks makes each fragment a
                     ' "sentence". Blank lines or "..." give empty fragments, which simply match
                     ' nothing.
-                    Dim Sentences() As String = cRTF.MarkupToText(cScene.Markup).Split(CChar(vbCr), vbLf, "."c, "!"c, "?"c)
+                    Dim Sentences() As String = cRTF.MarkupToText(cScene.Markup).Split(CChar(vbCr), CChar(vbLf), "."c, "!"c, "?"c)
 
                     Dim cMatch As New clsMatch
                     cMatch.SceneID = CStr(intSceneID)

@@ -107,7 +107,7 @@ Public Class clsPrintFullSynopsis
                     If ChapTitle <> cChapter.Title Then
                         cReport.OpenRow()
                         cReport.AddCell(cChapter.ShortTitle)
-                        cReport.AddCell(ChapterWordcount(cProject, cChapter.ID) & " words<br />" & cChapter.Notes)
+                        cReport.AddCell(ChapterWordcount(cProject, cChapter.ID, cOpts.WithUnused) & " words<br />" & cChapter.Notes)
                         cReport.AddCell("")
                         ChapTitle = cChapter.Title
                         cReport.CloseRow()

@@ -468,6 +468,16 @@ Partial Public Class clsProject
   Friend WithEvents cScenes As New clsScenes
   Public cPresets As New clsBaseKeyDB(Of clsPreset)("PROJECTEXPS")
   Public cFields As New clsFields
+  Public cVars As New clsVars
+
+  ''' <summary>
+  ''' The presets (cPresets) under their older type, clsExport.
+  ''' </summary>
+  Public ReadOnly Property cExports As clsExports
+    Get
+      Return New clsExports(cPresets)
+    End Get
+  End Property
   Public cValues As New clsValues
   'Include these three simply to track XML open and close tags for migration
   Public cEbookRecipes As New clsBaseKeyDB(Of clsEbookRecipe_Obsolete)("EbookRecipes")
@@ -2150,7 +2160,7 @@ Partial Public Class clsProject
       Return -1
     End Try
   End Function
-  Public Function AddNewItem(Invisible As Boolean) As Integer
+  Public Function AddNewItem(Optional Invisible As Boolean = False) As Integer
     Try
       Dim newItem As New clsItem
       newItem.Title = "New Item"
@@ -2164,7 +2174,7 @@ Partial Public Class clsProject
       Return -1
     End Try
   End Function
-  Public Function AddNewLocation(Invisible As Boolean) As Integer
+  Public Function AddNewLocation(Optional Invisible As Boolean = False) As Integer
     Try
       Dim newLoc As New clsLocation
       newLoc.Invisible = Invisible

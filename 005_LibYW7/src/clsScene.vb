@@ -19,6 +19,10 @@ Public Class clsScene
         [DOCX] = 2
     End Enum
 
+    Public Enum enumType
+        Scene = ChapterOrSceneType.Normal
+    End Enum
+
     Public Const OpenTag As String = "<SCENE>"
     Public Const CloseTag As String = "</SCENE>"
 

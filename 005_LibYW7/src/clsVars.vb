@@ -37,6 +37,10 @@ Public Class clsVars
         Next lp
     End Sub
 
+    Public Sub Clear()
+        Me.colData.Clear()
+    End Sub
+
     Public ReadOnly Property colVars As LibLorbeto.clsCollection(Of clsVar)
         Get
             colVars = Me.colData

@@ -43,7 +43,7 @@ Public Module modExportProjectToText
                     sb.AppendLine("")
 
                     For y As Int32 = 1 To ch.SceneCount
-                        SceneID = ch.SceneID(y)
+                        SceneID = ch.SceneIDByIndex(y)
                         sc = P.SceneByID(SceneID)
                         ' A scene is skipped when ExportCondSpecific is set and ExportWhenText is
                         ' not, even when WithUnused is set.

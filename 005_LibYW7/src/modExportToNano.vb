@@ -27,7 +27,7 @@ Public Module modExportToNano
                     strText = ""
 
                     For intScene = 1 To cCh.SceneCount
-                        intSceneID = cCh.SceneAtPosition(intScene)
+                        intSceneID = cCh.SceneIDByIndex(intScene)
 
                         If cOpts.WithUnused Or cProject.SceneByID(intSceneID).Unused = False Then
                             strText &= cProject.SceneByID(intSceneID).PlainText & vbCrLf

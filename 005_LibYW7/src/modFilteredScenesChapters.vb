@@ -79,7 +79,7 @@ Public Module modFilteredScenesChapters
                 If WithUnused Then
                     ' Scene indexes are 1-based. A chapter with SceneCount 0 adds nothing.
                     For xx As Int32 = 1 To ch.SceneCount
-                        SceneID = ch.SceneID(xx)
+                        SceneID = ch.SceneIDByIndex(xx)
                         colSceneIDs.Add(SceneID)
                     Next
                 Else
@@ -87,7 +87,7 @@ Public Module modFilteredScenesChapters
                     ' remaining scene is checked on its own.
                     If Not ch.Unused Then
                         For xx As Int32 = 1 To ch.SceneCount
-                            SceneID = ch.SceneID(xx)
+                            SceneID = ch.SceneIDByIndex(xx)
                             If Not P.SceneByID(SceneID).Unused Then
                                 colSceneIDs.Add(SceneID)
                             End If

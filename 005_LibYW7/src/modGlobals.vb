@@ -77,6 +77,18 @@ Public Module modGlobals
 
     Public cGlobalRecords As New clsGlobalRecordDB
 
+    ''' <summary>
+    ''' Scene status names, indexed by clsScene.Status (1 to MAXSTATUSNAMES); index 0 is not a status.
+    ''' </summary>
+    Public StatusNames() As String = {"", "Outline", "Draft", "1st Edit", "2nd Edit", "Done"}
+
+    ''' <summary>
+    ''' The title a scene field (1 to 4) has until the project names it.
+    ''' </summary>
+    Public Function FieldDefault(Index As Integer) As String
+        Return "Field " & Index
+    End Function
+
     Public Const ConditionalExportCustom As String = "Only for custom exports"
     Public Const ConditionalExportLatex As String = "Only when exporting to LaTeX"
     Public Const ConditionalExportHtml As String = "Only when exporting to Html"

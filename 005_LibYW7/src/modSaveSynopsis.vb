@@ -34,7 +34,7 @@ Public Module modSaveSynopsis
                 sb.AppendLine("")
 
                 For C As Integer = 1 To cCh.SceneCount
-                    Dim cSc As clsScene = cProject.SceneByID(cCh.SceneAtPosition(C))
+                    Dim cSc As clsScene = cProject.SceneByID(cCh.SceneIDByIndex(C))
 
                     If cOpt.WithUnused Or cSc.Unused = False Then
                         ' C counts positions including skipped scenes, so the third scene shows 3
@@ -44,7 +44,7 @@ Public Module modSaveSynopsis
                         ' A separator is written only before a next scene that will itself be
                         ' written. None follows the last scene.
                         If C < cCh.SceneCount Then
-                            Dim cNextSc As clsScene = cProject.SceneByID(cCh.SceneAtPosition(C + 1))
+                            Dim cNextSc As clsScene = cProject.SceneByID(cCh.SceneIDByIndex(C + 1))
 
                             If cOpt.WithUnused Or cNextSc.Unused = False Then
                                 sb.AppendLine("")

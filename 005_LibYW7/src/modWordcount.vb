@@ -47,7 +47,7 @@ Public Module modWordcount
             'Next, remove all standard apostrophes
             StringtoHash = Replace(StringtoHash, "'", "")
 
-            StringtoHash = modGlobals.cText.RemoveDblSpaces(StringtoHash)
+            StringtoHash = Globals.modGlobals.cText.RemoveDblSpaces(StringtoHash)
 
             ' Each word runs from i to the next space after it. For "the cat", i=1 and e=4 give
             ' "the", then i=4 and e=0 give "cat" and end the loop.
@@ -82,7 +82,7 @@ Public Module modWordcount
     End Sub
 
     Private Function CleanThisWord(ByVal Word As String) As String
-        CleanThisWord = modGlobals.cText.RemoveAllPunctuation(Word)
+        CleanThisWord = Globals.modGlobals.cText.RemoveAllPunctuation(Word)
     End Function
 
 End Module

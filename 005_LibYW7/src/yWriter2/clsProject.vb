@@ -34,7 +34,7 @@ Public Class clsYW2Actor
         '.Characters\*.txt, _bio.txt, and _goals.txt
 
         s = ActorName
-        modGlobals.cFile.CleanString(s)
+        Globals.modGlobals.cFile.CleanString(s)
         mypath = Path.Combine(ActorPath(), s & ".txt")
         ActorFilename = mypath
     End Function
@@ -42,11 +42,11 @@ Public Class clsYW2Actor
     Public Function BioFilename() As String
         ' The bio file sits beside the character file. For example, Characters\Hero.txt gives
         ' Characters\Hero_bio.txt.
-        BioFilename = modGlobals.cFile.FileWithoutExt(ActorFilename()) & "_bio.txt"
+        BioFilename = Globals.modGlobals.cFile.FileWithoutExt(ActorFilename()) & "_bio.txt"
     End Function
 
     Public Function GoalsFilename() As String
-        GoalsFilename = modGlobals.cFile.FileWithoutExt(ActorFilename()) & "_goals.txt"
+        GoalsFilename = Globals.modGlobals.cFile.FileWithoutExt(ActorFilename()) & "_goals.txt"
     End Function
 
     Public Sub LoadActorDetails(ByVal vSourcePath As String)
@@ -62,7 +62,7 @@ Public Class clsYW2Actor
             ' SourcePath must be set before ActorFilename is called, because every character file
             ' path is built from it.
             SourcePath = vSourcePath
-            modGlobals.cFile.LoadTextFile(ActorFilename(), s, False)
+            Globals.modGlobals.cFile.LoadTextFile(ActorFilename(), s, False)
             mylines = Split(s, vbCrLf)
             For i = 0 To mylines.Length - 1
                 myfields = Split(mylines(i), ":")
@@ -75,15 +75,15 @@ Public Class clsYW2Actor
                     ' The label only marks that a bio exists. The text itself comes from the
                     ' separate _bio.txt file, not from this line.
                     Case "BIOFILE"
-                        modGlobals.cFile.LoadTextFile(BioFilename(), Bio, False)
+                        Globals.modGlobals.cFile.LoadTextFile(BioFilename(), Bio, False)
                     Case "GOALSFILE"
-                        modGlobals.cFile.LoadTextFile(GoalsFilename(), Goals, False)
+                        Globals.modGlobals.cFile.LoadTextFile(GoalsFilename(), Goals, False)
                 End Select
             Next
         Catch ex As Exception
             ' Errors are logged and not rethrown. A missing or unreadable character file leaves
             ' the later details unset, and the project load goes on.
-            modGlobals.cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
+            Globals.modGlobals.cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -120,13 +120,13 @@ Public Class clsYW2Project
             ActorNum = -1
             n = Actors.Count
             For i = 1 To n
-                If modGlobals.cText.StringsEqual(Actor(i).ActorName, ActorToFind) Then
+                If Globals.modGlobals.cText.StringsEqual(Actor(i).ActorName, ActorToFind) Then
                     ActorNum = i
                     Exit For
                 End If
             Next
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
+            Globals.modGlobals.cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Function
 
@@ -187,14 +187,14 @@ Public Class clsYW2Project
         Try
             ' Quotes are stripped so that a quoted path still finds the file.
             Filename = Replace(Filename, ascii_DblQuote, "")
-            modGlobals.cLog.AddAction("Attempting to load " & Filename)
-            If Not modGlobals.cFile.FileExists(Filename) Then
+            Globals.modGlobals.cLog.AddAction("Attempting to load " & Filename)
+            If Not Globals.modGlobals.cFile.FileExists(Filename) Then
                 Throw New Exception("'" & Filename & "' not found.  Load cancelled.")
             End If
 
-            modGlobals.cLog.AddAction("Filename: " & Filename)
+            Globals.modGlobals.cLog.AddAction("Filename: " & Filename)
             s = ""
-            modGlobals.cFile.LoadTextFile(Filename, s, False)
+            Globals.modGlobals.cFile.LoadTextFile(Filename, s, False)
             mylines = Split(s, vbCrLf)
 
             'First line is a default Project title
@@ -254,11 +254,11 @@ Public Class clsYW2Project
                         ' Any label not listed above is a chapter title, and the line after it
                         ' names the chapter file.
                         mychapter = New clsYW2Text
-                        mychapter.ChapterTitle = modGlobals.cText.RemoveQuotes(s)
+                        mychapter.ChapterTitle = Globals.modGlobals.cText.RemoveQuotes(s)
                         s = mylines(i + 1) 'Filename
                         ' Only the file name part is kept, so the chapter file is always looked
                         ' for in the project file's folder.
-                        mychapter.LoadText(modGlobals.cFile.PathOnly(Filename) & modGlobals.cFile.FileOnly(s), False)
+                        mychapter.LoadText(Globals.modGlobals.cFile.PathOnly(Filename) & Globals.modGlobals.cFile.FileOnly(s), False)
                         Chapters.Add(mychapter, "", Nothing, Nothing)
                         Dim n As Integer
                         ' Read actor info
@@ -268,31 +268,31 @@ Public Class clsYW2Project
                             ' with the name as the collection key.
                             newActor = New clsYW2Actor
                             newActor.ActorName = mychapter(n).Actor
-                            newActor.LoadActorDetails(modGlobals.cFile.PathOnly(Filename))
+                            newActor.LoadActorDetails(Globals.modGlobals.cFile.PathOnly(Filename))
                             Actors.Add(newActor, newActor.ActorName, Nothing, Nothing)
                         Next
                 End Select
             Next i
-            modGlobals.cLog.AddAction("Finished loading yW2 project")
+            Globals.modGlobals.cLog.AddAction("Finished loading yW2 project")
 
             s = ""
             ' The character list is optional. Each non-blank line names one more character to
             ' load.
-            If modGlobals.cFile.FileExists(modGlobals.cFile.PathOnly(Filename) & "Characters\Charlist.dat") Then
-                modGlobals.cFile.LoadTextFile(modGlobals.cFile.PathOnly(Filename) & "Characters\Charlist.dat", s, False)
+            If Globals.modGlobals.cFile.FileExists(Globals.modGlobals.cFile.PathOnly(Filename) & "Characters\Charlist.dat") Then
+                Globals.modGlobals.cFile.LoadTextFile(Globals.modGlobals.cFile.PathOnly(Filename) & "Characters\Charlist.dat", s, False)
                 mylines = Split(s, vbCrLf)
                 For i = 0 To mylines.Length - 1
                     If mylines(i).Trim <> "" Then
                         newActor = New clsYW2Actor
                         newActor.ActorName = mylines(i).Trim
-                        newActor.LoadActorDetails(modGlobals.cFile.PathOnly(Filename))
+                        newActor.LoadActorDetails(Globals.modGlobals.cFile.PathOnly(Filename))
                         Actors.Add(newActor, newActor.ActorName, Nothing, Nothing)
                     End If
                 Next i
             End If
 
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
+            Globals.modGlobals.cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
             ' Unlike character details, a project load failure is logged and then passed on to the
             ' caller.
             Throw ex
