@@ -19,6 +19,45 @@ Public Enum eRecord
     AllItems = 12
     AllChars = 13
     None = 99
+    ' The names the program uses: a kind of record, whether one or a list of them is meant.
+    Project = eProject
+    Chapter = eChapter
+    clsChapter = eChapter
+    Character = eCharacter
+    [Char] = eCharacter
+    Chars = eCharacter
+    Characters = eCharacter
+    ercharacter = eCharacter
+    Charlist = eCharacter
+    CharacterList = eCharacter
+    clsCharacter = eCharacter
+    Scene = eScene
+    clsScene = eScene
+    Note = eNote
+    Notes = eNote
+    clsNote = eNote
+    Location = eLocation
+    Loc = eLocation
+    Locations = eLocation
+    LocationList = eLocation
+    clsLocation = eLocation
+    Item = eItem
+    Items = eItem
+    Itemlist = eItem
+    clsItem = eItem
+    NotSet = None
+    Null = None
+    ' What is being dragged: a link to a record, a group of records, a global record, terms, a file.
+    CharacterLink = 20
+    LocationLink = 21
+    ItemLink = 22
+    CharacterGroup = 23
+    LocationGroup = 24
+    ItemGroup = 25
+    NoteGroup = 26
+    [Global] = 27
+    Terms = 28
+    File = 29
 
 End Enum
 
@@ -27,11 +66,20 @@ Public Enum eCopyWhat
     Selected = 1
     Chapters = 2
     All = 3
+    Scene = 4
+    Chapter = 5
+    Desc = 6
+    ToSelectedChapters = 7
+    AllScenes = 8
 End Enum
 
 Public Enum eCopyWhere
     Titles = 1
     Description = 2
+    Title = Titles
+    Desc = Description
+    ToDescription = Description
+    SelectedScenes = 3
 End Enum
 
 Public Enum ChapterOrSceneType
@@ -60,12 +108,24 @@ Public Enum eDidWhat
     Removed
     Changed
     Closed
+    Edited
+    Deleted
+    Updated
+    Sorted
+    Created
+    Undo
+    Inserted
+    Renamed
+    SavedLast
 End Enum
 
 Public Enum eImportType
     Text = 1
     Rtf = 2
     DocX = 3
+    typeTXT = Text
+    typeRTF = Rtf
+    typeDocX = DocX
 End Enum
 
 Public Enum eFinalExportType
@@ -76,6 +136,12 @@ Public Enum eFinalExportType
     Ebook = 5
     DocX = 6
     Markup = 7
+    Epub = Ebook
+    Odt = 8
+    Txt = PlainText
+    Text = PlainText
+    Doc = DocX
+    ForRTF = Rtf
 End Enum
 
 Public Enum eGenerateType
@@ -90,6 +156,12 @@ Public Enum eGenerateType
     DocX = 6
     Markup = 7
     RTFChapters = 99
+    ePub = 5
+    Text = PlainText
+    Txt = PlainText
+    Doc = DocX
+    Odt = 8
+    UItext = 9
 End Enum
 
 Public Enum eRecord_Static
@@ -101,6 +173,9 @@ Public Enum eRecord_Static
     eNote = 6
     eLocation = 7
     eItem = 8
+    Location = eLocation
+    Item = eItem
+    Character = eCharacter
 End Enum
 
 Public Enum LineSpacing
@@ -108,5 +183,12 @@ Public Enum LineSpacing
     OnePointTwoSpaced = 1
     OnePointFiveSpaced = 2
     DoubleSpaced = 3
+    OnePointTwoFiveSpaced = 4
+    [Single] = SingleSpaced
+    [Double] = DoubleSpaced
+    OnePointFive = OnePointFiveSpaced
+    OneAndAHalf = OnePointFiveSpaced
+    OnePointTwo = OnePointTwoSpaced
+    OnePointTwoPointFive = OnePointTwoFiveSpaced
 
 End Enum
