@@ -84,7 +84,7 @@ Public Class RichTextBoxUndo
         Private Sub SetRedraw(ByVal Enable As Boolean)
             ' A wParam of 1 resumes drawing and 0 suspends it. Resuming does not repaint by
             ' itself, so Invalidate and Update force the pending paint at once.
-            SendMessage(Me.Handle, WM_SETREDRAW, If(Enable, New IntPtr(1), IntPtr.Zero), IntPtr.Zero)
+            If LibLorbeto.Compat.App.IsWindows() Then SendMessage(Me.Handle, WM_SETREDRAW, If(Enable, New IntPtr(1), IntPtr.Zero), IntPtr.Zero)
             If Enable Then
                 Invalidate()
                 Update()
@@ -100,7 +100,7 @@ Public Class RichTextBoxUndo
                 ' Try to load msftedit.dll which is the Microsoft Rich Edit 4.1 DLL.
                 ' This is the richest of the Rich Edit controls avaible as of Windows 7.
                 ' If the load fails then the richest control available will be loaded.
-                If msftEditHandle = IntPtr.Zero Then
+                If msftEditHandle = IntPtr.Zero AndAlso LibLorbeto.Compat.App.IsWindows() Then
                     msftEditHandle = LoadLibrary("msftedit.dll")
                 End If
                 Dim cp As System.Windows.Forms.CreateParams = MyBase.CreateParams
@@ -117,6 +117,8 @@ Public Class RichTextBoxUndo
         ''' returns.
         ''' </summary>
         Public Function ReadRTF() As String
+            ' Elsewhere there is no rich edit window to stream from; the box gives its own RTF.
+            If Not LibLorbeto.Compat.App.IsWindows() Then Return Me.Rtf
             Dim result = String.Empty
             Using mstream = New System.IO.MemoryStream()
                 Dim es = New EDITSTREAM()

@@ -19,6 +19,8 @@ Public Module modGridGlobals
         Left = 1
         Right = 2
         Center = 3
+        HorizontalLeft = Left
+        HorizontalCenter = Center
     End Enum
 
 End Module

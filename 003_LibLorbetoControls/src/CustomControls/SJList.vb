@@ -657,7 +657,7 @@ Partial Public Class SJList
             MyBase.Font = Parent.Font
         End If
     End Sub
-    Public Sub SetHeader(HeaderRow() As String)
+    Public Sub SetHeader(ParamArray HeaderRow() As String)
         UseHeaderRow = True
         Try
             mvarHeaderRow.Cells.Clear()
@@ -2336,7 +2336,7 @@ Partial Public Class SJList
             cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod())
         End Try
     End Sub
-    Public Sub RestoreFocused(SuppressRedraw As Boolean)
+    Public Sub RestoreFocused(Optional SuppressRedraw As Boolean = False)
         If FocusedRowBackup Is Nothing Then
             ' With no stored focus, the first row is focused if nothing is focused. If a row is
             ' already focused, or the list is empty, focus is cleared instead.

@@ -109,7 +109,7 @@ Public Class clsGridRows
     End Function
     Public Function IndexOfItem(ByVal R As clsRow) As Integer
         For RowIndex = 0 To Me.Count - 1
-            If cCol(RowIndex).Equals(R) Then Return RowIndex
+            If cCol(RowIndex).Item.Equals(R) Then Return RowIndex
         Next
         ' -1 means the row is not in the collection.
         Return -1
