@@ -1,0 +1,69 @@
+Imports LibLorbetoControls.CustomControls
+Imports Xunit
+
+Public Class SJListTests
+    Private Shared Function ShownList(F As Form) As SJList
+        Dim L As New SJList With {.Dock = DockStyle.Fill}
+        F.Controls.Add(L)
+        F.Show()
+        Return L
+    End Function
+
+    Private Shared Function Keys(L As SJList) As String()
+        Return Enumerable.Range(0, L.Count).Select(Function(I) L.Items(I).Key).ToArray()
+    End Function
+
+    ' The main window's lists: a header, keyed rows with more columns, a sort on a number column,
+    ' then a row picked by key.
+    <Fact>
+    Public Sub Rows_AddSortAndSelect()
+        Using F As New Form
+            Dim L As SJList = ShownList(F)
+            L.SetHeader("Title", "Words")
+            L.Add("3", "Charlie", "9")
+            L.Add("1", "alpha", "100")
+            L.Add("2", "Bravo", "10")
+            L.SetupSort(1, SortOrder.Ascending)
+            L.DrawGrid()
+            Assert.Equal(New String() {"3", "2", "1"}, Keys(L))
+            L.SetupSort(0, SortOrder.Descending)
+            L.DrawGrid()
+            Assert.Equal(New String() {"3", "2", "1"}, Keys(L))
+            L.SetupSort(0, SortOrder.Ascending)
+            L.DrawGrid()
+            Assert.Equal(New String() {"1", "2", "3"}, Keys(L))
+            L.FocusRowByKey("2")
+            Assert.Equal(New String() {"2"}, L.SelectedKeys())
+            Assert.Same(L.Items("2"), L.FocusedRow)
+        End Using
+    End Sub
+
+    ' Rows without a key are found by position when deleted.
+    <Fact>
+    Public Sub DeleteRow_WithoutKey()
+        Using F As New Form
+            Dim L As SJList = ShownList(F)
+            Dim First As clsRow = L.Add("first")
+            L.Add("second")
+            Assert.True(L.DeleteRow(First))
+            Assert.Equal(1, L.Count)
+            Assert.Equal("second", L.Items(0).Text)
+        End Using
+    End Sub
+
+    ' Bringing a far row into view moves the vertical scrollbar, and the body is drawn from there.
+    <Fact>
+    Public Sub EnsureVisible_ScrollsToRow()
+        Using F As New Form With {.ClientSize = New Size(300, 200)}
+            Dim L As SJList = ShownList(F)
+            For I As Integer = 0 To 59
+                L.Add(CStr(I), "Row " & I)
+            Next
+            L.DrawGrid()
+            Assert.Equal(0, L.TopItem().Index)
+            L.EnsureVisible(50)
+            Dim Top As Integer = L.TopItem().Index
+            Assert.InRange(Top, 30, 50)
+        End Using
+    End Sub
+End Class
