@@ -2,6 +2,36 @@ Imports LibLorbetoControls
 Imports Xunit
 
 Public Class RichTextBoxUndoTests
+    ' Feeds key-down and character messages through the box's own message handler, as typing does.
+    Private Class TypedBox
+        Inherits RichTextBoxUndo
+        Public Sub Type(Text As String)
+            For Each C As Char In Text
+                Dim K As Keys = If(C = " "c, Keys.Space, CType(AscW(Char.ToUpper(C)), Keys))
+                WndProc(Message.Create(Handle, &H100, New IntPtr(K), IntPtr.Zero))
+                WndProc(Message.Create(Handle, &H102, New IntPtr(AscW(C)), IntPtr.Zero))
+            Next
+        End Sub
+    End Class
+
+    ' Typing closes a run at each space, so undo takes back a word, the space, then the first word.
+    <Fact>
+    Public Sub Typing_UndoesByRun()
+        Using F As New Form, T As New TypedBox
+            F.Controls.Add(T)
+            F.Show()
+            T.Type("abc def")
+            Assert.Equal("abc def", T.Text)
+            T.Undo()
+            Assert.Equal("abc ", T.Text)
+            T.Undo()
+            Assert.Equal("abc", T.Text)
+            T.Undo()
+            Assert.Equal("", T.Text)
+            Assert.False(T.CanUndo)
+        End Using
+    End Sub
+
     ' The scene editor's box is created on a form and gives its text back as RTF.
     <Fact>
     Public Sub Created_ReadRTF()
