@@ -1,6 +1,7 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Globalization;
 using System.Reflection;
 using System.Runtime.CompilerServices;
 
@@ -9,7 +10,8 @@ namespace LibLorbeto.XMLClasses
     [Microsoft.VisualBasic.CompilerServices.StandardModule]
     public static class modDateTime
     {
-        public static string DateToStringNoTime(DateTime Value) { throw new NotImplementedException(); }
-        public static string DecimalSeparator { get { throw new NotImplementedException(); } }
+        /// <summary>The same day always gives the same text whatever the culture, e.g. "2024-03-09".</summary>
+        public static string DateToStringNoTime(DateTime Value) { return Value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture); }
+        public static string DecimalSeparator { get { return CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator; } }
     }
 }
