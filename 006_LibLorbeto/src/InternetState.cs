@@ -1,16 +1,14 @@
-using System;
-using System.Collections;
-using System.Collections.Generic;
-using System.Reflection;
-using System.Runtime.CompilerServices;
-
 namespace LibLorbeto
 {
+    /// <summary>
+    /// States clsInternet.Progress reports. The older callers name the same two states Finished
+    /// and ErrorState.
+    /// </summary>
     public enum InternetState
     {
         SKTCLOSED,
         SKTERR,
-        ErrorState,
-        Finished
+        ErrorState = SKTERR,
+        Finished = SKTCLOSED
     }
 }

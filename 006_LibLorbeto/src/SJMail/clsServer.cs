@@ -1,21 +1,9 @@
-using System;
-using System.Collections;
-using System.Collections.Generic;
-using System.Reflection;
-using System.Runtime.CompilerServices;
-
 namespace LibLorbeto.SJMail
 {
-    public class clsServer
+    /// <summary>
+    /// A mail server account; the members are TaldeFen.clsServer's.
+    /// </summary>
+    public class clsServer : LibLorbeto.TaldeFen.clsServer
     {
-        public string Title { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
-        public string Address { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
-        public int Port { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
-        public string Username { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
-        public string Password { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
-        public bool SSLRqd { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
-        public bool AuthorisationRqd { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
-        public bool DeleteOnRetrieve { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
-        public bool StopAtLast { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
     }
 }

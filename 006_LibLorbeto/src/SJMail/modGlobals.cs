@@ -1,14 +1,11 @@
-using System;
-using System.Collections;
-using System.Collections.Generic;
-using System.Reflection;
-using System.Runtime.CompilerServices;
-
 namespace LibLorbeto.SJMail
 {
     [Microsoft.VisualBasic.CompilerServices.StandardModule]
     public static class modGlobals
     {
+        /// <summary>
+        /// The program's mail account store: the clsAccounts it creates at start.
+        /// </summary>
         public static clsAccounts cSMTPServers;
     }
 }

@@ -1,13 +1,20 @@
 using System;
-using System.Collections;
-using System.Collections.Generic;
-using System.Reflection;
-using System.Runtime.CompilerServices;
 
 namespace LibLorbeto.SJSpeech
 {
+    /// <summary>
+    /// The same talker as LibLorbetoWin.PeldaTor.clsTalker, under the name two callers use; once they
+    /// name PeldaTor's, this copy goes. There is no speech engine: construction fails, as there.
+    /// </summary>
     public class clsTalker
     {
-        public void Say(string Text) { throw new NotImplementedException(); }
+        public clsTalker()
+        {
+            throw new Exception("Speech not available");
+        }
+
+        public void Say(string Text)
+        {
+        }
     }
 }

@@ -1,14 +1,18 @@
-using System;
-using System.Collections;
 using System.Collections.Generic;
-using System.Reflection;
-using System.Runtime.CompilerServices;
 
 namespace LibLorbeto.SJSpell
 {
+    /// <summary>
+    /// One word-list dictionary file of the Dict folder.
+    /// </summary>
     public class clsDict
     {
-        public bool Active { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
-        public string Filename { get { throw new NotImplementedException(); } set { throw new NotImplementedException(); } }
+        /// <summary>
+        /// Only active dictionaries are consulted.
+        /// </summary>
+        public bool Active { get; set; } = true;
+        public string Filename { get; set; } = "";
+
+        internal HashSet<string> Words = new HashSet<string>();
     }
 }
