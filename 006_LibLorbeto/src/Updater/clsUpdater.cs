@@ -1,5 +1,6 @@
 using System;
 using System.ComponentModel;
+using System.Linq;
 using System.Net;
 using System.Reflection;
 
@@ -7,7 +8,7 @@ namespace LibLorbeto.Updater
 {
     /// <summary>
     /// Checks for and downloads a newer version of the program. The version file holds the newest
-    /// version number on its first line; the installer lies beside it under the name the caller
+    /// version number on its first line (lines starting with "#" are skipped); the installer lies beside it under the name the caller
     /// gives. All requests go through the program's proxy settings.
     /// </summary>
     public class clsUpdater
@@ -62,7 +63,7 @@ namespace LibLorbeto.Updater
                 throw new WebException(message, ex);
             }
 
-            mNewVersion = versionFile.Trim().Split(new[] { '\r', '\n' })[0].Trim();
+            mNewVersion = versionFile.Split(new[] { '\r', '\n' }).Select(l => l.Trim()).FirstOrDefault(l => l != "" && !l.StartsWith("#")) ?? "";
             mDownloadURL = UpdateURL.Substring(0, UpdateURL.LastIndexOf('/') + 1) + UpdateFilename;
             ShowOnLatest?.Invoke("Latest version: " + mNewVersion);
 
