@@ -30,6 +30,30 @@ Public Class NetUpdateTests
         End Using
     End Sub
 
+    ' The Gutenberg catalogue form downloads books in the background and finishes on SKTCLOSED.
+    <Fact>
+    Public Sub DownloadFileAsync_ThroughProxySetting_EndsWithSKTCLOSED()
+        Using Server As New NetServer(Path.Combine(NetServer.StubsFolder(), "update_server.py") & " {port}")
+            UseProxy(Server.Port)
+            Try
+                Dim Inet As New clsInternet
+                Dim Ended As New Threading.ManualResetEvent(False)
+                Dim State As InternetState = InternetState.SKTERR
+                AddHandler Inet.Progress, Sub(Message, S)
+                                              State = S
+                                              Ended.Set()
+                                          End Sub
+                Dim Saved As String = Path.Combine(NetServer.TempFolder(), "book.txt")
+                Inet.DownloadFileAsync(New clsWww().GenDetailsLink("Prog", False), Saved)
+                Assert.True(Ended.WaitOne(20000))
+                Assert.Equal(InternetState.SKTCLOSED, State)
+                Assert.StartsWith("Version 7.1.0.0", File.ReadAllText(Saved))
+            Finally
+                Globals.modGlobals.cSettings.sSet("ProxyType", 1)
+            End Try
+        End Using
+    End Sub
+
     ' With no connection the check says so at once instead of hanging; the updater form reports it.
     <Fact>
     Public Sub NewVersionAvailable_NoConnection_SaysSo()
