@@ -199,7 +199,7 @@ Public Class clsLang
 
     End Sub
 
-    Public Overloads Sub FormToTemplateFile(ByVal F As Form, ByVal TemplateFilename As String, ClearFirst As Boolean)
+    Public Overloads Sub FormToTemplateFile(ByVal F As Form, ByVal TemplateFilename As String, Optional ClearFirst As Boolean = True)
 
         Dim strFile As String
         Dim collChunks As Collection
@@ -452,6 +452,15 @@ Public Class clsLang
 
     End Function
 
+
+    ''' <summary>
+    ''' The same with Buttons and title left out and the values passed as one array, e.g.
+    ''' TransMsgBox(msg, , , {x}).
+    ''' </summary>
+    Public Overloads Function TransMsgBox(ByVal strMsg As String, Optional ByVal Buttons As MsgBoxStyle = MsgBoxStyle.OkOnly,
+                                          Optional ByVal OptionalTitle As String = "", Optional ByVal Vars As IEnumerable(Of String) = Nothing) As MsgBoxResult
+        Return TransMsgBox(strMsg, Buttons, OptionalTitle, If(Vars Is Nothing, New String() {}, Vars.ToArray))
+    End Function
 
     Public Sub SetListToSelected(ByVal LanguageID As String, ByVal lstLanguages As ListBox)
 

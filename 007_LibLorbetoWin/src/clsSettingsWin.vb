@@ -196,10 +196,10 @@ Public Class clsSettingsWin
                 iWidth = CInt(LocalSettings.sGet(Prefix & CStr(X) & "_W", List1.ColWidth(X)))
 
                 If List1.AutoColumnWidths Then
-                    List1.set_ColWidth(X, iWidth)
+                    List1.ColWidth(X) = iWidth
                 Else
 
-                    List1.set_ColWidth(X, iWidth)
+                    List1.ColWidth(X) = iWidth
                     ' Fixed widths pin each column to the stored value.
                     List1.Header.Cells.Item(X).FixedWidth = iWidth
                 End If

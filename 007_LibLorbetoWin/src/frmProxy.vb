@@ -1,5 +1,4 @@
 Imports LibLorbeto.LibLorbeto.clsSettings
-Imports LibLorbeto.Globals
 Imports LibLorbetoWin.Globals
 Imports LibLorbeto.LibLorbeto.clsEncryption.clsEncryption
 Imports LibLorbeto.LibLorbeto.clsEncryption.clsDecryption

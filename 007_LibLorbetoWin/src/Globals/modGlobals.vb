@@ -67,6 +67,23 @@ Public Module modGlobals
     Public cFileSel As New clsFileSel
     Public cDateSubs As LibLorbeto.clsDateSubs = LibLorbeto.Globals.cDateSubs
 
+    ''' <summary>
+    ''' The theme last applied to a form (clsThemeNew.SetTheme sets it).
+    ''' </summary>
+    Public CurrentTheme As LibLorbetoControls.ITheme
+
+    ''' <summary>
+    ''' What every dialog does on Load: translate it (for a language other than English), restore
+    ''' its window under FormName when one is given, and apply the theme (the current one unless
+    ''' another is passed).
+    ''' </summary>
+    Public Sub StandardFormSetup(F As Form, Optional FormName As String = "", Optional Theme As LibLorbetoControls.ITheme = Nothing)
+        If cLang.CurrentLanguage <> "English" Then cLang.TranslateForm(F)
+        If FormName <> "" Then cSettingsW.ReadWindowSettings(FormName, F, True)
+        If Theme Is Nothing Then Theme = CurrentTheme
+        If Theme IsNot Nothing Then Theme.SetTheme(F)
+    End Sub
+
     Public WithEvents cDelay As New LibLorbeto.clsDelay
     ''' <summary>
     ''' This pumps the message queue while cDelay waits, so the UI stays responsive. Other event
