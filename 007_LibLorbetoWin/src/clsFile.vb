@@ -33,6 +33,12 @@ Public Class clsFile
 #End Region
 
 #Region "Running Files"
+    ''' <summary>
+    ''' Drive letters exist only on Windows; under Mono, ChDir alone sets the folder.
+    ''' </summary>
+    Private Shared Sub ChDrive(ByVal Drive As String)
+        If Not App.App.IsMono() Then Microsoft.VisualBasic.FileSystem.ChDrive(Drive)
+    End Sub
     '
     Public Sub RunFileWithWait(ByVal Filename As String, Optional ByVal FilePath As String = "")
         Dim CommandLine As String = ""
