@@ -6,9 +6,16 @@ using System.Runtime.CompilerServices;
 
 namespace LibLorbeto
 {
+    /// <summary>One place in a text: 0-based start and length.</summary>
     public class clsTextMatch
     {
-        public int Loc { get { throw new NotImplementedException(); } }
-        public int Len { get { throw new NotImplementedException(); } }
+        public clsTextMatch(int Loc, int Len)
+        {
+            this.Loc = Loc;
+            this.Len = Len;
+        }
+
+        public int Loc { get; }
+        public int Len { get; }
     }
 }

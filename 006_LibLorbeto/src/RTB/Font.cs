@@ -6,8 +6,16 @@ using System.Runtime.CompilerServices;
 
 namespace LibLorbeto.RTB
 {
+    /// <summary>The font MarkupToRTF writes as the document's default.</summary>
     public class Font
     {
-        public Font(string Name, float Size) { }
+        public Font(string Name, float Size)
+        {
+            this.Name = Name;
+            this.Size = Size;
+        }
+
+        internal string Name { get; }
+        internal float Size { get; }
     }
 }
