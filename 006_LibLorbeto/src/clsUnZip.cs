@@ -6,9 +6,9 @@ using System.Runtime.CompilerServices;
 
 namespace LibLorbeto
 {
-    public class clsUnZip
+    /// <summary>The older name of SJZip.clsUnZip.</summary>
+    public class clsUnZip : SJZip.clsUnZip
     {
-        public clsUnZip(string ZipFile) { }
-        public bool UnPackAll(string OutputFolder) { throw new NotImplementedException(); }
+        public clsUnZip(string ZipFile) : base(ZipFile) { }
     }
 }

@@ -6,8 +6,8 @@ using System.Runtime.CompilerServices;
 
 namespace LibLorbeto
 {
-    public class clsZipFile
+    /// <summary>The older name of SJZip.clsZipFile.</summary>
+    public class clsZipFile : SJZip.clsZipFile
     {
-        public bool Zip(string ZipFile, string FileToAdd, string BaseFolder) { throw new NotImplementedException(); }
     }
 }
