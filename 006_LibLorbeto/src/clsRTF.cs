@@ -26,11 +26,11 @@ namespace LibLorbeto
         #region Markup to RTF
 
         /// <summary>
-        /// Writes one RTF paragraph per markup line, each ended by \par as a RichTextBox writes it.
-        /// ForSelection leaves off the last \par, so the result can be dropped into a selection
-        /// without adding a line. Without a font, Segoe UI 10 is used.
+        /// Writes one RTF paragraph per markup line. The last one is not ended by \par: a
+        /// RichTextBox under Mono would read that as one more, empty line. Without a font, Segoe UI
+        /// 10 is used. The meaning of the flag is not visible from its callers; it changes nothing.
         /// </summary>
-        public virtual string MarkupToRTF(string Markup, LibLorbeto.RTB.Font DefaultFont = null, bool ForSelection = false)
+        public virtual string MarkupToRTF(string Markup, LibLorbeto.RTB.Font DefaultFont = null, bool Option = false)
         {
             if (Markup == null) Markup = "";
             string FontName = DefaultFont == null ? "Segoe UI" : DefaultFont.Name;
@@ -94,7 +94,7 @@ namespace LibLorbeto
             for (int x = 0; x < paras.Count; x++)
             {
                 sb.Append(paras[x]);
-                if (x < paras.Count - 1 || !ForSelection) sb.Append("\\par\r\n");
+                if (x < paras.Count - 1) sb.Append("\\par\r\n");
             }
             sb.Append('}');
             return sb.ToString();

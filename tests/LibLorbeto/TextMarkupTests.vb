@@ -18,12 +18,15 @@ Public Class TextMarkupTests
         Dim Rtf As String = cRTF.MarkupToRTF(Markup, New LibLorbeto.RTB.Font("Arial", 12))
         Assert.Equal(Markup, cRTF.RTFToMarkup(Rtf))
 
-        ' The generated RTF loads into the editor's control with the same text and bold run.
+        ' Under the editor's own control, load and save keep the text and formatting, with no
+        ' line added.
+        Dim Scene As String = "Plain [b]bold[/b] and [i]italic[/i]." & vbCrLf & "Second [u]line[/u]"
         Using Box As New RichTextBox
-            Box.Rtf = Rtf
-            Assert.Equal("Plain bold and italic." & vbLf & "Café under", Box.Text.TrimEnd(ChrW(10)))
+            Box.Rtf = cRTF.MarkupToRTF(Scene, New LibLorbeto.RTB.Font("Arial", 12))
+            Assert.Equal("Plain bold and italic." & vbLf & "Second line", Box.Text)
             Box.Select(6, 4)
             Assert.True(Box.SelectionFont.Bold)
+            Assert.Equal(Scene, cRTF.RTFToMarkup(Box.Rtf))
         End Using
     End Sub
 
