@@ -1,58 +1,47 @@
 using System;
-using System.Collections;
 using System.Collections.Generic;
-using System.Linq;
-using System.Reflection;
-using System.Runtime.CompilerServices;
-using System.Xml;
-using System.Xml.Linq;
+using System.Text;
+using System.Text.RegularExpressions;
+using LibLorbeto.XMLClasses;
 
 namespace LibLorbeto
 {
     /// <summary>
-    /// Named string values of a record, stored in its XML as an A_VALS block with one element per
-    /// value: &lt;A_VALS&gt;&lt;Name&gt;value&lt;/Name&gt;...&lt;/A_VALS&gt;.
+    /// Named text values of a record, kept in memory and written as one &lt;A_VALS&gt; block of
+    /// &lt;V Name="..."&gt; entries. A name never set reads as "".
     /// </summary>
     public class clsValues
     {
-        private const string BlockName = "A_VALS";
-        private readonly Dictionary<string, string> mValues = new Dictionary<string, string>(StringComparer.Ordinal);
+        private readonly Dictionary<string, string> colValues = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
 
-        public clsValues()
+        public NamedValues<string> Value
         {
-            Value = new NamedValues<string>(
-                (Name, Default) => { string v; return mValues.TryGetValue(Name, out v) ? v : (Default ?? ""); },
-                (Name, NewValue) => mValues[Name] = NewValue ?? "");
+            get
+            {
+                return new NamedValues<string>(
+                    (Name, Default) => colValues.TryGetValue(Name, out string Found) ? Found : (Default ?? ""),
+                    (Name, NewValue) => colValues[Name] = NewValue ?? "");
+            }
         }
 
-        /// <summary>VB: Value(Name) reads ("" when unset) and writes a value.</summary>
-        public NamedValues<string> Value { get; }
-
-        /// <summary>
-        /// Reads the values from an A_VALS block (with or without its own tags). ClearFirst drops
-        /// the values held before. False when the XML cannot be read.
-        /// </summary>
+        /// <summary>Reads the first A_VALS block found in XML (a whole record or the block alone);
+        /// ClearFirst drops the values held before.</summary>
         public bool CreateFromXML(string XML, bool ClearFirst)
         {
-            if (ClearFirst) mValues.Clear();
-            if (string.IsNullOrWhiteSpace(XML)) return true;
-            try
-            {
-                var root = XElement.Parse("<root>" + XML + "</root>");
-                var block = root.Element(BlockName) ?? root;
-                foreach (var e in block.Elements()) mValues[XmlConvert.DecodeName(e.Name.LocalName)] = e.Value;
-                return true;
-            }
-            catch (XmlException)
-            {
-                return false;
-            }
+            if (ClearFirst) colValues.Clear();
+            Match Block = Regex.Match(XML ?? "", "<A_VALS>(.*?)</A_VALS>", RegexOptions.Singleline);
+            if (!Block.Success) return false;
+            foreach (Match Entry in Regex.Matches(Block.Groups[1].Value, "<V Name=\"([^\"]*)\">(.*?)</V>", RegexOptions.Singleline))
+                colValues[clsXml.Unescape(Entry.Groups[1].Value)] = clsXml.Unescape(Entry.Groups[2].Value);
+            return true;
         }
 
         public string DataAsXML()
         {
-            var block = new XElement(BlockName, mValues.Select(x => new XElement(XmlConvert.EncodeLocalName(x.Key), x.Value)));
-            return block.ToString(SaveOptions.DisableFormatting);
+            StringBuilder sb = new StringBuilder("<A_VALS>");
+            foreach (KeyValuePair<string, string> Entry in colValues)
+                sb.Append("<V Name=\"").Append(clsXml.Escape(Entry.Key)).Append("\">").Append(clsXml.Escape(Entry.Value)).Append("</V>");
+            return sb.Append("</A_VALS>").ToString();
         }
     }
 }
