@@ -4,7 +4,7 @@ Option Explicit On
 Imports LibLorbetoWin.Globals.modGlobals
 
 Partial Friend Class frmWordPair
-	Private WithEvents Talker As SJSpeech.clsTalker
+	Private WithEvents Talker As PeldaTor.clsTalker
     Public Cancelled As Boolean
     
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
@@ -29,7 +29,7 @@ Partial Friend Class frmWordPair
     Private Sub frmWordPair_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
 		Try
-			Talker = New SJSpeech.clsTalker()
+			Talker = New PeldaTor.clsTalker()
 		Catch ex As Exception
 			Cancelled = True
 

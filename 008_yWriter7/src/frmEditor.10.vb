@@ -507,7 +507,7 @@ Partial Friend Class frmEditor
 
         Try
 
-            If Not SJSpeech.modAvailable.SpeechAvailable() Then
+            If Not LibLorbetoWin.PeldaTor.modAvailable.SpeechAvailable() Then
                 ' The item is only ever hidden here, never shown again, so it stays hidden once
                 ' speech is unavailable.
                 ConfigurePronunciationsToolStripMenuItem.Visible = False
