@@ -222,41 +222,7 @@ Partial Class frmEditor
 
     End Sub
 
-    Private Sub txtMain_Mouseclick(sender As Object, e As MouseEventArgs)
-
-
-    End Sub
-
-    Private Sub txtMain_MouseDoubleClick(sender As Object, e As MouseEventArgs)
-    End Sub
-
 #Region "Listboxes Double Click"
-
-    Private Sub ListCharUsed_DoubleClick(sender As Object, e As MouseEventArgs) Handles ListCharUsed.MouseDoubleclick
-
-    End Sub
-
-    Private Sub ListCharAll_DoubleClick(sender As Object, e As MouseEventArgs) Handles ListCharAll.MouseDoubleclick
-
-    End Sub
-
-    Private Sub ListLocUsed_DoubleClick(sender As Object, e As MouseEventArgs) Handles ListLocUsed.MouseDoubleclick
-
-    End Sub
-
-    Private Sub ListLocAll_DoubleClick(sender As Object, e As MouseEventArgs) Handles ListLocAll.MouseDoubleclick
-
-
-    End Sub
-
-    Private Sub listItemsUsed_DoubleClick(sender As Object, e As MouseEventArgs) Handles ListItemsUsed.MouseDoubleclick
-
-
-    End Sub
-
-    Private Sub ListItemsAll_DoubleClick(sender As Object, e As MouseEventArgs) Handles ListItemsAll.MouseDoubleclick
-
-    End Sub
 
 #End Region
 

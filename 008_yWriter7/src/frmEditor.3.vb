@@ -16,7 +16,6 @@ Partial Friend Class frmEditor
     Public WithEvents txtMain As LibLorbetoControls.RichTextBoxUndo
 #Region "Private Declarations"
 
-    Public Property CurrentFind As FindOptions
     Private EditorDone As Boolean
     Private SuppressComboChange As Boolean
     Private LocalScID As Integer

@@ -14,11 +14,8 @@ Imports yWriter7.MainFormSubs.modMainDisplay
 Partial Class frmMain
     Inherits Form
 
-    Friend Property TabDisplayedScID As Integer
 
-    Friend Property ShowingChID As Integer
 
-    Private Property CurrentFind As FindOptions
 
 #Region "New Item Menu clicks"
 

@@ -22,7 +22,7 @@ Imports Podcast.PodcastBase
 Imports LibLorbetoControls
 Imports System.ComponentModel.Design
 
-Partial Public Class frmMain
+Partial Friend Class frmMain
 
 #Region "Startup management"
     Private Function LoadLastProject(LastProjectFile As String) As Boolean

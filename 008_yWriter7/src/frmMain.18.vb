@@ -10,10 +10,6 @@ Imports yWriter7.MainFormSubs
 Partial Friend Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Property CurrentFind As SJFind.FindOptions
-    Friend Property CurrentScID As Integer
-    Friend Property TabDisplayedScID As Integer
-    Friend Property ShowingChID As Integer
 
     ''' <summary>
     ''' Skipped while a range is being shift-selected, while several scenes are selected, while the

@@ -449,10 +449,6 @@ Partial Friend Class frmMain
 
     End Sub
 
-    Private Sub SJLScenes_MouseDoubleClick(sender As Object, e As MouseEventArgs)
-
-    End Sub
-
 #End Region
 
 #Region "SJL Chapters"

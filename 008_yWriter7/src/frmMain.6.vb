@@ -11,12 +11,8 @@ Imports yWriter7.YWSubs
 Partial Friend Class frmMain
     Inherits Form
 
-    Private Property cProject As clsProject
-    Private Property Find As frmFind
-    Private Property Updater As frmUpdater
 
 #Disable Warning IDE0051 ' Remove unused private members
-    Friend Property ShowingChID As Integer
 #Enable Warning IDE0051 ' Remove unused private members
 
     Private Sub frmMain_Load(eventSender As Object, eventArgs As EventArgs) Handles MyBase.Load

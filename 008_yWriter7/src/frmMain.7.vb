@@ -10,8 +10,6 @@ Imports yWriter7.MainFormSubs
 Partial Friend Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Friend Property CurrentScID As Integer
-    Friend Property TabDisplayedScID As Integer
 
 #Region "Cut Paste SJL"
 

@@ -12,9 +12,6 @@ Imports yWriter7.YWSubs
 Partial Friend Class frmMain
     Inherits Form
 
-    Friend CurrentScID As Integer
-    Friend TabDisplayedScID As Integer
-    Friend ShowingChID As Integer
 
     '********** These events are in the main part, but reference controls from the designer file **********
 
@@ -668,7 +665,6 @@ Partial Friend Class frmMain
     End Sub
 #End Region
 #Region "Find"
-    Private CurrentFind As FindOptions
 
 
     Public Sub ToolStripItemFindNext_Click(eventSender As Object, eventArgs As EventArgs) Handles ToolStripItemFindNext.Click
