@@ -6,6 +6,7 @@ Friend Module modVariables
     Public Registered As Boolean = False
     Public DATAPATH As String = ""
     Public THEMEFILE As String = ""
+    Public ThemeFolder As String = ""
     Public cTheme As New clsThemeYW
     Public Username As String = ""
     Public Address As String = ""

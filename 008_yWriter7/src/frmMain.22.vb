@@ -189,7 +189,7 @@ Partial Friend Class frmMain
     Private Sub mnuSearch_Click(sender As Object, e As EventArgs) Handles mnuSearch.Click
     End Sub
 
-    Private Sub IxvoVikHowToWriteANovelToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IxvoVikHowToWriteANovelToolStripMenuItem.Click
+    Private Sub IxvoVikHowToWriteANovelToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrinomexLordeliaHowToWriteANovelToolStripMenuItem.Click
         cWWW.VisitLorbetoComAu("HowToWriteANovel.html?yWriter")
     End Sub
 
