@@ -7,7 +7,7 @@ Namespace MainFormSubs
     ''' Cut and paste of chapters and scenes in the main window lists. A cut only marks the IDs;
     ''' they move when pasted, and Escape (ClearCut) forgets them.
     ''' </summary>
-    Public Module modMainCutPaste
+    Friend Module modMainCutPaste
 
         Public Enum CuttingWhat
             Scene = 0
