@@ -204,7 +204,7 @@ Public Class frmChapterSet
 
             UpdateIncludeString()
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, Reflection.MethodInfo.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, Reflection.MethodInfo.GetCurrentMethod)
 
         End Try
     End Sub

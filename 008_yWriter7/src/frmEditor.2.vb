@@ -470,13 +470,13 @@ Partial Class frmEditor
 
     Public Sub mnuTop20_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTop20.Click
         Try
-            BusyMouse()
+            LibLorbetoWin.cSubs.BusyMouse()
             Dim WordsArray As New clsCollection(Of HashRec)
             BreakAndHash(WordsArray, txtMain.Text)
             Dim wcFrm As New frmWordCount
 
             wcFrm.FillForm(WordsArray, True)
-            NormalMouse()
+            LibLorbetoWin.cSubs.NormalMouse()
             wcFrm.ShowDialog()
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -247,10 +247,10 @@ Partial Friend Class frmEditor
                     Link = Mid(Link, Instr(Link, "=", CompareMethod.Text) + 1)
                     Link = Replace(Link, "]", "")
 
-                    If Link.Contains("/") And cSubs.SepChar = "\" Then
-                        Link = Replace(Link, "/", cSubs.SepChar)
-                    ElseIf Link.Contains("\") And cSubs.SepChar = "/" Then
-                        Link = Replace(Link, "\", cSubs.SepChar)
+                    If Link.Contains("/") And LibLorbetoWin.cSubs.SepChar = "\" Then
+                        Link = Replace(Link, "/", LibLorbetoWin.cSubs.SepChar)
+                    ElseIf Link.Contains("\") And LibLorbetoWin.cSubs.SepChar = "/" Then
+                        Link = Replace(Link, "\", LibLorbetoWin.cSubs.SepChar)
 
                     End If
 

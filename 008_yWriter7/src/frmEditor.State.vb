@@ -11,6 +11,10 @@ End Enum
 
 Partial Friend Class frmEditor
 
+    Friend WithEvents ToolTip1 As ToolTip
+    ''' <summary>The writing tip last shown (1 to 5), so NextReminder moves on to the next.</summary>
+    Private d As Integer = 0
+
     ''' <summary>Set while speech is reading the scene aloud.</summary>
     Private Talking As Boolean = False
     ''' <summary>Set while the form is being set up, so change events do nothing.</summary>

@@ -109,7 +109,7 @@ Partial Friend Class frmEditor
                 End If
             Catch ex As Exception
                 LibLorbetoWin.PeldaTor.modAvailable.SetSpeechNotAvailable()
-                modGlobals.cLog.Add("Unable to start speech engine.")
+                LibLorbetoWin.Globals.modGlobals.cLog.Add("Unable to start speech engine.")
             End Try
 
             SetupControlArrays()
@@ -117,7 +117,7 @@ Partial Friend Class frmEditor
             Try
                 Find = New LibLorbetoWin.frmFind()
             Catch ex As Exception
-                modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+                LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
             End Try
 
             cProject = ProjectClass
@@ -128,8 +128,8 @@ Partial Friend Class frmEditor
             YWSubs.modSubs.ReadCurrentEditorSettings()
 
             ' The form is designed in English, so translation only runs for other languages.
-            If modGlobals.cLang.CurrentLanguage <> "English" Then
-                modGlobals.cLang.TranslateForm(Me)
+            If LibLorbetoWin.Globals.modGlobals.cLang.CurrentLanguage <> "English" Then
+                LibLorbetoWin.Globals.modGlobals.cLang.TranslateForm(Me)
             End If
 
             ' The snapshot suppression is cleared outright rather than popped, so any nested
@@ -138,7 +138,7 @@ Partial Friend Class frmEditor
             Initialising = False
 
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
         End Try
 
     End Sub
@@ -148,7 +148,7 @@ Partial Friend Class frmEditor
             ' If reading the font fails, the previous editor font stays in use.
             DefaultEditorFont = modVariables.CurrentEditorFont()
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
         End Try
     End Sub
 
@@ -166,7 +166,7 @@ Partial Friend Class frmEditor
             SceneDirty.Push(True)
             SetGoalsLabels()
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
         End Try
     End Sub
 
@@ -185,7 +185,7 @@ Partial Friend Class frmEditor
                 CloseAndSwitchTo(NewScID)
             End If
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
         End Try
     End Sub
 
@@ -209,7 +209,7 @@ Partial Friend Class frmEditor
             RaiseEvent EditorDidSomething(New modEditorSubs.EditorSwitchedSceneEvent(ScID, CurrentFind, WinParam))
             TimerExit.Start()
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
         End Try
     End Sub
 
@@ -223,7 +223,7 @@ Partial Friend Class frmEditor
                     SceneDirty.Push(True)
                 End If
             Catch ex As Exception
-                modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+                LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
             End Try
         End If
     End Sub
@@ -376,7 +376,7 @@ Partial Friend Class frmEditor
             If modEditChar.EditChar(cProject, SelectedID, 0) Then DisplayCharacter(SelectedID)
 
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
         End Try
 
     End Sub
@@ -393,7 +393,7 @@ Partial Friend Class frmEditor
 
 
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
         End Try
 
     End Sub
@@ -410,7 +410,7 @@ Partial Friend Class frmEditor
 
 
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
         End Try
 
     End Sub
@@ -437,7 +437,7 @@ Partial Friend Class frmEditor
 
 
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
             SelectedID = -1
         End Try
 
@@ -477,7 +477,7 @@ Partial Friend Class frmEditor
         ' The toggled state is saved immediately as "EditorMaxed".
         Maxed = Not Maxed
         Try
-            modGlobals.cSettings.sSet("EditorMaxed", Maxed)
+            LibLorbetoWin.Globals.modGlobals.cSettings.sSet("EditorMaxed", Maxed)
             txtMain.Focus()
         Catch ex As Exception
         End Try
@@ -552,16 +552,16 @@ Partial Friend Class frmEditor
 
     Public Sub mnuInstallDictionary_Click(eventSender As Object, eventArgs As EventArgs) Handles mnuInstallDictionary.Click
         ' Any answer other than No proceeds.
-        If modGlobals.cLang.TransMsgBox("This will open your browser to the dictionary download page on Sourceforge. Are you sure?", MsgBoxStyle.YesNo) <> MsgBoxResult.No Then
+        If LibLorbetoWin.Globals.modGlobals.cLang.TransMsgBox("This will open your browser to the dictionary download page on Sourceforge. Are you sure?", MsgBoxStyle.YesNo) <> MsgBoxResult.No Then
             Dim DictFolder As String = System.IO.Path.Combine(modVariables.DATAPATH, "Dict")
             Try
                 ' The Dict folder is opened alongside the download page so the user can see where
                 ' to unpack the files.
-                modGlobals.cFile.RunFile(DictFolder)
-                modGlobals.cWWW.WebSiteVisit(DictURL)
+                LibLorbetoWin.Globals.modGlobals.cFile.RunFile(DictFolder)
+                LibLorbetoWin.Globals.modGlobals.cWWW.WebSiteVisit(DictURL)
                 MsgBox("After downloading the 12dicts file, unpack it to " & DictFolder & vbCrLf & "You can then delete any files or folders you don't want to include in your spell check." & vbCrLf & "Finally, when you're ready, click 'Reload the dictionary'", MsgBoxStyle.ApplicationModal)
             Catch ex As Exception
-                modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+                LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
             End Try
         End If
     End Sub

@@ -86,7 +86,7 @@ Friend Class frmImportWIP
                 ' window messages are run before that.
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Hide()
-                modGlobals.cDelay.DoEvents()
+                LibLorbetoWin.Globals.modGlobals.cDelay.DoEvents()
 
             Else
                 ' Cancel on page 3 steps back to page 2, not to this page.

@@ -152,7 +152,7 @@ Partial Friend Class frmMain
             End If
         Catch ex As Exception
 
-            cLog.AddAction(ex, MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -195,7 +195,7 @@ Partial Friend Class frmMain
             ClearSceneTabIcons()
 
         Catch ex As Exception
-            cLog.AddAction(ex, MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, MethodBase.GetCurrentMethod)
         Finally
             ' ResumeLayout is in Finally so the scene tab is not left with layout suspended
             ' after an error.
@@ -211,7 +211,7 @@ Partial Friend Class frmMain
             ' This exits with a message when nothing is selected, so the report is never built
             ' for an empty selection.
             If SJLProjectNotes.SelectedItems.Count = 0 Then
-                cLang.TransMsgBox("Select one or more notes to print")
+                LibLorbetoWin.Globals.modGlobals.cLang.TransMsgBox("Select one or more notes to print")
                 Exit Sub
             End If
 
@@ -228,7 +228,7 @@ Partial Friend Class frmMain
             DoReport(report,opts, False)
 
         Catch ex As Exception
-            cLog.AddAction(ex, MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -314,7 +314,7 @@ Partial Friend Class frmMain
         Try
 
             If colUpdateQ.Count > 0 Then
-                cLog.Add(colUpdateQ.Count & " action(s) in the main screen queue.")
+                LibLorbetoWin.Globals.modGlobals.cLog.Add(colUpdateQ.Count & " action(s) in the main screen queue.")
             End If
 
 
@@ -846,7 +846,7 @@ Partial Friend Class frmMain
             End If
 
         Catch ex As Exception
-            cLog.AddAction(ex, MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -865,7 +865,7 @@ Partial Friend Class frmMain
             SJLProjectNotes.Items(ID.ToString).Text = cCurNote.Title
 
         Catch ex As Exception
-            cLog.AddAction(ex, MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -916,7 +916,7 @@ Partial Friend Class frmMain
             End If
 
         Catch ex As Exception
-            cLog.AddAction(ex, MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, MethodBase.GetCurrentMethod)
         End Try
 
     End Sub

@@ -64,7 +64,7 @@ Partial Class frmMain
                 FillLocDescText(ID)
             End If
         Catch ex As Exception
-            cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
         End Try
     End Sub
 
@@ -81,7 +81,7 @@ Partial Class frmMain
                 Next
             End If
         Catch ex As Exception
-            cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
         End Try
     End Sub
 
@@ -98,11 +98,11 @@ Partial Class frmMain
             Dim sExportFolder As String = cProject.ExportFolder
             ' The folder is created if missing before writing; the fixed file name means each
             ' export replaces the last one.
-            cFile.MkMissingDir(sExportFolder)
+            LibLorbetoWin.Globals.modGlobals.cFile.MkMissingDir(sExportFolder)
             Dim sFilepath As String = IO.Path.Combine(sExportFolder, "ExportedCharacters.xml")
             If ExportCharacters(cProject, sFilepath) Then
                 ' The folder is opened so the user can find the exported file.
-                cFile.RunFile(sExportFolder)
+                LibLorbetoWin.Globals.modGlobals.cFile.RunFile(sExportFolder)
                 MsgBox("Your characters have been exported to ExportedCharacters.xml")
             Else
                 MsgBox("Export failed. Check the program's log file for more.")
@@ -115,10 +115,10 @@ Partial Class frmMain
     Private Sub tsmExportLocations_Click(sender As Object, e As EventArgs) Handles tsmExportLocations.Click
         Try
             Dim sExportFolder As String = cProject.ExportFolder
-            cFile.MkMissingDir(sExportFolder)
+            LibLorbetoWin.Globals.modGlobals.cFile.MkMissingDir(sExportFolder)
             Dim sFilepath As String = IO.Path.Combine(sExportFolder, "ExportedLocations.xml")
             If ExportLocations(cProject, sFilepath) Then
-                cFile.RunFile(sExportFolder)
+                LibLorbetoWin.Globals.modGlobals.cFile.RunFile(sExportFolder)
                 MsgBox("Your locations have been exported to ExportedLocations.xml")
             Else
                 MsgBox("Export failed. Check the program's log file for more.")
@@ -130,10 +130,10 @@ Partial Class frmMain
 
     Private Sub tsmExportItems_Click(sender As Object, e As EventArgs) Handles tsmExportItems.Click
         Dim sExportFolder As String = cProject.ExportFolder
-        cFile.MkMissingDir(sExportFolder)
+        LibLorbetoWin.Globals.modGlobals.cFile.MkMissingDir(sExportFolder)
         Dim sFilepath As String = IO.Path.Combine(sExportFolder, "ExportedItems.xml")
         If ExportItems(cProject, sFilepath) Then
-            cFile.RunFile(sExportFolder)
+            LibLorbetoWin.Globals.modGlobals.cFile.RunFile(sExportFolder)
             MsgBox("Your items have been exported to ExportedItems.xml")
         Else
             MsgBox("Export failed. Check the program's log file for more.")
@@ -172,7 +172,7 @@ Partial Class frmMain
             Dim cReport As New clsPrintSceneNotes(cProject)
             DoReport(cReport, New clsPickOpts(), True)
         Catch ex As Exception
-            cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
         End Try
     End Sub
 
@@ -197,7 +197,7 @@ Partial Class frmMain
         Try
             ' The file is named from the cleaned report name in the export folder, so rerunning a
             ' report overwrites its previous HTML.
-            Dim sFilepath As String = IO.Path.Combine(cProject.ExportFolder, cFile.CleanStringF(cReport.ReportName) + ".html")
+            Dim sFilepath As String = IO.Path.Combine(cProject.ExportFolder, LibLorbetoWin.Globals.modGlobals.cFile.CleanStringF(cReport.ReportName) + ".html")
             cOpt.ReportFile = sFilepath
             cOpt.ShowSecondTabFirst = True
             If RequestChapters Then
@@ -243,7 +243,7 @@ Partial Class frmMain
                 AddHandler item.Click, AddressOf BackupToFTP
             Next
         Catch ex As Exception
-            cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
         End Try
     End Sub
 
@@ -255,15 +255,15 @@ Partial Class frmMain
             cSubs.BusyMouse()
             Dim backup As New clsBackupProject
             ' A failed backup ends here with no upload and no message from this handler.
-            If Not backup.BackupProject(cProject, cSettings.CurrentSettingsFile) Then Exit Sub
+            If Not backup.BackupProject(cProject, LibLorbetoWin.Globals.modGlobals.cSettings.CurrentSettingsFile) Then Exit Sub
             Dim sFilename As String = cProject.LastFullBackupFilename
             If cUploader.UploadFile(sSiteName, sFilename, False) Then
-                cLang.TransMsgBox("@1@ successfully uploaded to FTP site @2@", MsgBoxStyle.ApplicationModal, "", sFilename, sSiteName)
+                LibLorbetoWin.Globals.modGlobals.cLang.TransMsgBox("@1@ successfully uploaded to FTP site @2@", MsgBoxStyle.ApplicationModal, "", sFilename, sSiteName)
             Else
-                cLang.TransMsgBox("Upload to @1@ failed.", MsgBoxStyle.ApplicationModal, "", sSiteName)
+                LibLorbetoWin.Globals.modGlobals.cLang.TransMsgBox("Upload to @1@ failed.", MsgBoxStyle.ApplicationModal, "", sSiteName)
             End If
         Catch ex As Exception
-            cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
         End Try
     End Sub
 
@@ -317,9 +317,9 @@ Partial Class frmMain
             ' One item both marks and unmarks; its caption follows whether this chapter is the
             ' current end of front matter.
             If cProject.EndFrontMatterChID = Chapter.ID Then
-                ctxEndFrontmatter.Text = cLang.GetTranslation("Unmark as last chapter of frontmatter")
+                ctxEndFrontmatter.Text = LibLorbetoWin.Globals.modGlobals.cLang.GetTranslation("Unmark as last chapter of frontmatter")
             Else
-                ctxEndFrontmatter.Text = cLang.GetTranslation("Mark as last chapter of frontmatter")
+                ctxEndFrontmatter.Text = LibLorbetoWin.Globals.modGlobals.cLang.GetTranslation("Mark as last chapter of frontmatter")
             End If
             tsmMarkAs.Enabled = True
             ctxEndFrontmatter.Enabled = True
@@ -342,12 +342,12 @@ Partial Class frmMain
             If ID > 0 Then
                 cScene = cProject.SceneByID(ID)
                 If cScene.Locked Then
-                    cLang.TransMsgBox("Scene Is already open in a yWriter editor.")
+                    LibLorbetoWin.Globals.modGlobals.cLang.TransMsgBox("Scene Is already open in a yWriter editor.")
                     Exit Sub
                 End If
                 ' Scene must NOT already be open for external editing
                 If cScene.EditingExternal Then
-                    cLang.TransMsgBox("Scene Is already open in an external editor.")
+                    LibLorbetoWin.Globals.modGlobals.cLang.TransMsgBox("Scene Is already open in an external editor.")
                     Exit Sub
                 End If
                 ' So, mark this scene as being edited in an external editor
@@ -363,31 +363,31 @@ Partial Class frmMain
                     ' scene 42 writes RTF_Temp_SCID_42.rtf in the export folder, and reopening a
                     ' scene overwrites its last temp file.
                     Dim strRTF As String = RTF_Handler.PassThroughRichTextBox(cProject.SceneContentAsRTF(cScene.ID, CurrentEditorFont))
-                    cFile.WriteAsciiForced(sFilePath, strRTF)
+                    LibLorbetoWin.Globals.modGlobals.cFile.WriteAsciiForced(sFilePath, strRTF)
                     ' Storing the path to the temp .rtf file allows us to get the contents of the file
                     ' before marking the externally edited file as not externally edited
                     cScene.TempRTFFile = sFilePath
                 End If
                 ' Version 5 projects are edited in place in their own RTF file; later versions
                 ' edit the temp copy, which FinishedWithExternalEditor reads back.
-                cFile.RunFile(sFilePath)
+                LibLorbetoWin.Globals.modGlobals.cFile.RunFile(sFilePath)
                 ' Change the scene list to show the scene is externally edited
                 UpdateSceneListEntry(ID)
                 ' The flag is kept in settings, so the warning shows once and not once per
                 ' session; @1@ is replaced by vbNewLine to break the lines.
-                If Not cSettings.sGet("ShownExternalWarning", False) Then
+                If Not LibLorbetoWin.Globals.modGlobals.cSettings.sGet("ShownExternalWarning", False) Then
                     ' Only show this warning once
-                    cLang.TransMsgBox("External Scene Editing Is Not RECOMMENDED.@1@" &
+                    LibLorbetoWin.Globals.modGlobals.cLang.TransMsgBox("External Scene Editing Is Not RECOMMENDED.@1@" &
                                   "It's easy to lose data - e.g. by clicking 'Finished with external editor' " &
                                   "when you haven't.@1@" &
                                   "You must right-click the scene and click 'Finished with External Editor' " &
                                   "to reload the scene AFTER you close the external RTF editor",
                                   MsgBoxStyle.Exclamation, "", vbNewLine)
-                    cSettings.sSet("ShownExternalWarning", True)
+                    LibLorbetoWin.Globals.modGlobals.cSettings.sSet("ShownExternalWarning", True)
                 End If
             End If
         Catch ex As Exception
-            cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
         End Try
     End Sub
 
@@ -404,9 +404,9 @@ Partial Class frmMain
                 ' Always detect whether the RTF file edited is closed BEFORE
                 ' markingthe scene as no longer edited!
                 If cProject.LoadedProjectVersion = 5 Then
-                    bClosed = cFile.FileIsClosed(cScene.RTFFilename)
+                    bClosed = LibLorbetoWin.Globals.modGlobals.cFile.FileIsClosed(cScene.RTFFilename)
                 Else
-                    bClosed = cFile.FileIsClosed(cScene.TempRTFFile)
+                    bClosed = LibLorbetoWin.Globals.modGlobals.cFile.FileIsClosed(cScene.TempRTFFile)
                 End If
                 ' When the file is still open nothing changes and the scene stays marked, so the
                 ' user can close the editor and retry.
@@ -417,11 +417,11 @@ Partial Class frmMain
                     Else
                         ' Read in the .rtf file and store in the markup string
                         Dim sTempRTF As String = ""
-                        cFile.ReadAsciiForced(cScene.TempRTFFile, sTempRTF)
+                        LibLorbetoWin.Globals.modGlobals.cFile.ReadAsciiForced(cScene.TempRTFFile, sTempRTF)
                         ' The edited RTF is passed through a RichTextBox before conversion, as the
                         ' exported text was, and then replaces the scene markup wholesale.
-                        sTempRTF = cRTF.PassThroughRichTextBox(sTempRTF)
-                        cScene.Markup = cRTF.RTFToMarkup(sTempRTF)
+                        sTempRTF = LibLorbetoWin.Globals.modGlobals.cRTF.PassThroughRichTextBox(sTempRTF)
+                        cScene.Markup = LibLorbetoWin.Globals.modGlobals.cRTF.RTFToMarkup(sTempRTF)
                     End If
                     ' The markup was replaced outright, so the word count is recomputed before
                     ' saving.
@@ -485,7 +485,7 @@ Partial Class frmMain
                 End If
             End If
         Catch ex As Exception
-            cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
         End Try
 
     End Sub
@@ -529,7 +529,7 @@ Partial Class frmMain
                 End If
             End If
         Catch ex As Exception
-            cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
         End Try
     End Sub
 
@@ -541,7 +541,7 @@ Partial Class frmMain
         Else
             tsmLoadPrevProject.Checked = True
         End If
-        cSettings.sSet("LoadPreviousProjectOnStartup", tsmLoadPrevProject.Checked)
+        LibLorbetoWin.Globals.modGlobals.cSettings.sSet("LoadPreviousProjectOnStartup", tsmLoadPrevProject.Checked)
     End Sub
 
     Private Sub DailyBackupToolStripMenuItem_Click(sender As Object, e As EventArgs) _
@@ -552,7 +552,7 @@ Partial Class frmMain
         Else
             DailyBackupToolStripMenuItem.Checked = True
         End If
-        cSettings.sSet("AlwaysFullBackup", DailyBackupToolStripMenuItem.Checked)
+        LibLorbetoWin.Globals.modGlobals.cSettings.sSet("AlwaysFullBackup", DailyBackupToolStripMenuItem.Checked)
     End Sub
 
     Private Sub CloseSceneListIfOpen()

@@ -380,35 +380,35 @@ Partial Friend Class frmMain
     ''' Drops onto the "All" lists use Move, while drops onto the "Used" lists use Copy.
     ''' </summary>
     Private Sub SJLCharAll_DragDrop(sender As Object, e As DragEventArgs) Handles SJLCharAll.DragDrop
-        modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Move, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
+        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Move, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
         DraggingWhat = eRecord.None
     End Sub
 
 
     Private Sub SJLItemsAll_DragDrop(sender As Object, e As DragEventArgs) Handles SJLItemsAll.DragDrop
-        modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Move, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
+        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Move, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
         DraggingWhat = eRecord.None
     End Sub
 
     Private Sub SJLLocAll_DragDrop(sender As Object, e As DragEventArgs) Handles SJLLocAll.DragDrop
-        modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Move, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
+        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Move, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
         DraggingWhat = eRecord.None
     End Sub
 
     Private Sub SJLCharUsed_DragDrop(sender As Object, e As DragEventArgs) Handles SJLCharUsed.DragDrop
-        modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
+        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
         DraggingWhat = eRecord.None
     End Sub
 
 
     Private Sub SJLItemsUsed_DragDrop(sender As Object, e As DragEventArgs) Handles SJLItemsUsed.DragDrop
-        modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
+        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
         DraggingWhat = eRecord.None
     End Sub
 
 
     Private Sub SJLLocUsed_DragDrop(sender As Object, e As DragEventArgs) Handles SJLLocUsed.DragDrop
-        modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
+        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
         DraggingWhat = eRecord.None
     End Sub
 

@@ -31,7 +31,7 @@ Partial Friend Class frmMain
 
             FillProjectNotesSJList()
         Catch ex As Exception
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -133,7 +133,7 @@ Partial Friend Class frmMain
             SJLChapters.EndUpdate()
 
         Catch ex As Exception
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -238,7 +238,7 @@ Partial Friend Class frmMain
         Try
             UpdateSceneTab(ScID)
         Catch ex As Exception
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
         TabControlScene.ResumeLayout()
@@ -271,7 +271,7 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -321,7 +321,7 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -386,7 +386,7 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -417,7 +417,7 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -444,7 +444,7 @@ Partial Friend Class frmMain
             SJLProjectItems.DrawGrid()
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -471,7 +471,7 @@ Partial Friend Class frmMain
             lblNoteTitle.Tag = ID
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -502,7 +502,7 @@ Partial Friend Class frmMain
 
             ProcessQueueIfIdle()
         Catch ex As Exception
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -527,7 +527,7 @@ Partial Friend Class frmMain
             If intScID > 0 Then EditScene(intScID, Nothing)
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -584,7 +584,7 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -604,7 +604,7 @@ Partial Friend Class frmMain
             AboutBox.Show()
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 

@@ -34,7 +34,7 @@ Public Class frmMetadataExport
     End Sub
 
     Private Sub frmMetadataExport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Globals.modGlobals.StandardFormSetup(Me)
+        LibLorbetoWin.Globals.modGlobals.StandardFormSetup(Me)
         BuildPresets()
 
         For Each P In Presets

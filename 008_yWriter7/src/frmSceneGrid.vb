@@ -69,9 +69,9 @@ Public Class frmSceneGrid
         Me.Icon = My.Resources.yWriter7ico
         Globals.cFormFont.SetFormFont(Me, Globals.cUIFont.UIFont)
         'set UI font for mne personal preference
-        If modGlobals.cLang.CurrentLanguage <> "English" Then
-            Me.Text = modGlobals.cLang.GetTranslation(Me.Text)
-            modGlobals.cLang.TranslateForm(Me)
+        If LibLorbetoWin.Globals.modGlobals.cLang.CurrentLanguage <> "English" Then
+            Me.Text = LibLorbetoWin.Globals.modGlobals.cLang.GetTranslation(Me.Text)
+            LibLorbetoWin.Globals.modGlobals.cLang.TranslateForm(Me)
         End If
         ' The "SceneGrid" key must match the one in SaveFormSettings, or the saved size and
         ' position are never restored.
@@ -96,7 +96,7 @@ Public Class frmSceneGrid
                 Next
             Next
         Catch ex As Exception
-            modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
 
         End Try
     End Sub

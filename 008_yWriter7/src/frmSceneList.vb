@@ -289,8 +289,8 @@ Friend Class frmSceneList
             ' In specific-date mode the D and H columns show the date and the HH:mm time, and M is
             ' blank.
             If cScene.SpecificDateMode = True Then
-                Item.SubItems(4).Text = CStr(cScene.SpecificDateTime().Date)
-                Item.SubItems(5).Text = Format(cScene.SpecificDateTime(), "HH:mm")
+                Item.SubItems(4).Text = CStr(cScene.SpecificDateTime.Date)
+                Item.SubItems(5).Text = Format(cScene.SpecificDateTime, "HH:mm")
                 Item.SubItems(6).Text = ""
             Else
                 Item.SubItems(4).Text = CStr(cScene.Day_Renamed)

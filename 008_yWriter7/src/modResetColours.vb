@@ -46,7 +46,7 @@ Public Module modResetColours
         Dim Entries As List(Of String) = ColourTable(Rtf, TableStart, TableEnd)
         If Entries Is Nothing Then Return Rtf
         Dim NewEntry As String = "\red" & Colour.R & "\green" & Colour.G & "\blue" & Colour.B
-        Dim Table As New Text.StringBuilder("{\colortbl")
+        Dim Table As New System.Text.StringBuilder("{\colortbl")
         For i As Integer = 0 To Entries.Count - 1
             ' An empty first entry is the automatic colour and stays as it is.
             Table.Append(If(i = 0 AndAlso Entries(i).Trim = "", "", NewEntry)).Append(";")

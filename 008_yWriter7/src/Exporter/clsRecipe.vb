@@ -291,15 +291,15 @@ Public Class clsRecipe
             Dim HeaderPath As String = LatexHeaderFile_Legacy
             ' The path is tried as given first, then relative to the project folder. If neither
             ' exists, the export stops with the recipe key in the message.
-            If Not cFile.FileExists(HeaderPath) Then
+            If Not LibLorbetoWin.Globals.modGlobals.cFile.FileExists(HeaderPath) Then
                 HeaderPath = IO.Path.Combine(SourceProject.ProjectPath(), LatexHeaderFile_Legacy)
-                If Not cFile.FileExists(HeaderPath) Then
+                If Not LibLorbetoWin.Globals.modGlobals.cFile.FileExists(HeaderPath) Then
                     Throw New Exception("Latex header file " & LatexHeaderFile_Legacy & " in profile " & LatexRecipe.Key & " was not found. Please fix the exporter and try again.")
                 End If
             End If
 
             Dim TagsDelimited = LatexRecipe.TagsDelimited_Legacy
-            LatexHeaderContent = cFile.ReadUnicodeForcedF(HeaderPath)
+            LatexHeaderContent = LibLorbetoWin.Globals.modGlobals.cFile.ReadUnicodeForcedF(HeaderPath)
 
         Catch ex As Exception
             Throw

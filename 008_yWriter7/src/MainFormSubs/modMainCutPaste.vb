@@ -1,4 +1,5 @@
 Imports LibLorbeto
+Imports LibLorbetoWin.Globals
 Imports LibLorbetoControls.CustomControls
 Imports LibYW7
 
