@@ -1,14 +1,17 @@
 using System;
-using System.Collections;
-using System.Collections.Generic;
-using System.Reflection;
-using System.Runtime.CompilerServices;
 
 namespace LibLorbeto
 {
+    /// <summary>One entry of the settings file: the name as written and its value as stored.</summary>
     public class clsSetting
     {
-        public string Key { get { throw new NotImplementedException(); } }
-        public object Value { get { throw new NotImplementedException(); } }
+        public clsSetting(string Key, object Value)
+        {
+            this.Key = Key;
+            this.Value = Value;
+        }
+
+        public string Key { get; private set; }
+        public object Value { get; set; }
     }
 }

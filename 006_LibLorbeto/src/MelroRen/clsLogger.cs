@@ -1,13 +1,11 @@
-using System;
-using System.Collections;
-using System.Collections.Generic;
-using System.Reflection;
-using System.Runtime.CompilerServices;
-
 namespace LibLorbeto.MelroRen
 {
+    /// <summary>Passes the conversion messages on to the program's log.</summary>
     public class clsLogger
     {
-        public void Log(string Message) { throw new NotImplementedException(); }
+        public void Log(string Message)
+        {
+            Globals.modGlobals.cLog.Add(Message);
+        }
     }
 }
