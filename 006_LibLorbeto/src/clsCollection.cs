@@ -55,7 +55,8 @@ namespace LibLorbeto
             var functionReturnValue = false;
             clsItem oMember = new clsItem();
             oMember.Item = Item;
-            oMember.Key = Key;
+            // An empty key counts as no key, so any number of items may be added with "".
+            oMember.Key = string.IsNullOrEmpty(Key) ? null : Key;
 
             try
             {
