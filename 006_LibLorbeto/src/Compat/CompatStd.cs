@@ -21,7 +21,25 @@ namespace LibLorbeto.Compat
         public static string Replace(string Expression, string Find, string Replacement, int Start = 1, int Count = -1, CompareMethod Compare = CompareMethod.Binary) { return Microsoft.VisualBasic.Strings.Replace(Expression, Find, Replacement, Start, Count, (Microsoft.VisualBasic.CompareMethod)(int)Compare); }
         public static string Space(int Number) { return Microsoft.VisualBasic.Strings.Space(Number); }
         public static string[] Split(string Expression, string Delimiter = " ", int Limit = -1, CompareMethod Compare = CompareMethod.Binary) { return Microsoft.VisualBasic.Strings.Split(Expression, Delimiter, Limit, (Microsoft.VisualBasic.CompareMethod)(int)Compare); }
-        public static string[] SplitSJ(string Expression, string Delimiter, bool Option1, bool Option2) { throw new NotImplementedException(); }
+        /// <summary>
+        /// Splits at every Delimiter, comparing as text when IgnoreCase; with KeepDelimiter each part
+        /// after the first starts with the delimiter found there.
+        /// </summary>
+        public static string[] SplitSJ(string Expression, string Delimiter, bool KeepDelimiter, bool IgnoreCase)
+        {
+            string[] Parts = Microsoft.VisualBasic.Strings.Split(Expression, Delimiter, -1, IgnoreCase ? Microsoft.VisualBasic.CompareMethod.Text : Microsoft.VisualBasic.CompareMethod.Binary);
+            if (KeepDelimiter && !string.IsNullOrEmpty(Delimiter))
+            {
+                int Pos = Parts[0].Length;
+                for (int i = 1; i < Parts.Length; i++)
+                {
+                    string Found = Expression.Substring(Pos, Delimiter.Length);
+                    Pos += Delimiter.Length + Parts[i].Length;
+                    Parts[i] = Found + Parts[i];
+                }
+            }
+            return Parts;
+        }
         public static string Trim(string Str) { return Microsoft.VisualBasic.Strings.Trim(Str); }
         public static double Val(string Expression) { return Microsoft.VisualBasic.Conversion.Val(Expression); }
     }

@@ -9,6 +9,7 @@ namespace LibLorbeto.SJFile
     [Microsoft.VisualBasic.CompilerServices.StandardModule]
     public static class modSubs
     {
-        public const string SEPCHAR = "\\";
+        /// <summary>This system's folder separator: \ on Windows, / elsewhere.</summary>
+        public static readonly string SEPCHAR = System.IO.Path.DirectorySeparatorChar.ToString();
     }
 }
