@@ -56,7 +56,7 @@ namespace LibLorbeto
         {
             if (Where is int) return (int)Where;
             string Key = Where as string;
-            if (Key != null) return IndexOfKey(Key);
+            if (Key != null && ContainsKey(Key)) return IndexOfKey(Key);
             for (int i = 0; i < cCol.Count; i++)
             {
                 if (object.Equals(cCol[i].Item, Where)) return i;
