@@ -15,7 +15,8 @@ namespace LibLorbeto
 
         public virtual string AddDoubleQuotes(string Text) { return "\"" + Text + "\""; }
 
-        public virtual string AddQuotes(string Text) { return "'" + Text + "'"; }
+        /// <summary>Quotes a file name for a command line (clsFile passes a name that already holds a double quote unchanged).</summary>
+        public virtual string AddQuotes(string Text) { return "\"" + Text + "\""; }
 
         public virtual string CRLF2LF(string Text) { return (Text ?? "").Replace(CRLF, "\n"); }
 
