@@ -39,7 +39,7 @@ namespace LibLorbeto
         /// </summary>
         public T sGet<T>(string SettingName, T DefaultValue)
         {
-            clsSetting Sett = colSettings[SettingName] as clsSetting;
+            clsSetting Sett = SettingName == null ? null : colSettings[SettingName] as clsSetting;
             if (Sett == null || Sett.Value == null) return DefaultValue;
             try
             {

@@ -616,6 +616,8 @@ namespace LibLorbeto.SJFile
             }
             else
             {
+                // The opener gets a Windows-style path (with \) in this system's form.
+                if (File.Exists(ConvertSlashes(Filename)) || Directory.Exists(ConvertSlashes(Filename))) Filename = ConvertSlashes(Filename);
                 psi = new ProcessStartInfo("xdg-open", "\"" + Filename.Replace("\"", "\\\"") + "\"");
                 psi.UseShellExecute = false;
             }
