@@ -10,8 +10,6 @@ Imports yWriter7.MainFormSubs
 Partial Friend Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Friend Property CurrentScID As Integer
-    Friend Property TabDisplayedScID As Integer
 
 #Region "Cut Paste SJL"
 
@@ -33,7 +31,7 @@ Partial Friend Class frmMain
 
             FillProjectNotesSJList()
         Catch ex As Exception
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -135,7 +133,7 @@ Partial Friend Class frmMain
             SJLChapters.EndUpdate()
 
         Catch ex As Exception
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -240,7 +238,7 @@ Partial Friend Class frmMain
         Try
             UpdateSceneTab(ScID)
         Catch ex As Exception
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
         TabControlScene.ResumeLayout()
@@ -273,7 +271,7 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -323,7 +321,7 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -388,7 +386,7 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -419,7 +417,7 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -446,7 +444,7 @@ Partial Friend Class frmMain
             SJLProjectItems.DrawGrid()
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -473,7 +471,7 @@ Partial Friend Class frmMain
             lblNoteTitle.Tag = ID
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -504,7 +502,7 @@ Partial Friend Class frmMain
 
             ProcessQueueIfIdle()
         Catch ex As Exception
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -529,7 +527,7 @@ Partial Friend Class frmMain
             If intScID > 0 Then EditScene(intScID, Nothing)
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -586,7 +584,7 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -606,7 +604,7 @@ Partial Friend Class frmMain
             AboutBox.Show()
         Catch ex As Exception
 
-            Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            LibLorbetoWin.Globals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
