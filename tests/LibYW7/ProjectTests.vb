@@ -57,4 +57,46 @@ Public Class ProjectTests
         Assert.Equal("The inn was full of [b]noise[/b].", Q.SceneByChIDAndIndex(Ch1.ID, 2).Markup)
         Q.Clear()
     End Sub
+
+    <Fact>
+    Public Sub ChaptersAndScenesAreAddedAndDeletedInPlace()
+        Dim P As clsProject = SmallProject(NewFolder())
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        Dim Ch2 As Integer = P.Chapters.ChapterByIndex(2).ID
+
+        ' A chapter inserted after the first goes between the two, and the order is renumbered.
+        Dim ChNew As Integer = P.InsertChapterAfter(Ch1)
+        Assert.True(ChNew > 0)
+        Assert.Equal({Ch1, ChNew, Ch2}, P.ChaptersAsList.Select(Function(C) C.ID).ToArray)
+        Assert.Equal({1, 2, 3}, P.ChaptersAsList.Select(Function(C) C.SortOrder).ToArray)
+
+        ' A scene added before index 1 becomes the chapter's first scene.
+        Dim ScFirst As Integer = P.AddNewScene(Ch1, 1)
+        Assert.Equal(3, P.ChapterByID(Ch1).SceneCount)
+        Assert.Equal(ScFirst, P.ChapterByID(Ch1).SceneIDByIndex(1))
+
+        ' Deleting a scene takes it out of its chapter.
+        Dim Inn As Integer = P.SceneByChIDAndIndex(Ch1, 3).ID
+        P.DeleteSceneByID(Inn)
+        Assert.Equal(2, P.ChapterByID(Ch1).SceneCount)
+        Assert.False(P.ChapterByID(Ch1).ContainsSceneID(Inn))
+
+        ' Deleting a chapter deletes it with its scenes.
+        Dim Morning As Integer = P.SceneByChIDAndIndex(Ch2, 1).ID
+        P.DeleteChapterANDScenesByID(Ch2)
+        Assert.False(P.Chapters.Contains(Ch2))
+        Assert.False(P.ChaptersAsList.Any(Function(C) C.ContainsSceneID(Morning) AndAlso C.RegularChapter))
+
+        ' What was done survives a save and a load.
+        Assert.True(P.CriticalSave)
+        Dim File As String = P.FileWithPath
+        P.Clear()
+        Dim Q As New clsProject
+        Assert.True(Q.LoadProjV7(File))
+        Assert.Equal(2, Q.ChapterByID(Ch1).SceneCount)
+        Assert.Equal(ScFirst, Q.ChapterByID(Ch1).SceneIDByIndex(1))
+        Assert.True(Q.Chapters.Contains(ChNew))
+        Assert.False(Q.Chapters.Contains(Ch2))
+        Q.Clear()
+    End Sub
 End Class
