@@ -286,6 +286,7 @@ Partial Public Class clsExportToEPUBIntegrated
                 ' CSS wrapped in a style block is reduced to its inner rules. The opening tag must
                 ' match this exact text.
                 If strCSS.Contains("<style") Then strCSS = cXML.ExtractBetweenTags(strCSS, "<style type=text/css>", "</style>")
+                cFile.MkMissingDir(cFile.PathOnly(EpubFilename))
                 ' Language and identifier are fixed values. The cover comes from the exporter's
                 ' CoverFile and is blank if that is not set.
                 cEpub.Create(cProject.ExportFolder, EpubFilename, strCSS, cProject.Title, "en", "randomID", cText.NameToSurnameFirst(cProject.AuthorName), cProject.AuthorName, cExporter.sGet("CoverFile", ""))

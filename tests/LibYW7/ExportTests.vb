@@ -1,0 +1,131 @@
+Imports LibYW7
+Imports Xunit
+
+''' <summary>One export of each kind, and one HTML report, of the small test project.</summary>
+Public Class ExportTests
+    Implements IDisposable
+
+    Private ReadOnly OldPath As String = Environment.GetEnvironmentVariable("PATH")
+    Private ReadOnly P As clsProject
+
+    Public Sub New()
+        ' Exports open their result with xdg-open; a no-op one stands in for the desktop's.
+        Dim Bin As String = ProjectTests.NewFolder()
+        Dim Opener As String = IO.Path.Combine(Bin, "xdg-open")
+        IO.File.WriteAllText(Opener, "#!/bin/sh" & vbLf & "exit 0" & vbLf)
+        Process.Start("chmod", "+x """ & Opener & """").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Bin & ":" & OldPath)
+        P = ProjectTests.SmallProject(ProjectTests.NewFolder())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        P.Clear()
+        Environment.SetEnvironmentVariable("PATH", OldPath)
+    End Sub
+
+    Private Function AllChapters() As clsPickOpts
+        Dim o As New clsPickOpts
+        For Each C As clsChapter In P.Chapters
+            o.colPickedChIDs.Add(C.ID, CStr(C.ID))
+        Next
+        Return o
+    End Function
+
+    Private Function ZipText(Zip As String, EntryEnd As String) As String
+        Dim sb As New Text.StringBuilder
+        Using Z = IO.Compression.ZipFile.OpenRead(Zip)
+            For Each E In Z.Entries
+                If E.FullName.EndsWith(EntryEnd) Then
+                    Using R As New IO.StreamReader(E.Open)
+                        sb.Append(R.ReadToEnd)
+                    End Using
+                End If
+            Next
+        End Using
+        Return sb.ToString
+    End Function
+
+    <Fact>
+    Public Sub ExportsToRtf()
+        Dim o As clsPickOpts = AllChapters()
+        o.OutputFilename = IO.Path.Combine(P.ExportFolder, "Novel.rtf")
+        Call (New clsExportToRTFNew).ExportToRTF(P, o)
+        Dim Rtf As String = IO.File.ReadAllText(o.OutputFilename)
+        Assert.StartsWith("{\rtf", Rtf)
+        Assert.Contains("Edmund came to the town on a wet night.", Rtf)
+        Assert.Contains("In the morning the rain had stopped.", Rtf)
+    End Sub
+
+    <Fact>
+    Public Sub ExportsToHtml()
+        Dim o As clsPickOpts = AllChapters()
+        o.OutputFilename = IO.Path.Combine(P.ExportFolder, "Novel.html")
+        Call (New clsExportToHTML).ExportToHTML(P, o)
+        Dim Html As String = IO.File.ReadAllText(o.OutputFilename)
+        Assert.Contains("p.chapter", Html)
+        Assert.Contains("Chapter 2", Html)
+        Assert.Contains("<b>noise</b>", Html.ToLower)
+        Assert.Contains("Edmund came to the town on a wet night.", Html)
+    End Sub
+
+    <Fact>
+    Public Sub ExportsToPlainText()
+        Dim o As clsPickOpts = AllChapters()
+        o.OutputFilename = IO.Path.Combine(P.ExportFolder, "Novel.txt")
+        Call (New clsExportToText).ExportToText(P, o)
+        Dim Txt As String = IO.File.ReadAllText(o.OutputFilename)
+        Assert.Contains("Edmund came to the town on a wet night.", Txt)
+        Assert.DoesNotContain("[b]", Txt)
+    End Sub
+
+    <Fact>
+    Public Sub ExportsToDocX()
+        Dim o As clsPickOpts = AllChapters()
+        o.OutputFilename = IO.Path.Combine(P.ExportFolder, "Novel.docx")
+        Call (New clsExportToDocX).ExportToDocX(P, o)
+        Dim Xml As String = ZipText(o.OutputFilename, "word/document.xml")
+        Assert.Contains("Edmund came to the town on a wet night.", Xml)
+        Assert.Contains("In the morning the rain had stopped.", Xml)
+    End Sub
+
+    <Fact>
+    Public Sub ExportsToEpub()
+        Dim o As clsPickOpts = AllChapters()
+        o.PickedFilename = "Book"
+        Assert.True((New clsExportToEPUBIntegrated).ExportToEpub(P, New clsEbookExportSettings, o, ""))
+        Dim Epub As String = IO.Path.Combine(P.ExportFolder, "Epub", "Book.epub")
+        Dim Xhtml As String = ZipText(Epub, "html")
+        Assert.Contains("Edmund came to the town on a wet night.", Xhtml)
+        Assert.Contains("Chapter 2", Xhtml)
+        Assert.Contains("The Test Novel", ZipText(Epub, ".opf"))
+    End Sub
+
+    <Fact>
+    Public Sub ExportsToLatex()
+        ' A LaTeX profile names the header file the export starts with.
+        IO.File.WriteAllText(IO.Path.Combine(P.ProjectPath, "Header.tex"), "\documentclass{memoir}" & vbCrLf)
+        Dim R As New clsLatexRecipe
+        R.LatexRecipeTitle = "Test profile"
+        R.LatexHeaderFile_Legacy = "Header.tex"
+        SaveLatexRecipe(P, R)
+        Dim o As clsPickOpts = AllChapters()
+        o.SelectedLatexProfile = "Test profile"
+        Dim TexFile As String = (New clsExportToLaTeX).Export(P, o)
+        Dim Tex As String = IO.File.ReadAllText(TexFile)
+        Assert.Contains("\documentclass", Tex)
+        Assert.Contains("\begin{document}", Tex)
+        Assert.Contains("Edmund came to the town on a wet night.", Tex)
+        Assert.Contains("\end{document}", Tex)
+    End Sub
+
+    <Fact>
+    Public Sub PrintsAnHtmlReport()
+        Dim o As clsPickOpts = AllChapters()
+        o.ReportFile = IO.Path.Combine(P.ExportFolder, "Synopsis.html")
+        Call (New clsPrintSceneList(P)).Print(o)
+        Dim Html As String = IO.File.ReadAllText(o.ReportFile)
+        Assert.Contains("<table", Html.ToLower)
+        Assert.Contains("Arrival", Html)
+        Assert.Contains("Morning", Html)
+    End Sub
+End Class
