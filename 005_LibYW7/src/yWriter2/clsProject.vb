@@ -11,12 +11,12 @@ Namespace yWriter2
 ''' lines, plus optional _bio.txt and _goals.txt files.
 ''' </summary>
 Public Class clsYW2Actor
-    Public ActorName As String
+    Public ActorName As String = ""
     Public SceneCount As Integer   'Temp count during load process
-    Public Bio As String
-    Public FullName As String
-    Public Goals As String
-    Public AlternateNames As String
+    Public Bio As String = ""
+    Public FullName As String = ""
+    Public Goals As String = ""
+    Public AlternateNames As String = ""
     Private SourcePath As String
 
 
@@ -305,21 +305,21 @@ Public Class clsYW2Scene
 
     Public Col As Integer
     Public Row As Integer
-    Public Actor As String
-    Public Desc As String
-    Public LongDesc As String
-    Public Content As String
-    Public Filename As String
-    Public SaveToFileName As String
+    Public Actor As String = ""
+    Public Desc As String = ""
+    Public LongDesc As String = ""
+    Public Content As String = ""
+    Public Filename As String = ""
+    Public SaveToFileName As String = ""
     Public Status As Integer
 
     Public Field1 As Integer
     Public Field2 As Integer
     Public Field3 As Integer
     Public Field4 As Integer
-    Public Goal As String
-    Public Conflict As String
-    Public Result As String
+    Public Goal As String = ""
+    Public Conflict As String = ""
+    Public Result As String = ""
     Public Wordcount As Integer
 
     Public SceneIndex As Integer

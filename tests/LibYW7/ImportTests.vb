@@ -1,0 +1,41 @@
+Imports LibYW7
+Imports Xunit
+
+''' <summary>Import of an older-format (yWriter2) project into the current project.</summary>
+Public Class ImportTests
+    <Fact>
+    Public Sub YW2ProjectBecomesChaptersScenesAndCharacters()
+        Dim Folder As String = ProjectTests.NewFolder()
+        ' Project file: title line, then label and value lines in pairs; other labels are chapters.
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "Old.yw2"), String.Join(vbCrLf,
+            "Old Novel", "AUTHOR", "Ann Author", "WORDTARGET", "50000", """Part One""", "part1.txt", ""))
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "part1.txt"), String.Join(vbCrLf,
+            "SCENE", "sc1.txt", "ACTOR", "Edmund", "DESC", "Arrival", "LONGDESC", "He arrives.", "STATUS", "2",
+            "SCENE", "sc2.txt", "ACTOR", "Mary", "DESC", "Meeting", ""))
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "sc1.txt"), "Edmund came to the town.")
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "sc2.txt"), "Mary met him at the inn.")
+        IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "Characters"))
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "Characters", "Edmund.txt"), "FULLNAME:Edmund the First" & vbCrLf & "ALTERNATENAMES:Ed")
+
+        Dim Xml As String = (New clsImportYW2).YW2ToCurrent(IO.Path.Combine(Folder, "Old.yw2"))
+        Dim P As New clsProject
+        Assert.True(P.LoadProjectFromXML(Folder, Xml))
+
+        Assert.Equal("Old Novel", P.Title)
+        Assert.Equal("Ann Author", P.AuthorName)
+        Assert.Equal(50000, P.WordTarget)
+        Assert.Equal(1, P.ChapterCount)
+        Dim Ch As clsChapter = P.Chapters.ChapterByIndex(1)
+        Assert.Equal("Part One", Ch.Title)
+        Assert.Equal(2, Ch.SceneCount)
+        Dim S1 As clsScene = P.SceneByChIDAndIndex(Ch.ID, 1)
+        Assert.Equal("Arrival", S1.Title)
+        Assert.Equal("He arrives.", S1.DescText)
+        Assert.Equal(2, S1.Status)
+        Assert.Equal("Edmund came to the town.", S1.Markup)
+        Dim Vp As clsCharacter = P.CharByID(S1.ViewPointID)
+        Assert.Equal("Edmund", Vp.Title)
+        Assert.Equal("Edmund the First", Vp.FullName)
+        Assert.Equal("Mary", P.CharByID(P.SceneByChIDAndIndex(Ch.ID, 2).ViewPointID).Title)
+    End Sub
+End Class
