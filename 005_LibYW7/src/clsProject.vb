@@ -242,6 +242,14 @@ Partial Public Class clsProject
     cFields.RemoveFromCollection("LatexExporters", Filename)
   End Sub
 
+  ''' <summary>
+  ''' Whether Name is one of the given alternative names (spaces around them are ignored).
+  ''' </summary>
+  Public Function AKAContains(AKAArray As String(), Name As String) As Boolean
+    If AKAArray Is Nothing Then Return False
+    Return AKAArray.Any(Function(A) A.Trim = Name.Trim)
+  End Function
+
   Public Sub NotifyChanged(What As eRecord, ID As Integer)
     RaiseEvent DidSomething(New ProjectUpdateChanged(What, ID))
   End Sub
