@@ -1,0 +1,69 @@
+Imports LibLorbeto
+Imports LibYW7
+Imports Xunit
+
+''' <summary>Backup, copy and paste, and the proofing round trip on the small test project.</summary>
+Public Class JobTests
+    Implements IDisposable
+
+    Private ReadOnly P As clsProject
+
+    Public Sub New()
+        P = ProjectTests.SmallProject(ProjectTests.NewFolder())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        P.Clear()
+    End Sub
+
+    <Fact>
+    Public Sub BackupZipsTheProjectIntoTodaysFolder()
+        Dim B As New clsBackupProject
+        Dim Settings As String = IO.Path.Combine(P.ProjectPath, "test.ini")
+        IO.File.WriteAllText(Settings, "[x]")
+        Assert.True(B.BackupProject(P, Settings))
+        Dim Zip As String = B.TodaysBackupFilename(P.FileWithPath, True)
+        Assert.Equal(Zip, P.LastFullBackupFilename)
+        Assert.StartsWith(B.AutobackupsFolder(P.ProjectPath), Zip)
+        Using Z = IO.Compression.ZipFile.OpenRead(Zip)
+            Dim Names = Z.Entries.Select(Function(E) E.Name).ToList
+            Assert.Contains("Novel.yw7", Names)
+            Assert.Contains("test.ini", Names)
+        End Using
+        ' The alternative folder must exist.
+        Assert.Throws(Of Exception)(Function() B.BackupProjectToAltfolder(P, Settings, True, IO.Path.Combine(P.ProjectPath, "nowhere")))
+    End Sub
+
+    <Fact>
+    Public Sub CopiedCharactersPasteAsNewOnesAndOnlyIntoTheirKind()
+        Dim Hero As clsCharacter = P.Chars.ByIndex(1)
+        Dim Ids As New clsCollection(Of Integer)
+        Ids.Add(Hero.ID, CStr(Hero.ID))
+        Dim Package As String = modPackage.Copy(P, eRecord.Character, Ids)
+
+        Assert.Equal("character", modPaste.GetPasteType(P, Package))
+        Assert.False(modPaste.Paste(P, eRecord.Item, Package))
+        Assert.True(modPaste.Paste(P, eRecord.Character, Package))
+        Assert.Equal(2, P.Chars.Count)
+        Dim Copy As clsCharacter = P.Chars.ByIndex(2)
+        Assert.NotEqual(Hero.ID, Copy.ID)
+        Assert.Equal("Edmund", Copy.Title)
+    End Sub
+
+    <Fact>
+    Public Sub ProofedChapterTextGoesBackIntoItsScenes()
+        Dim Ch1 As clsChapter = P.Chapters.ChapterByIndex(1)
+        Dim Proof As String = modProofing.ChapterProofAsMarkup(P, Ch1.ID, False)
+        Assert.Contains("The inn was full of [b]noise[/b].", Proof)
+
+        Dim Corrected As String = Proof.Replace("wet night", "dark night")
+        Assert.Equal(2, modProofing.ExtractProofedChaptersFromMarkup(P, Corrected))
+        Assert.Equal("Edmund came to the town on a dark night.", P.SceneByChIDAndIndex(Ch1.ID, 1).Markup)
+        Assert.Equal("The inn was full of [b]noise[/b].", P.SceneByChIDAndIndex(Ch1.ID, 2).Markup)
+
+        ' Through RTF, as the proofed file comes back.
+        Dim Rtf As String = Globals.cRTF.MarkupToRTF(Proof.Replace("noise", "song"))
+        Assert.Equal(2, modProofing.ExtractProofedChapters(P, Rtf))
+        Assert.Equal("The inn was full of [b]song[/b].", P.SceneByChIDAndIndex(Ch1.ID, 2).Markup)
+    End Sub
+End Class
