@@ -241,7 +241,7 @@ Public Class frmEditLatexRecipe
         ' Current values must pass validation before an import replaces them.
         If Not SaveCurrent() Then Exit Sub
         Dim cFileSel As New clsFileSel
-        Dim filt As String = cFileSel.BuildFilter("xml")
+        Dim filt As String = cFileSel.BuildFilter({"xml"})
         Dim fn As String = cFileSel.GetFileWithFilter(cSpecialFolders.MyDocsFolder, "LatexRecipeFile.xml",
                                                       "Choose an XML file", "*.xml", filt)
         If fn.Length > 0 Then

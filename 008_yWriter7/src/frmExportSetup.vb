@@ -429,7 +429,7 @@ Public Class frmExportSetup
         '     - Creates a html version of each chapter
 
         Dim Exporter As New Exporter.clsExporter
-        Exporter.InitialGatherData(cRecipe:=cRecipe, ProjectFileWithPath:=cProject.FileWithPath, Type:=Type)
+        Exporter.InitialGatherData(Recipe:=cRecipe, ProjectFilename:=cProject.FileWithPath, OutputType:=Type)
 
         Return Exporter
     End Function
@@ -1035,7 +1035,7 @@ Public Class frmExportSetup
 
         Dim fProjectSettings As New frmProjectSettings(cProject)
         ' Opens Project Settings on the ebook tab.
-        fProjectSettings.TabControl1.SelectTab(fProjectSettings.TabEbook)
+        fProjectSettings.TabControl1.SelectTab(fProjectSettings.TabPage6)
         fProjectSettings.ShowDialog()
 
     End Sub

@@ -222,7 +222,7 @@ Partial Friend Class frmMain
 		' The collection is 1-based. The first selected scene survives and absorbs the others
 		' in selection order.
 		nSc = cScIDs.Item(1)
-		k = cProject.ChapterThatOwns(nSc)
+		k = cProject.ChapterThatOwns(nSc).ID
 		cSc1 = cProject.SceneByID(nSc)
 
 		For i = 2 To cScIDs.Count

@@ -135,8 +135,8 @@ Partial Friend Class frmMain
             Dim ChosenLangIndex = CInt(CType(eventSender, ToolStripMenuItem).Tag)
             cLang.SetLanguage(ChosenLangIndex)
             ' Every open form is retranslated, not only the main window.
-            For i = 0 To My.Application.OpenForms.Count - 1
-                cLang.TranslateForm(My.Application.OpenForms(i))
+            For i = 0 To Application.OpenForms.Count - 1
+                cLang.TranslateForm(Application.OpenForms(i))
             Next
             TickLangMenu(ChosenLangIndex)
 

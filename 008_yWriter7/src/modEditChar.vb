@@ -22,4 +22,14 @@ Public Module modEditChar
         Return False
     End Function
 
+    ''' <summary>
+    ''' Opens the list of characters to add, edit and delete them; AllowSwitching shows the buttons
+    ''' that switch the list to characters, items or locations.
+    ''' </summary>
+    Public Sub AddEditChars(P As clsProject, AllowSwitching As Boolean)
+        Using frm As New frmListRecords(P, eRecord.Characters)
+            frm.ShowDialog(AllowSwitching, eRecord.Characters)
+        End Using
+    End Sub
+
 End Module

@@ -21,4 +21,14 @@ Public Module modEditItem
         Return False
     End Function
 
+    ''' <summary>
+    ''' Opens the list of items to add, edit and delete them; AllowSwitching shows the buttons
+    ''' that switch the list to characters, items or locations.
+    ''' </summary>
+    Public Sub AddEditItems(P As clsProject, AllowSwitching As Boolean)
+        Using frm As New frmListRecords(P, eRecord.Items)
+            frm.ShowDialog(AllowSwitching, eRecord.Items)
+        End Using
+    End Sub
+
 End Module

@@ -21,4 +21,14 @@ Public Module modEditLocation
         Return False
     End Function
 
+    ''' <summary>
+    ''' Opens the list of locations to add, edit and delete them; AllowSwitching shows the buttons
+    ''' that switch the list to characters, items or locations.
+    ''' </summary>
+    Public Sub AddEditLocations(P As clsProject, AllowSwitching As Boolean)
+        Using frm As New frmListRecords(P, eRecord.Locations)
+            frm.ShowDialog(AllowSwitching, eRecord.Locations)
+        End Using
+    End Sub
+
 End Module

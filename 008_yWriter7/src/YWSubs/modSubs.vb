@@ -193,6 +193,47 @@ Module modSubs
     End Sub
 
     ''' <summary>
+    ''' Lists the project's ebook recipes by name and selects the most recently used one.
+    ''' </summary>
+    Public Sub FillEbookRecipeCombo(cProject As clsProject,
+                                    cmbRecipes As ComboBox)
+
+        cmbRecipes.Items.Clear()
+        For Each Recipe As clsEbookRecipe_Obsolete In cProject.cEbookRecipes
+            cmbRecipes.Items.Add(Recipe.Key)
+        Next
+        SetRecipeIndex(cProject.MRUEbookRecipe, cmbRecipes)
+
+    End Sub
+
+    ''' <summary>
+    ''' Lists the project's LaTeX recipes by name and selects the most recently used one.
+    ''' </summary>
+    Public Sub FillLatexRecipeCombo(cProject As clsProject,
+                                    cmbRecipes As ComboBox)
+
+        cmbRecipes.Items.Clear()
+        For Each Recipe As clsLatexRecipe In cProject.cLatexRecipes
+            cmbRecipes.Items.Add(Recipe.Key)
+        Next
+        SetRecipeIndex(cProject.MRULatexRecipe, cmbRecipes)
+
+    End Sub
+
+    ''' <summary>
+    ''' Selects the recipe of that name; an unknown name keeps the current selection.
+    ''' </summary>
+    Public Sub SetRecipeIndex(RecipeName As String,
+                              cmbRecipes As ComboBox)
+
+        Dim i As Integer = cmbRecipes.FindStringExact(RecipeName)
+        If i >= 0 Then
+            cmbRecipes.SelectedIndex = i
+        End If
+
+    End Sub
+
+    ''' <summary>
     ''' A cancelled or empty choice is raised as an exception, so callers must catch it rather than
     ''' test for an empty string.
     ''' </summary>
