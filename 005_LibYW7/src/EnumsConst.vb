@@ -58,6 +58,11 @@ Public Enum eRecord
     [Global] = 27
     Terms = 28
     File = 29
+    ' Records dragged onto scenes to be added to them; a plot thread.
+    AddChar = 30
+    AddItem = 31
+    AddLoc = 32
+    Plot_Thread = 33
 
 End Enum
 

@@ -350,7 +350,7 @@ Public Class clsExportToLaTeX
             Dim tags As String = cRecipe.TagsDelimited_Legacy
             ' An empty tag setting gives an empty list, and then no scene that uses exporter tags
             ' passes the filter.
-            ActiveExportTags = tags.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
+            ActiveExportTags = tags.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
             Call cFile.ReadTextAuto(HeaderFile, LatexHeaderContent, True)
 

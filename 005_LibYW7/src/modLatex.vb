@@ -74,4 +74,39 @@ Public Module modLatex
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The named LaTeX profile as the profile form reads it: Title, ISBNVar, PubVar, LatexFile and
+    ''' Tags (each tag followed by a comma). "" when there is no such profile.
+    ''' </summary>
+    Public Function ReadLatexExporter(P As clsProject, Name As String) As String
+        If Not P.cLatexRecipes.Contains(Name) Then Return ""
+        Dim R As clsLatexRecipe = ReadLatexRecipe(P, Name)
+        Dim sb As New System.Text.StringBuilder
+        sb.AppendLine(cXML.Enclose(R.LatexRecipeTitle, "Title"))
+        sb.AppendLine(cXML.Enclose(R.ISBNVar, "ISBNVar"))
+        sb.AppendLine(cXML.Enclose(R.PubVar, "PubVar"))
+        sb.AppendLine(cXML.Enclose(R.LatexHeaderFile_Legacy, "LatexFile"))
+        sb.AppendLine(cXML.Enclose(R.TagsDelimited_Legacy.Replace(";", ","), "Tags"))
+        Return sb.ToString
+    End Function
+
+    ''' <summary>
+    ''' Stores a profile written by the profile form, replacing the profile of the same title.
+    ''' </summary>
+    Public Sub SaveLatexExporter(P As clsProject, ProfileXML As String)
+        Dim Title As String = cXML.Extract(ProfileXML, "Title")
+        Dim R As clsLatexRecipe
+        If P.cLatexRecipes.Contains(Title) Then
+            R = ReadLatexRecipe(P, Title)
+        Else
+            R = New clsLatexRecipe
+            R.LatexRecipeTitle = Title
+            SaveLatexRecipe(P, R)
+        End If
+        R.ISBNVar = cXML.Extract(ProfileXML, "ISBNVar")
+        R.PubVar = cXML.Extract(ProfileXML, "PubVar")
+        R.LatexHeaderFile_Legacy = cXML.Extract(ProfileXML, "LatexFile")
+        R.TagsDelimited_Legacy = cXML.Extract(ProfileXML, "Tags").Replace(",", ";")
+    End Sub
+
 End Module
