@@ -38,4 +38,32 @@ Public Class ImportTests
         Assert.Equal("Edmund the First", Vp.FullName)
         Assert.Equal("Mary", P.CharByID(P.SceneByChIDAndIndex(Ch.ID, 2).ViewPointID).Title)
     End Sub
+
+    <Fact>
+    Public Sub YW4ProjectKeepsItsIDsAndLinks()
+        Dim File As String = IO.Path.Combine(ProjectTests.NewFolder(), "Old.yw4")
+        IO.File.WriteAllText(File,
+            "<YWRITER4><PROJECT><Title>Four</Title><AuthorName>Ann</AuthorName><FieldTitle1>Tension</FieldTitle1></PROJECT>" &
+            "<CHARACTERS><CHARACTER><ID>7</ID><Title>Edmund</Title><Major>True</Major></CHARACTER></CHARACTERS>" &
+            "<LOCATIONS><LOCATION><ID>3</ID><Title>Inn</Title></LOCATION></LOCATIONS>" &
+            "<CHAPTERS><CHAPTER><ID>2</ID><Title>One</Title><Scenes><ScID>5</ScID></Scenes></CHAPTER></CHAPTERS>" &
+            "<SCENES><SCENE><ID>5</ID><Title>Arrival</Title><BelongsToChID>2</BelongsToChID><Field1>4</Field1>" &
+            "<TextRTF>{\rtf1 Edmund came to the inn.}</TextRTF><Characters><CharID>7</CharID></Characters>" &
+            "<Locations><LocID>3</LocID></Locations></SCENE></SCENES>" &
+            "<PROJECTNOTES><PROJECTNOTE><ID>1</ID><Title>Idea</Title></PROJECTNOTE></PROJECTNOTES></YWRITER4>")
+
+        Dim P As New clsProject
+        Assert.True(P.LoadProjectFromXML(IO.Path.GetDirectoryName(File), (New clsImportYW4).YW4toCurrent(File)))
+        Assert.Equal("Four", P.Title)
+        Assert.Equal("Tension", P.FieldTitle(1))
+        Assert.Equal(1, P.ChapterCount)
+        Dim S As clsScene = P.SceneByChIDAndIndex(2, 1)
+        Assert.Equal(5, S.ID)
+        Assert.Equal(4, S.Field(1))
+        Assert.Equal("Edmund came to the inn.", S.Markup.Trim)
+        Assert.Equal(7, S.ViewPointID)
+        Assert.True(P.CharByID(7).Major)
+        Assert.Equal("Inn", P.LocationByID(S.LocationIDByIndex(1)).Title)
+        Assert.Equal("Idea", P.NoteByID(1).Title)
+    End Sub
 End Class

@@ -66,4 +66,30 @@ Public Class JobTests
         Assert.Equal(2, modProofing.ExtractProofedChapters(P, Rtf))
         Assert.Equal("The inn was full of [b]song[/b].", P.SceneByChIDAndIndex(Ch1.ID, 2).Markup)
     End Sub
+
+    <Fact>
+    Public Sub ChaptersCopiedFromAnotherProjectPasteWithTheirScenesAndViewpoints()
+        Dim Ch1 As clsChapter = P.Chapters.ChapterByIndex(1)
+        Dim Ids As New clsCollection(Of Integer)
+        Ids.Add(Ch1.ID, CStr(Ch1.ID))
+        Dim Data As String = "<FILENAME>" & P.FileWithPath & "</FILENAME>" & vbCrLf & modPackage.PackageChapters(P, Ids)
+
+        Dim Q As New clsProject
+        Assert.True(Q.CreateEmptyProject(IO.Path.Combine(ProjectTests.NewFolder(), "Other.yw7")))
+        Dim Own As Integer = Q.AddNewChapter
+        Q.AddNewScene(Own)
+        Q.AddNewChar()
+        modPaste.PasteChapters(Q, Data, False)
+
+        Assert.Equal(2, Q.ChapterCount)
+        Dim Pasted As clsChapter = Q.Chapters.ChapterByIndex(2)
+        Assert.Equal("Chapter 1", Pasted.Title)
+        Assert.Equal(2, Pasted.SceneCount)
+        Dim S As clsScene = Q.SceneByChIDAndIndex(Pasted.ID, 1)
+        Assert.Equal("Edmund came to the town on a wet night.", S.Markup)
+        Assert.Equal("Edmund", Q.CharByID(S.ViewPointID).Title)
+        Assert.Equal(2, Q.Chars.Count)
+        Assert.Equal(1, Q.ChapterByID(Own).SceneCount)
+        Q.Clear()
+    End Sub
 End Class
