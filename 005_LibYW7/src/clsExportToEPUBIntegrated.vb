@@ -692,7 +692,8 @@ Partial Public Class clsExportToEPUBIntegrated
             If Scene.UseExporterTags Then
                 ' Loop through the Scene's tags - this preserves the list added to
                 ' throughout the text (i.e. not just the Scene's own tags list).
-                For Each strTag In mvarRecipe.ExporterTagsArray()
+                ' colActiveTags holds the loaded recipe's or exporter's tags.
+                For Each strTag In colActiveTags
                     ' ActiveExporterTags is indexed from 1.
                     For intCount As Integer = 1 To Scene.ActiveExporterTags.Count()
                         If Scene.ActiveExporterTags.Item(intCount).ToString() = strTag Then

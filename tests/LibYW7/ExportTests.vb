@@ -90,6 +90,10 @@ Public Class ExportTests
 
     <Fact>
     Public Sub ExportsToEpub()
+        ' A scene that uses exporter tags is left out by an exporter without tags.
+        Dim Inn As clsScene = P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 2)
+        Inn.UseExporterTags = True
+        Inn.AddToActiveExporterTags("print")
         Dim o As clsPickOpts = AllChapters()
         o.PickedFilename = "Book"
         Assert.True((New clsExportToEPUBIntegrated).ExportToEpub(P, New clsEbookExportSettings, o, ""))
@@ -97,6 +101,7 @@ Public Class ExportTests
         Dim Xhtml As String = ZipText(Epub, "html")
         Assert.Contains("Edmund came to the town on a wet night.", Xhtml)
         Assert.Contains("Chapter 2", Xhtml)
+        Assert.DoesNotContain("The inn was full", Xhtml)
         Assert.Contains("The Test Novel", ZipText(Epub, ".opf"))
     End Sub
 
