@@ -112,7 +112,14 @@ Public Class ExportTests
         Dim R As New clsLatexRecipe
         R.LatexRecipeTitle = "Test profile"
         R.LatexHeaderFile_Legacy = "Header.tex"
+        R.TagsDelimited_Legacy = "print;pdf;"
         SaveLatexRecipe(P, R)
+        ' Scenes using exporter tags go in only with one of the profile's tags.
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        P.SceneByChIDAndIndex(Ch1, 1).UseExporterTags = True
+        P.SceneByChIDAndIndex(Ch1, 1).AddToActiveExporterTags("pdf")
+        P.SceneByChIDAndIndex(Ch1, 2).UseExporterTags = True
+        P.SceneByChIDAndIndex(Ch1, 2).AddToActiveExporterTags("epub")
         Dim o As clsPickOpts = AllChapters()
         o.SelectedLatexProfile = "Test profile"
         Dim TexFile As String = (New clsExportToLaTeX).Export(P, o)
@@ -120,6 +127,7 @@ Public Class ExportTests
         Assert.Contains("\documentclass", Tex)
         Assert.Contains("\begin{document}", Tex)
         Assert.Contains("Edmund came to the town on a wet night.", Tex)
+        Assert.DoesNotContain("The inn was full", Tex)
         Assert.Contains("\end{document}", Tex)
     End Sub
 
