@@ -52,17 +52,6 @@ Public Class clsPickOpts
 	Public SaveComments As Boolean             'Boolean for export of scene comments.
 	Public ByChapter As Boolean                'Boolean for export of separate chapter files.
 	Public OutputFilename As String = ""       'Output filename.
-	''' <summary>
-	''' The program's name for OutputFilename.
-	''' </summary>
-	Public Property ExportFilename As String
-		Get
-			Return OutputFilename
-		End Get
-		Set(value As String)
-			OutputFilename = value
-		End Set
-	End Property
 	Public OutputFolder As String = ""         'Output folder
 	Public StartTime As Date                   'Start time of extract
 

@@ -242,44 +242,6 @@ Partial Public Class clsProject
     cFields.RemoveFromCollection("LatexExporters", Filename)
   End Sub
 
-#Region "The program's names of the exporter (recipe) settings above"
-  Public Property PreviousExporterName As String
-    Get
-      Return MRUEbookRecipe
-    End Get
-    Set(value As String)
-      MRUEbookRecipe = value
-    End Set
-  End Property
-  Public Property CurrentLatexExporter As String
-    Get
-      Return MRULatexRecipe
-    End Get
-    Set(value As String)
-      MRULatexRecipe = value
-    End Set
-  End Property
-  Public ReadOnly Property AllExporterTags As clsCollection(Of String)
-    Get
-      Return AllRecipeTags
-    End Get
-  End Property
-  Public Sub AddToAllExporters(Tag As String)
-    AddToAllRecipes(Tag)
-  End Sub
-  Public Sub ClearAllExporterTags()
-    ClearAllRecipeTags()
-  End Sub
-  Public ReadOnly Property LatexExporters As clsCollection(Of String)
-    Get
-      Return LatexHeaders
-    End Get
-  End Property
-  Public Sub AddToLatexExporters(Filename As String)
-    AddToLatexHeaders(Filename)
-  End Sub
-#End Region
-
   ''' <summary>
   ''' Whether Name is one of the given alternative names (spaces around them are ignored).
   ''' </summary>

@@ -315,7 +315,7 @@ Partial Friend Class frmEditor
 
             Dim tag As String
             ListAllTags.Items.Clear()
-            For Each tag In cProject.AllExporterTags
+            For Each tag In cProject.AllRecipeTags
                 ListAllTags.Items.Add(tag)
             Next
 

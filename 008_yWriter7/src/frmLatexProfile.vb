@@ -35,7 +35,7 @@ Public Class frmLatexProfile
             ' skipped below.
             Dim strTags() As String = Split(cXML.Extract(strXML, "Tags"), ",")
             ListAllTags.Items.Clear()
-            For Each T As String In cProject.AllExporterTags
+            For Each T As String In cProject.AllRecipeTags
                 ListAllTags.Items.Add(T)
             Next
             For Each s As String In strTags
@@ -108,7 +108,7 @@ Public Class frmLatexProfile
     Private Sub cmdAddLatex_Click(sender As Object, e As EventArgs) Handles cmdAddLatex.Click
         Dim strFileToAdd As String = cFileSel.GetFile(cProject.ProjectPath(), "LatexHeader.txt", "Choose an existing Latex header file", "*.txt")
         If strFileToAdd <> "" Then
-            cProject.AddToLatexExporters(strFileToAdd)
+            cProject.AddToLatexHeaders(strFileToAdd)
         End If
         ' The combo is refilled even when no file was chosen.
         Call FillLatexExporterCombo()
@@ -117,10 +117,10 @@ Public Class frmLatexProfile
     Private Sub FillLatexExporterCombo()
         cmbLatexExporters.Items.Clear()
         Try
-            For Each tmpLatex As String In cProject.LatexExporters
+            For Each tmpLatex As String In cProject.LatexHeaders
                 cmbLatexExporters.Items.Add(tmpLatex)
             Next
-            cmbLatexExporters.Text = cProject.CurrentLatexExporter
+            cmbLatexExporters.Text = cProject.MRULatexRecipe
         Catch ex As Exception
             cLog.AddAction(ex, MethodBase.GetCurrentMethod())
             Exit Sub
@@ -156,7 +156,7 @@ Public Class frmLatexProfile
                 cProject.RemoveFromLatexExporters(strFileToRemove)
                 ' Clear the current exporter before refilling so the combo does not show the
                 ' removed file again.
-                cProject.CurrentLatexExporter = ""
+                cProject.MRULatexRecipe = ""
                 FillLatexExporterCombo()
             End If
         Catch ex As Exception
@@ -203,9 +203,9 @@ Public Class frmLatexProfile
 
     Private Sub UpdateProjectTags()
         Try
-            cProject.ClearAllExporterTags()
+            cProject.ClearAllRecipeTags()
             For Each TagX As String In ListAllTags.Items
-                cProject.AddToAllExporters(TagX)
+                cProject.AddToAllRecipes(TagX)
             Next
         Catch ex As Exception
         End Try

@@ -483,7 +483,7 @@ Partial Friend Class frmMain
                                                              "*.docx", Not cSettings.sGet("OverwriteExport", False))
             ' An empty name means the save dialog was cancelled.
             If fn.Length > 0 Then
-                po.ExportFilename = fn
+                po.OutputFilename = fn
                 po.ByChapter = False
                 Dim exporter As New LibYW7.clsExportToDocX
                 Try
@@ -512,7 +512,7 @@ Partial Friend Class frmMain
             For Each i As Integer In GetSelectedChapterIDs(Me)
                 po.colPickedChIDs.Add(i)
             Next
-            po.ExportFilename = FileName
+            po.OutputFilename = FileName
             po.ByChapter = False
             Dim exporter As New LibYW7.clsExportToDocX
             Try

@@ -186,7 +186,7 @@ Partial Friend Class frmMain
             If TargetFile.Length > 0 Then
 
                 'record the filename we settled on, since we may be saving the config file if this is an ebook
-                PickOptions.ExportFilename = TargetFile
+                PickOptions.OutputFilename = TargetFile
                 PickOptions.ByChapter = False
                 Try
 
@@ -314,7 +314,7 @@ Partial Friend Class frmMain
             Dim TargetFile As String = cFileSel.GetOutputFilename("Specify an .rtf file to export to", cProject.ExportFolder, "Exported Project.rtf", "*.rtf", Not cSettings.sGet("OverwriteExport", False))
 
             If TargetFile.Length > 0 Then
-                PickOptions.ExportFilename = TargetFile
+                PickOptions.OutputFilename = TargetFile
                 PickOptions.ByChapter = False
 
                 Try
@@ -614,7 +614,7 @@ Partial Friend Class frmMain
             ' An empty name means the dialog was cancelled, so nothing is exported.
             Dim strFname As String = cFileSel.GetOutputFilename("Enter a filename", cProject.ExportFolder, "Exported Project.html", "*.HTML;*.HTM;*.YBHTM", Not cSettings.sGet("OverwriteExport", False))
             If strFname = "" Then Exit Sub
-            PickOpts.ExportFilename = strFname
+            PickOpts.OutputFilename = strFname
 
             Dim ExportHTM As New LibYW7.clsExportToHTML
             ExportHTM.ExportToHTML(cProject, PickOpts)

@@ -160,7 +160,7 @@ Public Class frmMobiEpub
         ' The project tag list is replaced with the current ListAllTags contents.
         UpdateProjectTags() 'keep all tags since we need to eb sure that these are always added to the entire project list
         ' This stores the name as typed, not the cleaned name used for the file.
-        cProjectLocal.PreviousExporterName = txtExportName.Text
+        cProjectLocal.MRUEbookRecipe = txtExportName.Text
 
     End Sub
 
@@ -172,7 +172,7 @@ Public Class frmMobiEpub
             txtExportName.Text = CurrentExporterName
 
             ListAllTags.Items.Clear()
-            e = cProjectLocal.AllExporterTags.GetEnumerator
+            e = cProjectLocal.AllRecipeTags.GetEnumerator
             While e.MoveNext()
                 ListAllTags.Items.Add(CStr(e.Current))
             End While
@@ -325,11 +325,11 @@ Public Class frmMobiEpub
         Dim listItem As String
         Dim e As IEnumerator
         Try
-            cProjectLocal.ClearAllExporterTags()
+            cProjectLocal.ClearAllRecipeTags()
             e = ListAllTags.Items.GetEnumerator
             While e.MoveNext
                 listItem = e.Current
-                cProjectLocal.AddToAllExporters(listItem)
+                cProjectLocal.AddToAllRecipes(listItem)
             End While
         Catch ex As Exception
         End Try

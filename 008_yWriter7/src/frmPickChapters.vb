@@ -212,7 +212,7 @@ Friend Class frmPickChapters
                 MsgBox("Please select a latex export profile, or create one if necessary.")
                 Exit Sub
             Else
-                cProject.CurrentLatexExporter = cmbLatexExporters.Text
+                cProject.MRULatexRecipe = cmbLatexExporters.Text
                 cPickOpts.SelectedLatexProfile = cmbLatexExporters.Text
             End If
         End If
@@ -342,7 +342,7 @@ Friend Class frmPickChapters
             Next
             ' If the stored profile is missing, FindStringExact gives -1 and the selection is
             ' cleared. The OK button then asks the user to choose a profile.
-            Dim intIndex As Integer = cmbLatexExporters.FindStringExact(cProject.CurrentLatexExporter)
+            Dim intIndex As Integer = cmbLatexExporters.FindStringExact(cProject.MRULatexRecipe)
             cmbLatexExporters.SelectedIndex = intIndex
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod())
@@ -350,8 +350,8 @@ Friend Class frmPickChapters
     End Sub
     Private Sub SelectCurrentExporter()
         ' Select the current exporter
-        If cProject.PreviousExporterName <> "" Then
-            SetExporterIndex(cProject.PreviousExporterName, cmbEbookExporters)
+        If cProject.MRUEbookRecipe <> "" Then
+            SetExporterIndex(cProject.MRUEbookRecipe, cmbEbookExporters)
         End If
     End Sub
 	Private Sub FillVP()
@@ -561,7 +561,7 @@ Friend Class frmPickChapters
         Try
             'CHAPTER EXPORTER
             cProject.MobiEpubEnabled = chkShowMobiEpubSelect.Checked
-            cProject.PreviousExporterName = cmbEbookExporters.Text
+            cProject.MRUEbookRecipe = cmbEbookExporters.Text
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod())
         End Try
@@ -573,7 +573,7 @@ Friend Class frmPickChapters
 
     Private Sub cmbExporters_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbEbookExporters.SelectedIndexChanged
         If SuppressEbookExporterUpdate = False Then
-            cProject.PreviousExporterName = cmbEbookExporters.Text
+            cProject.MRUEbookRecipe = cmbEbookExporters.Text
         End If
     End Sub
 

@@ -270,7 +270,7 @@ Public Class frmPresets
             ' A result of 1 is DialogResult.OK; the combo is only refilled when the edit was
             ' confirmed.
             If frm.ShowDialog = 1 Then
-                cProject.PreviousExporterName = frm.txtExportName.Text
+                cProject.MRUEbookRecipe = frm.txtExportName.Text
                 FillEbookExporters()
             End If
         Catch ex As Exception

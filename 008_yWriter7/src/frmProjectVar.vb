@@ -13,7 +13,7 @@ Public Class frmProjectVar
         FillList()
         ' The menu is cleared first so repeated calls do not add duplicate tag items.
         ctxExportTags.Items.Clear()
-        For Each et As String In cProject.AllExporterTags
+        For Each et As String In cProject.AllRecipeTags
             Dim cm = New ToolStripMenuItem(et)
             AddHandler cm.Click, AddressOf CM_Click
             ctxExportTags.Items.Add(cm)

@@ -149,7 +149,7 @@ Module modSubs
 
         Try
             ' FindStringExact returns -1 for an unknown name, which leaves no exporter selected.
-            cmbExporters.SelectedIndex = cmbExporters.FindStringExact(cProject.PreviousExporterName)
+            cmbExporters.SelectedIndex = cmbExporters.FindStringExact(cProject.MRUEbookRecipe)
         Catch ex As Exception
 
         End Try
@@ -185,7 +185,7 @@ Module modSubs
         Next
 
         Try
-            cmbExporters.SelectedIndex = cmbExporters.FindStringExact(cProject.CurrentLatexExporter)
+            cmbExporters.SelectedIndex = cmbExporters.FindStringExact(cProject.MRULatexRecipe)
         Catch ex As Exception
 
         End Try
