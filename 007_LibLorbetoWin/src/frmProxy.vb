@@ -82,15 +82,14 @@ Public Class frmProxy
             cSettings.sSet("ProxyType", icDirect)
         End If
 
-        ' Hide keeps this instance, and Load runs only once per instance, so showing it again does
-        ' not reload settings.
-        Me.Hide()
+        ' Close, not Hide: under Mono a dialog ended by Hide leaves the other windows disabled.
+        Me.Close()
 
 
     End Sub
 
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
 
