@@ -62,18 +62,19 @@ Public Class frmEditMailServer
         cServer.StopAtLast = chkStopAtLast.Checked
 
         Cancelled = False
-        ' Hidden rather than closed, so the caller can still read Cancelled.
-        Me.Hide()
+        ' Ends the dialog through DialogResult (under Mono, Hide left the other windows disabled); the
+        ' form stays undisposed, so the caller can still read Cancelled.
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Cancelled = True
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub frmEditServer_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Closing with the window button counts as cancelling.
-        If e.CloseReason = CloseReason.UserClosing Then
+        If e.CloseReason = CloseReason.UserClosing AndAlso DialogResult <> DialogResult.OK Then
             Cancelled = True
         End If
     End Sub
