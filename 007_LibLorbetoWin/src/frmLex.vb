@@ -18,8 +18,8 @@ Public Class frmLex
         On Error Resume Next
     End Sub
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
-        ' Hide keeps this form instance alive for reuse. Edits in the list are simply not saved.
-        Hide()
+        ' Edits in the list are simply not saved.
+        Close()
         Application.DoEvents()
     End Sub
     Private Sub cmdDelete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDelete.Click
@@ -42,7 +42,7 @@ Public Class frmLex
             cDict.AddWordPair(WordPair)
         Next
         cDict.SaveWords(Datapath, Dictfile)
-        Hide()
+        Close()
         Application.DoEvents()
     End Sub
     Private Sub frmLex_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

@@ -19,8 +19,8 @@ Public Class clsPassword
             Dim cPassword As frmPassword = New frmPassword(AllowRemember, Prompt)
             cPassword.lblPrompt.Text = Prompt
             cPassword.txtPW.Text = DefaultPW
-            ' OK and Cancel only hide the form. That ends ShowDialog but leaves txtPW and the
-            ' flags readable below.
+            ' OK and Cancel end the dialog through DialogResult. The form stays undisposed, so
+            ' txtPW and the flags are readable below.
             cPassword.ShowDialog()
 
             Cancelled = cPassword.Cancelled
@@ -85,7 +85,7 @@ Public Class frmPassword
 
     Private Sub frmPassword_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' Closing the window by the user counts as a cancel.
-        If e.CloseReason = CloseReason.UserClosing Then
+        If e.CloseReason = CloseReason.UserClosing AndAlso DialogResult <> DialogResult.OK Then
             PasswordCancelled()
         End If
     End Sub
@@ -115,7 +115,8 @@ Public Class frmPassword
                 Exit Sub
             End If
             PasswordEntered()
-            Me.Hide()
+            ' DialogResult, not Hide: under Mono, Hide left the other windows disabled.
+            Me.DialogResult = DialogResult.OK
         Catch ex As Exception
 
         End Try

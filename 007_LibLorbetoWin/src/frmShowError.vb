@@ -17,8 +17,8 @@ Public Class frmShowError
     End Sub
 
     Private Sub cmdExit_Click(sender As Object, e As EventArgs) Handles cmdExit.Click
-        ' Hides rather than closes, which ends ShowDialog and keeps the instance for reuse.
-        Me.Hide()
+        ' Close, not Hide: under Mono a dialog ended by Hide leaves the other windows disabled.
+        Me.Close()
     End Sub
 
     Public Sub ShowError(ErrorMessage As String, Method As MethodBase, HelpIndex As String)

@@ -30,7 +30,7 @@ Friend Class frmBackupViewer
 
     Private Sub cmdExit_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdExit.Click
 
-        Hide()
+        Close()
         cDelay.DoEvents() 'process other deferred events (sets focus back to calling form)
 
     End Sub

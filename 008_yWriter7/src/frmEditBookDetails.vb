@@ -230,7 +230,7 @@ Public Class frmEditBookDetails
                 If (cProject.cEbookRecipes.Contains(Filename)) Then
                     cProject.cEbookRecipes.Remove(Filename)
                 End If
-                Me.Hide()
+                Me.Close()
             End If
         End If
     End Sub

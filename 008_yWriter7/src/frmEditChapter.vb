@@ -220,8 +220,9 @@ Friend Class frmEditChapter
 
     Private Sub frmEditChapter_FormClosing(eventSender As Object, eventArgs As FormClosingEventArgs) Handles MyBase.FormClosing
 
-        ' Closing from the title bar counts as Cancel and does not save.
-        If eventArgs.CloseReason = CloseReason.UserClosing Then
+        ' Closing from the title bar counts as Cancel and does not save (OK, which Mono also
+        ' reports as UserClosing, does not).
+        If eventArgs.CloseReason = CloseReason.UserClosing AndAlso DialogResult <> DialogResult.OK Then
 
             ' Cancel click
             DialogResult = DialogResult.Cancel

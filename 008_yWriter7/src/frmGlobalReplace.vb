@@ -25,7 +25,7 @@ Friend Class frmGlobalReplace
     End Sub
 
     Private Sub cmdExit_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles cmdExit.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmdOK_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles cmdOK.Click

@@ -18,7 +18,7 @@ Public Class frmImportOutline
 
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Cancelled = True
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub cmdPreview_Click(sender As Object, e As EventArgs) Handles cmdPreview.Click
@@ -30,7 +30,8 @@ Public Class frmImportOutline
             MsgBox("You must preview your outline before applying it to the project")
         Else
             Cancelled = False
-            Me.Hide()
+            ' DialogResult, not Hide: under Mono, Hide left the other windows disabled.
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
@@ -105,9 +106,9 @@ Public Class frmImportOutline
     End Sub
 
     Private Sub frmImportOutline_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Hide does not raise FormClosing, so only the user closing the window counts as
-        ' cancelling here.
-        If e.CloseReason = CloseReason.UserClosing Then
+        ' Only the user closing the window counts as cancelling here, not Okay (which Mono also
+        ' reports as UserClosing).
+        If e.CloseReason = CloseReason.UserClosing AndAlso DialogResult <> DialogResult.OK Then
             Cancelled = True
         End If
     End Sub

@@ -578,8 +578,9 @@ Friend Class frmPickChapters
     End Sub
 
     Private Sub frmPickChapters_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
-        ' Closing from the title bar reports Cancel.
-        If e.CloseReason = CloseReason.UserClosing Then
+        ' Closing from the title bar reports Cancel (Ok, which Mono also reports as UserClosing,
+        ' does not).
+        If e.CloseReason = CloseReason.UserClosing AndAlso DialogResult <> DialogResult.OK Then
             Me.DialogResult = DialogResult.Cancel
         End If
     End Sub

@@ -88,9 +88,8 @@ Friend Class frmProblemWords
 
     Private Sub cmdOK_Click(eventSender As Object, e As EventArgs) Handles cmdOK.Click
         SaveWords()
-        ' Hiding instead of closing keeps the form alive; FormClosing, which stores window and
-        ' column settings, does not run here.
-        Me.Hide()
+        ' Close, not Hide: under Mono a dialog ended by Hide leaves the other windows disabled.
+        Me.Close()
         cDelay.DoEvents()
     End Sub
 

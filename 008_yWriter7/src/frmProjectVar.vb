@@ -154,13 +154,13 @@ Public Class frmProjectVar
 
     Private Sub cmdOkay_Click(sender As Object, e As EventArgs) Handles cmdOkay.Click
         AddUpdate()
-        ' Okay saves the fields on screen first. Hide leaves the form instance in place for the
+        ' Okay saves the fields on screen first. Close leaves the modal form undisposed for the
         ' caller.
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub txtValue_TextChanged(sender As Object, e As EventArgs) Handles txtValue.TextChanged

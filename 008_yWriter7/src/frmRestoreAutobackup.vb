@@ -13,17 +13,19 @@ Public Class frmRestoreAutobackup
 
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Cancelled = True
-        Hide()
+        DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub cmdRestore_Click(sender As Object, e As EventArgs) Handles cmdRestore.Click
         Cancelled = False
-        Hide()
+        ' DialogResult, not Hide: under Mono, Hide left the other windows disabled.
+        DialogResult = DialogResult.OK
     End Sub
 
     Private Sub frmRestoreAutobackup_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing by the user counts as cancel; other close reasons leave the last button choice.
-        If e.CloseReason = CloseReason.UserClosing Then Cancelled = True
+        ' Closing by the user counts as cancel (Restore, which Mono also reports as UserClosing,
+        ' does not); other close reasons leave the last button choice.
+        If e.CloseReason = CloseReason.UserClosing AndAlso DialogResult <> DialogResult.OK Then Cancelled = True
         cSettingsW.StoreWindowSettings("RestoreAutobackup", Me)
     End Sub
 

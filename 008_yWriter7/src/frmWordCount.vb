@@ -11,8 +11,8 @@ Friend Class frmWordCount
     Private lvwColumnSorter As New clsListViewSort
 
     Private Sub cmdOK_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdOK.Click
-        ' Hide keeps the instance and its list so it can be shown again.
-        Hide()
+        ' Close, not Hide: under Mono a dialog ended by Hide leaves the other windows disabled.
+        Close()
     End Sub
 
 

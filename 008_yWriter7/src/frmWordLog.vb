@@ -9,9 +9,8 @@ Public Class frmWordLog
     Private cProjectLocal As clsProject
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-        ' Hiding keeps this instance for reuse; FormClosing does not run, so settings are saved
-        ' only on a real close.
-        Hide()
+        ' Close, not Hide: under Mono a dialog ended by Hide leaves the other windows disabled.
+        Close()
     End Sub
 
     ''' <summary>

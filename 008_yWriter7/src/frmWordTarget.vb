@@ -27,14 +27,14 @@ Friend Class frmWordTarget
     End Sub
 
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
-        Me.Hide()
+        Me.Close()
         LibLorbetoWin.Globals.cDelay.DoEvents()
     End Sub
 
     Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
         SaveValues()
 
-        Me.Hide()
+        Me.Close()
         LibLorbetoWin.Globals.cDelay.DoEvents()
     End Sub
     Private Sub frmWordTarget_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
