@@ -113,15 +113,16 @@ Public Enum eDidWhat
     Removed
     Changed
     Closed
-    Edited
-    Deleted
-    Updated
     Sorted
-    Created
     Undo
     Inserted
     Renamed
     SavedLast
+    ' The program's windows read the records' notices under these names.
+    Edited = Changed
+    Deleted = Removed
+    Updated = Saved
+    Created = Added
 End Enum
 
 Public Enum eImportType

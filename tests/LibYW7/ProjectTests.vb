@@ -99,4 +99,18 @@ Public Class ProjectTests
         Assert.False(Q.Chapters.Contains(Ch2))
         Q.Clear()
     End Sub
+
+    ''' <summary>The main window refreshes on the notices the records raise, read under its own names.</summary>
+    <Fact>
+    Public Sub RecordNoticesReachTheWindowsUnderTheirNames()
+        Dim P As clsProject = SmallProject(NewFolder())
+        Dim Got As New List(Of IProjectUpdate)
+        AddHandler P.DidSomething, Sub(U) Got.Add(U)
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        P.ChapterByID(Ch1).Save()
+        P.DeleteSceneByID(P.SceneByChIDAndIndex(Ch1, 1).ID)
+        Assert.Contains(Got, Function(U) U.ToWhat = eRecord.Chapter AndAlso U.DidWhat = eDidWhat.Updated AndAlso U.ID = Ch1)
+        Assert.Contains(Got, Function(U) U.ToWhat = eRecord.Scene AndAlso U.DidWhat = eDidWhat.Deleted)
+        P.Clear()
+    End Sub
 End Class
