@@ -112,6 +112,20 @@ Public Class RichTextBoxUndo
         End Property
 
         ''' <summary>
+        ''' Mono writes a \par after the last paragraph and reads it back as one more, empty line,
+        ''' so there that \par is left out and Rtf = Rtf keeps the text as it was.
+        ''' </summary>
+        Public Shadows Property Rtf As String
+            Get
+                If LibLorbeto.Compat.App.IsWindows() Then Return MyBase.Rtf
+                Return System.Text.RegularExpressions.Regex.Replace(MyBase.Rtf, "\\par\s*\}\s*$", "}")
+            End Get
+            Set(value As String)
+                MyBase.Rtf = value
+            End Set
+        End Property
+
+        ''' <summary>
         ''' Streams the whole content out as RTF in the UTF-8 code page. The callback fills the
         ''' stream synchronously inside SendMessage, so the stream is complete once the call
         ''' returns.

@@ -251,15 +251,15 @@ Partial Friend Class frmEditor
 
 #Region "Various events"
 
-    Private Sub txtMain_VScroll(sender As Object, e As EventArgs)
+    Private Sub txtMain_VScroll(sender As Object, e As EventArgs) Handles txtMain.VScroll
         Scrolled = True
     End Sub
 
-    Private Sub txtMain_SelectionChanged(sender As Object, e As EventArgs)
+    Private Sub txtMain_SelectionChanged(sender As Object, e As EventArgs) Handles txtMain.SelectionChanged
         CursorMoved = True
     End Sub
 
-    Private Sub txtMain_MouseWheel(sender As Object, e As MouseEventArgs)
+    Private Sub txtMain_MouseWheel(sender As Object, e As MouseEventArgs) Handles txtMain.MouseWheel
         CursorMoved = True
     End Sub
 
@@ -275,7 +275,7 @@ Partial Friend Class frmEditor
     ''' <summary>
     ''' Leaving the text box triggers a full check when realtime spelling is on.
     ''' </summary>
-    Private Sub txtMain_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txtMain_LostFocus(sender As Object, e As EventArgs) Handles txtMain.LostFocus
         ''Check spelling
         If RealtimeSpelling Then SpellCheck(True)
     End Sub

@@ -142,11 +142,11 @@ Partial Friend Class frmEditor
         txtMain.BackColor = cTheme.Colour(ColourNames.EditorBG)
         SetMarginBackcolor()
     End Sub
-    Private Sub txtMain_Mouseclick(sender As Object, e As EventArgs)
+    Private Sub txtMain_Mouseclick(sender As Object, e As EventArgs) Handles txtMain.MouseClick
         CapPrePreChar = ""
         CapPPChar = ""
     End Sub
-    Private Sub txtMain_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtMain_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtMain.KeyPress
         If modVariables.CapitaliseFirst = True Then
             If (CapPrePreChar = "." And CapPreChar = " ") Or txtMain.TextLength = 0 Or txtMain.SelectionStart = 0 Or CapPreChar = vbCr Then
                 Dim strChar As String
@@ -158,11 +158,11 @@ Partial Friend Class frmEditor
             CapPreChar = e.KeyChar
         End If
     End Sub
-    Private Sub txtMain_TextChanged(eventSender As Object, eventArgs As EventArgs)
+    Private Sub txtMain_TextChanged(eventSender As Object, eventArgs As EventArgs) Handles txtMain.TextChanged
         ResetWCTimer()
         SceneDirty.Push(True)
     End Sub
-    Private Sub txtMain_MouseDoubleClick(eventSender As Object, eventArgs As EventArgs)
+    Private Sub txtMain_MouseDoubleClick(eventSender As Object, eventArgs As EventArgs) Handles txtMain.MouseDoubleClick
         If FullScreenEditorWithMarginsToolStripMenuItem.Checked Or FullScreenEditorToolStripMenu.Checked Then
             Me.TopMost = False
         End If
@@ -278,7 +278,7 @@ Partial Friend Class frmEditor
         End Try
         Return False
     End Function
-    Private Sub txtMain_KeyDown(eventSender As Object, eventArgs As KeyEventArgs)
+    Private Sub txtMain_KeyDown(eventSender As Object, eventArgs As KeyEventArgs) Handles txtMain.KeyDown
         If UseRightControl = False And (eventArgs.KeyData And Keys.RControlKey) Then
             Exit Sub
         End If
@@ -416,7 +416,7 @@ Partial Friend Class frmEditor
         End Try
 
     End Sub
-    Private Sub txtMain_KeyUp(eventSender As Object, eventArgs As KeyEventArgs)
+    Private Sub txtMain_KeyUp(eventSender As Object, eventArgs As KeyEventArgs) Handles txtMain.KeyUp
         ' This is for find on the fly only. Don't care about keyup events related to formatting, etc
 
         If UseRightControl = False And (eventArgs.KeyData And Keys.RControlKey) = True Then

@@ -32,7 +32,7 @@ Partial Friend Class frmEditor
     Private Sub Find_DoReplace(Options As SJFind.FindOptions) Handles Find.ReplaceEvent
         ' The options are stored before replacing, so later finds reuse them.
         CurrentFind.CopyFrom(Options)
-        If Options.FindType = SJFind.FindType.Replace Then
+        If Options.FindType = SJFind.FindType.ReplaceOne Then
             ' The next match is searched for only when the replace reports success.
             If DoReplace(Find, cFind, txtMain, Options) Then DoFind()
         ElseIf Options.FindType = SJFind.FindType.ReplaceAll Then

@@ -322,7 +322,7 @@ Partial Friend Class frmEditor
         End Try
         AfterChanges(False)
     End Sub
-    Private Sub SetParaSpacing(RTFBox As RichTextBox)
+    Private Sub SetParaSpacing(RTFBox As LibLorbetoControls.RichTextBoxUndo)
         SuppressSnapshot.Push(True)
         Try
             ' The whole RTF is replaced, so snapshots are suppressed to keep this from being

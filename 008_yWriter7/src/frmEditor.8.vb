@@ -372,7 +372,7 @@ Partial Friend Class frmEditor
 
 #End Region
 
-    Private Sub txtMain_LinkClicked(ByVal sender As Object, ByVal e As LinkClickedEventArgs)
+    Private Sub txtMain_LinkClicked(ByVal sender As Object, ByVal e As LinkClickedEventArgs) Handles txtMain.LinkClicked
         ' In full-screen mode the form is TopMost, which would cover the browser window that opens
         ' the link.
         If FullScreenEditorWithMarginsToolStripMenuItem.Checked Or FullScreenEditorToolStripMenu.Checked Then

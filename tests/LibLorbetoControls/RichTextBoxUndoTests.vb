@@ -71,4 +71,20 @@ Public Class RichTextBoxUndoTests
             Assert.False(T.CanRedo)
         End Using
     End Sub
+
+    ' The editor sets its box's RTF from the RTF it reads (spacing, colours, spelling); the text
+    ' must not grow a line each time.
+    <Fact>
+    Public Sub RtfRoundTrip_KeepsText()
+        Using F As New Form, T As New RichTextBoxUndo
+            F.Controls.Add(T)
+            F.Show()
+            T.Rtf = T.Rtf
+            Assert.Equal("", T.Text)
+            T.Text = "abc"
+            T.Rtf = T.Rtf
+            T.Rtf = T.Rtf
+            Assert.Equal("abc", T.Text)
+        End Using
+    End Sub
 End Class

@@ -12,13 +12,14 @@ namespace LibLorbeto.SJFind
         eReplace,
         eReplaceAll,
         Find,
-        FindAll,
         FindOnly,
         Replace,
         ReplaceAll,
         ReplaceOne,
-        SingleFind,
         ActiveSceneBody,
-        ProjectNotes
+        ProjectNotes,
+        // The replace routines' names for the find dialog's replace one and replace all.
+        SingleFind = ReplaceOne,
+        FindAll = ReplaceAll
     }
 }

@@ -10,13 +10,14 @@ namespace LibLorbeto.SJFind
     {
         Up,
         Down,
-        Forward,
-        Backward,
-        eForwards,
-        eBackwards,
-        sdForwards,
-        sdBackwards,
-        FindNext,
-        Previous
+        // The callers' other names for the two directions.
+        Forward = Down,
+        Backward = Up,
+        eForwards = Down,
+        eBackwards = Up,
+        sdForwards = Down,
+        sdBackwards = Up,
+        FindNext = Down,
+        Previous = Up
     }
 }
