@@ -23,9 +23,10 @@ Friend Class frmNoteEntry
             .Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right}
         cmdOK = New Button With {.Text = "OK", .Location = New Point(404, 355), .DialogResult = DialogResult.OK, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
         cmdCancel = New Button With {.Text = "Cancel", .Location = New Point(485, 355), .DialogResult = DialogResult.Cancel, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
+        ' Sized before the anchored controls go in, so they keep their places.
+        ClientSize = New Size(572, 390)
         Controls.AddRange(New Control() {lblTitle, txtTitle, txtDesc, cmdOK, cmdCancel})
         CancelButton = cmdCancel
-        ClientSize = New Size(572, 390)
         StartPosition = FormStartPosition.CenterParent
         Text = "Note"
     End Sub
