@@ -11,8 +11,9 @@ Friend Class frmWordCount
     Private lvwColumnSorter As New clsListViewSort
 
     Private Sub cmdOK_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdOK.Click
-        ' Hide keeps the instance and its list so it can be shown again.
-        Hide()
+        ' Hide keeps the instance and its list so it can be shown again. Mono ends the dialog on
+        ' Hide but leaves the other windows disabled; there the result closes it.
+        If LibLorbeto.Compat.App.IsWindows() Then Hide() Else DialogResult = DialogResult.OK
     End Sub
 
 
