@@ -1,7 +1,7 @@
 Imports System.Xml.Linq
 
 ''' <summary>
-''' A yWriter 3 project file (format: see clsYWOldProject).
+''' A version 3 project file (format: see clsYWOldProject).
 ''' </summary>
 Public Class clsYW3Project
     Inherits clsYWOldProject

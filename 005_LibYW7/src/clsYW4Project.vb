@@ -1,7 +1,7 @@
 Imports System.Xml.Linq
 
 ''' <summary>
-''' A yWriter 4 project file: the yW3 layout (see clsYWOldProject) plus project notes, the author's
+''' A version 4 project file: the yW3 layout (see clsYWOldProject) plus project notes, the author's
 ''' bio, the project description, the act ends and the field titles.
 ''' </summary>
 Public Class clsYW4Project
