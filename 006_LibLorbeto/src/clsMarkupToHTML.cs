@@ -73,7 +73,7 @@ namespace LibLorbeto
                         {
                             if (t.Closing) align = null; else align = paraAlign = t.Name;
                         }
-                        else if (t.Name != "h")
+                        else if (t.Name != "h" && t.Name != "style")
                         {
                             if (!hasText) { reopen(); hasText = true; }
                             onlyPb = false;

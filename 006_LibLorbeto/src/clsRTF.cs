@@ -454,7 +454,7 @@ namespace LibLorbeto
         internal static readonly Regex FormatTag = new Regex(@"\[/?(?:b|i|u|s|c|r|l|h\d*)\]", RegexOptions.IgnoreCase);
 
         private static readonly Regex TokenRx = new Regex(
-            @"(?<tag>\[(?<close>/?)(?<name>b|i|u|s|c|r|l|h(?<num>\d*)|pb)\])" +
+            @"(?<tag>\[(?<close>/?)(?:(?<name>b|i|u|s|c|r|l|h(?<num>\d*)|pb)|(?<name>style)(?:=\w+)?)\])" +
             @"|(?<raw><(?<rname>rtf|htm)(?=[\s>]).*?/\k<rname>>)" +
             @"|(?<nl>\r\n|\n|\r)",
             RegexOptions.IgnoreCase | RegexOptions.Singleline);

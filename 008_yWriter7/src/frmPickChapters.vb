@@ -335,10 +335,9 @@ Friend Class frmPickChapters
     Private Sub FillLatexExporterCombo()
         cmbLatexExporters.Items.Clear()
         Try
-            ' Load latex exporters
-            Dim strLatexExporters() As String = cFile.FilesInFolder(cProject.EBKFolder, False, "*.ybtex")
-            For Each strFilename As String In strLatexExporters
-                cmbLatexExporters.Items.Add(cFile.FileOnly(cFile.FileWithoutExt(strFilename)))
+            ' Load latex exporters: the project's recipes, which the profile form saves and the export reads
+            For Each cRecipe As LibYW7.clsLatexRecipe In cProject.cLatexRecipes
+                cmbLatexExporters.Items.Add(cRecipe.Key)
             Next
             ' If the stored profile is missing, FindStringExact gives -1 and the selection is
             ' cleared. The OK button then asks the user to choose a profile.

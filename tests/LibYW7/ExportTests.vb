@@ -86,6 +86,10 @@ Public Class ExportTests
         Dim Xml As String = ZipText(o.OutputFilename, "word/document.xml")
         Assert.Contains("Edmund came to the town on a wet night.", Xml)
         Assert.Contains("In the morning the rain had stopped.", Xml)
+        ' Chapter headings come as a styled paragraph, not as the [style] markup around them.
+        Assert.DoesNotContain("[style", Xml)
+        Assert.Contains("<w:pStyle w:val=""chh"" />", Xml)
+        Assert.Contains("w:styleId=""chh""", ZipText(o.OutputFilename, "word/styles.xml"))
     End Sub
 
     <Fact>

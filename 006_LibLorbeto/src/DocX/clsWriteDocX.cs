@@ -12,8 +12,8 @@ namespace LibLorbeto.DocX
 {
     /// <summary>
     /// Writes markup as a Word document (WordprocessingML in a zip): one paragraph per line, runs
-    /// for [b] [i] [u] [s] and highlights, [c] [r] alignment and [pb] page breaks. Raw blocks for
-    /// other formats are written as text.
+    /// for [b] [i] [u] [s] and highlights, [c] [r] alignment, [pb] page breaks and [style=name]
+    /// paragraph styles (each a bold, centred heading style). Raw blocks for other formats are written as text.
     /// </summary>
     public class clsWriteDocX
     {
@@ -46,8 +46,10 @@ namespace LibLorbeto.DocX
                         "<Relationships xmlns=\"http://schemas.openxmlformats.org/package/2006/relationships\">" +
                         "<Relationship Id=\"rId1\" Type=\"http://schemas.openxmlformats.org/officeDocument/2006/relationships/styles\" Target=\"styles.xml\"/>" +
                         "</Relationships>");
-                    AddEntry(zip, "word/styles.xml", StylesXml(FontName, FontSize));
-                    AddEntry(zip, "word/document.xml", DocumentXml(Markup ?? ""));
+                    var Styles = new List<string>();
+                    string Document = DocumentXml(Markup ?? "", Styles);
+                    AddEntry(zip, "word/styles.xml", StylesXml(FontName, FontSize, Styles));
+                    AddEntry(zip, "word/document.xml", Document);
                 }
                 return true;
             }
@@ -64,7 +66,7 @@ namespace LibLorbeto.DocX
                 w.Write(Content);
         }
 
-        private static string StylesXml(string FontName, float FontSize)
+        private static string StylesXml(string FontName, float FontSize, List<string> Styles)
         {
             var sb = new StringBuilder();
             sb.Append("<?xml version=\"1.0\" encoding=\"UTF-8\" standalone=\"yes\"?><w:styles xmlns:w=\"").Append(W).Append("\"><w:docDefaults><w:rPrDefault><w:rPr>");
@@ -74,11 +76,15 @@ namespace LibLorbeto.DocX
                 sb.Append("<w:rFonts w:ascii=\"").Append(f).Append("\" w:hAnsi=\"").Append(f).Append("\" w:cs=\"").Append(f).Append("\"/>");
             }
             if (FontSize > 0) sb.Append("<w:sz w:val=\"").Append((int)Math.Round(FontSize * 2)).Append("\"/>");
-            sb.Append("</w:rPr></w:rPrDefault></w:docDefaults></w:styles>");
+            sb.Append("</w:rPr></w:rPrDefault></w:docDefaults>");
+            foreach (string n in Styles)
+                sb.Append("<w:style w:type=\"paragraph\" w:customStyle=\"1\" w:styleId=\"").Append(n).Append("\"><w:name w:val=\"").Append(n)
+                  .Append("\"/><w:pPr><w:keepNext/><w:jc w:val=\"center\"/></w:pPr><w:rPr><w:b/></w:rPr></w:style>");
+            sb.Append("</w:styles>");
             return sb.ToString();
         }
 
-        private static string DocumentXml(string Markup)
+        private static string DocumentXml(string Markup, List<string> Styles)
         {
             var settings = new XmlWriterSettings { Encoding = new UTF8Encoding(false) };
             var ms = new MemoryStream();
@@ -90,24 +96,34 @@ namespace LibLorbeto.DocX
 
                 bool b = false, i = false, u = false, s = false;
                 int hl = 0;
-                string align = null, paraAlign = null;
+                string align = null, paraAlign = null, style = null;
                 var runs = new List<Action>();
                 Action endPara = () =>
                 {
                     x.WriteStartElement("w", "p", W);
                     string a = paraAlign ?? align;
-                    if (a == "c" || a == "r")
+                    if (a == "c" || a == "r" || style != null)
                     {
                         x.WriteStartElement("w", "pPr", W);
-                        x.WriteStartElement("w", "jc", W);
-                        x.WriteAttributeString("w", "val", W, a == "c" ? "center" : "right");
-                        x.WriteEndElement();
+                        if (style != null)
+                        {
+                            x.WriteStartElement("w", "pStyle", W);
+                            x.WriteAttributeString("w", "val", W, style);
+                            x.WriteEndElement();
+                        }
+                        if (a == "c" || a == "r")
+                        {
+                            x.WriteStartElement("w", "jc", W);
+                            x.WriteAttributeString("w", "val", W, a == "c" ? "center" : "right");
+                            x.WriteEndElement();
+                        }
                         x.WriteEndElement();
                     }
                     foreach (var r in runs) r();
                     x.WriteEndElement();
                     runs.Clear();
                     paraAlign = null;
+                    style = null;
                 };
 
                 foreach (var t in MarkupTokens.Tokenize(Markup))
@@ -134,6 +150,13 @@ namespace LibLorbeto.DocX
                                         x.WriteEndElement();
                                         x.WriteEndElement();
                                     });
+                                    break;
+                                case "style":
+                                    if (!t.Closing)
+                                    {
+                                        style = t.Text.Substring(7, t.Text.Length - 8);
+                                        if (!Styles.Contains(style)) Styles.Add(style);
+                                    }
                                     break;
                                 default:
                                     if (t.Closing) align = null; else align = paraAlign = t.Name;
