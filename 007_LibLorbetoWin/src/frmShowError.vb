@@ -17,7 +17,9 @@ Public Class frmShowError
     End Sub
 
     Private Sub cmdExit_Click(sender As Object, e As EventArgs) Handles cmdExit.Click
-        ' Hides rather than closes, which ends ShowDialog and keeps the instance for reuse.
+        ' Hides rather than closes, which ends ShowDialog and keeps the instance for reuse. The
+        ' result is set first: under Mono a bare Hide leaves the window beneath disabled.
+        Me.DialogResult = DialogResult.Cancel
         Me.Hide()
     End Sub
 
