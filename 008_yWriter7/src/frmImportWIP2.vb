@@ -23,10 +23,10 @@ Friend Class frmImportWIP2
         txtSceneBreak = New TextBox With {.Location = New Point(150, 97), .Width = 200, .Text = "* * *"}
         cmdNext = New Button With {.Text = "Next", .Location = New Point(416, 140), .DialogResult = DialogResult.OK, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
         cmdCancel = New Button With {.Text = "Cancel", .Location = New Point(497, 140), .DialogResult = DialogResult.Cancel, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
+        ClientSize = New Size(584, 175) ' set before the anchored controls are added, so they keep their place
         Controls.AddRange(New Control() {lblHelp, lblChapter, lblScene, txtChapterTitle, txtSceneBreak, cmdNext, cmdCancel})
         AcceptButton = cmdNext
         CancelButton = cmdCancel
-        ClientSize = New Size(584, 175)
         StartPosition = FormStartPosition.CenterParent
         Text = "Import Work In Progress"
     End Sub

@@ -20,10 +20,10 @@ Friend Class frmImportWIP3
             .Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right}
         cmdImport = New Button With {.Text = "Import", .Location = New Point(416, 322), .DialogResult = DialogResult.OK, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
         cmdBack = New Button With {.Text = "Back", .Location = New Point(497, 322), .DialogResult = DialogResult.Cancel, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
+        ClientSize = New Size(584, 357) ' set before the anchored controls are added, so they keep their place
         Controls.AddRange(New Control() {lstPreview, cmdImport, cmdBack})
         AcceptButton = cmdImport
         CancelButton = cmdBack
-        ClientSize = New Size(584, 357)
         StartPosition = FormStartPosition.CenterParent
         Text = "Import Work In Progress"
     End Sub
