@@ -28,6 +28,7 @@ Public Module modSaveSynopsis
             ' Picked chapters are included even when unused. Only scenes are filtered.
             For Each intCh As Integer In cOpt.colPickedChIDs
                 Dim cCh As clsChapter = cProject.ChapterByID(intCh)
+                intNumber += 1
 
                 sb.AppendLine("")
                 sb.AppendLine(cCh.Title)

@@ -145,4 +145,12 @@ Public Class ExportTests
         Assert.Contains("Arrival", Html)
         Assert.Contains("Morning", Html)
     End Sub
+    ' The synopsis numbers each scene by its chapter and its place in it.
+    <Fact>
+    Public Sub SynopsisNumbersScenesByChapter()
+        P.SceneByID(P.Chapters.ChapterByIndex(2).SceneIDByIndex(1)).DescText = "Rain stops."
+        Dim Text As String = IO.File.ReadAllText(SaveSynopsis(P, AllChapters()))
+        Assert.Contains("  2.1 Rain stops.", Text)
+    End Sub
+
 End Class
