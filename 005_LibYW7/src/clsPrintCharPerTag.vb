@@ -13,7 +13,7 @@ Imports LibLorbeto.Globals
 Public Class clsPrintCharPerTag
     Implements IReport
 
-    Private cProject As clsProject
+    Protected cProject As clsProject
     Private _ReportName As String = "yWriter Report"
     Public Property ReportName As String Implements IReport.ReportName
         Get
@@ -32,6 +32,11 @@ Public Class clsPrintCharPerTag
         ReportName = "Characters per tag"
 
     End Sub
+
+    ''' <summary>The records listed under each tag.</summary>
+    Protected Overridable Function Records() As IEnumerable
+        Return cProject.Chars
+    End Function
 
     Public Sub Print(cOpts As clsPickOpts) Implements IReport.Print
 
@@ -66,7 +71,7 @@ Public Class clsPrintCharPerTag
                 cReport.AddCell(cReport.Bold(Tag), "align=left")
                 cReport.CloseRow()
 
-                For Each cch As clsCharacter In cProject.Chars
+                For Each cch As XMLClasses.clsBase In Records()
                     ' The filter is given one tag at a time, not the whole picked list.
                     Dim passes As Boolean = cch.PassesTagFilter(Tag)
 
