@@ -18,7 +18,7 @@ namespace LibLorbeto
         /// <summary>Quotes a file name for a command line (clsFile passes a name that already holds a double quote unchanged).</summary>
         public virtual string AddQuotes(string Text) { return "\"" + Text + "\""; }
 
-        public virtual string CRLF2LF(string Text) { return (Text ?? "").Replace(CRLF, "\n"); }
+        public virtual string CRLF2LF(ref string Text) { return Text = (Text ?? "").Replace(CRLF, "\n"); }
 
         /// <summary>Every CR, LF or CRLF becomes one space.</summary>
         public virtual string CRLFToSpaces(string Text) { return Regex.Replace(Text ?? "", "\r\n|\r|\n", " "); }

@@ -1,0 +1,37 @@
+Imports System.Reflection
+Imports LibYW7
+Imports Xunit
+
+''' <summary>Chapter, scene and project commands of the main window, run from their menus on a small project.</summary>
+Public Class FrmMainCommandTests
+
+    Private Shared Function Reload(File As String) As clsProject
+        Dim Q As New clsProject
+        Assert.True(Q.LoadProjV7(File))
+        Return Q
+    End Function
+
+    Private Shared Function SceneTitles(P As clsProject, Ch As clsChapter) As String()
+        Return Ch.SceneIDs.Cast(Of Integer).Select(Function(ID) P.SceneByID(ID).Title).ToArray
+    End Function
+
+    ''' <summary>Every line of the scene becomes a scene titled with the line alone, with no carriage return left on it.</summary>
+    <Fact>
+    Public Sub OutlineMakesScenesTitledWithTheirLines()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Arrival As clsScene = P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1)
+        Arrival.Markup = "Edmund came." & vbCrLf & "He slept." & vbCrLf & vbCrLf & "Morning came."
+        Assert.True(P.CriticalSave)
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                frm.CurrentScID = Arrival.ID
+                Using MainWindow.AnswerDialogs("Yes", "OK")
+                    frm.tsbCreateScenesAndChaptersFromScene.PerformClick()
+                End Using
+                frm.mnuSaveProj.PerformClick()
+            End Sub)
+        Dim Q As clsProject = Reload(P.FileWithPath)
+        Dim Titles = Q.ChaptersAsList.Where(Function(C) C.Title.StartsWith("New Chapter")).SelectMany(Function(C) SceneTitles(Q, C))
+        Assert.Equal({"Edmund came.", "He slept.", "Morning came."}, Titles)
+    End Sub
+End Class
