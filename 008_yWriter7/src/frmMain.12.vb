@@ -564,7 +564,8 @@ Partial Class frmMain
             Dim ScInd As Integer
             Dim cChapter As clsChapter
             For Each cChapter In cProject.Chapters
-                For ScInd = 1 To cChapter.SceneCount
+                ' Counted down, so deleting a scene does not move the next one under the index just done.
+                For ScInd = cChapter.SceneCount To 1 Step -1
                     Dim ScID As Integer = cProject.SceneByChIDAndIndex(cChapter.ID, ScInd).ID
                     aScene = cProject.SceneByID(ScID)
                     If aScene.Markup = "Delete" Then

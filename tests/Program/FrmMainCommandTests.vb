@@ -34,4 +34,24 @@ Public Class FrmMainCommandTests
         Dim Titles = Q.ChaptersAsList.Where(Function(C) C.Title.StartsWith("New Chapter")).SelectMany(Function(C) SceneTitles(Q, C))
         Assert.Equal({"Edmund came.", "He slept.", "Morning came."}, Titles)
     End Sub
+
+    ''' <summary>Each scene whose text repeats another's is deleted, also when two such scenes stand next to each other.</summary>
+    <Fact>
+    Public Sub DeleteDuplicateScenesDeletesEveryRepeat()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Ch1 As clsChapter = P.Chapters.ChapterByIndex(1)
+        For Each Text As String In {P.SceneByChIDAndIndex(Ch1.ID, 1).Markup, P.SceneByChIDAndIndex(Ch1.ID, 2).Markup}
+            P.SceneByID(P.AddNewScene(Ch1.ID)).Markup = Text
+        Next
+        Assert.True(P.CriticalSave)
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                Using MainWindow.AnswerDialogs("Yes", "OK")
+                    frm.DeleteDuplicateScenesToolStripMenuItem.PerformClick()
+                End Using
+            End Sub)
+        Dim Q As clsProject = Reload(P.FileWithPath)
+        Dim Left = Q.ChapterByID(Ch1.ID).SceneIDs.Cast(Of Integer).Select(Function(ID) Q.SceneByID(ID).Markup)
+        Assert.Equal({"Edmund came to the town on a wet night.", "The inn was full of [b]noise[/b]."}, Left)
+    End Sub
 End Class
