@@ -367,6 +367,7 @@ Partial Friend Class frmMain
                 ' sees exported chapters.
                 If Chapter.RegularChapter = False Then Continue For
                 ChapterCounter += 1
+                SceneCounter = 0
                 rtbBody.Text = vbCrLf & vbCrLf & vbCrLf & Chapter.Title & vbCrLf & vbCrLf
 
                 ' Every exported chapter after the first starts with a page break inserted ahead

@@ -54,4 +54,23 @@ Public Class FrmMainCommandTests
         Dim Left = Q.ChapterByID(Ch1.ID).SceneIDs.Cast(Of Integer).Select(Function(ID) Q.SceneByID(ID).Markup)
         Assert.Equal({"Edmund came to the town on a wet night.", "The inn was full of [b]noise[/b]."}, Left)
     End Sub
+
+    ''' <summary>Of two exported chapters, only the scenes inside the first are parted by a divider.</summary>
+    <Fact>
+    Public Sub RtfExportOfChaptersPutsDividersOnlyBetweenScenesOfAChapter()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Rtf As String = IO.Path.Combine(P.ProjectPath, "Chapters.rtf")
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                For Each Ch As clsChapter In P.ChaptersAsList
+                    frm.SJLChapters.Items(Ch.ID.ToString).Selected = True
+                Next
+                Using MainWindow.AnswerDialogs(Rtf)
+                    frm.ToRTFToolStripMenuItem.PerformClick()
+                End Using
+            End Sub)
+        Dim Text As String = IO.File.ReadAllText(Rtf)
+        Assert.Contains("the rain had stopped", Text)
+        Assert.Equal(1, Text.Split({"* * *"}, StringSplitOptions.None).Length - 1)
+    End Sub
 End Class
