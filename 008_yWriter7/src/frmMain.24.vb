@@ -207,7 +207,8 @@ Partial Friend Class frmMain
 
         Try
 
-            DraggingWhat = LibYW7.eRecord.Chapter
+            ' With drag operations disabled the kind is None, which the drops onto the lists ignore.
+            DraggingWhat = If(cProject.DragLocked, LibYW7.eRecord.None, LibYW7.eRecord.Chapter)
             DragHandler.StoreDraggingRows(CType(sender, LibLorbetoControls.CustomControls.SJList))
 
         Catch ex As Exception
@@ -285,7 +286,8 @@ Partial Friend Class frmMain
     Private Sub SJLScenes_ItemDrag(sender As Object, e As DragEventArgs) Handles SJLScenes.ItemDrag
 
         Try
-            DraggingWhat = LibYW7.eRecord.Scene
+            ' With drag operations disabled the kind is None, which the drops onto the lists ignore.
+            DraggingWhat = If(cProject.DragLocked, LibYW7.eRecord.None, LibYW7.eRecord.Scene)
 
             DragHandler.StoreDraggingRows(CType(sender, LibLorbetoControls.CustomControls.SJList))
 

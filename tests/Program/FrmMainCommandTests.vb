@@ -73,4 +73,28 @@ Public Class FrmMainCommandTests
         Assert.Contains("the rain had stopped", Text)
         Assert.Equal(1, Text.Split({"* * *"}, StringSplitOptions.None).Length - 1)
     End Sub
+
+    ''' <summary>With drag operations disabled, dragging the last chapter or scene onto the first moves nothing.</summary>
+    <Fact>
+    Public Sub DisabledDragLeavesChaptersAndScenesInOrder()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        P.DragLocked = True
+        Assert.True(P.CriticalSave)
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                For Each List In {frm.SJLChapters, frm.SJLScenes}
+                    ' As the mouse does: the last row is selected, dragged, and dropped on the first.
+                    List.Items(List.Items.Count - 1).Selected = True
+                    Dim At As Point = List.PointToScreen(New Point(5, 1))
+                    Dim Args As New DragEventArgs(New DataObject(""), 0, At.X, At.Y, DragDropEffects.Move, DragDropEffects.Move)
+                    For Each Handler As String In {"_ItemDrag", "_DragDrop"}
+                        GetType(yWriter7.frmMain).GetMethod(List.Name & Handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {List, Args})
+                    Next
+                Next
+                frm.mnuSaveProj.PerformClick()
+            End Sub)
+        Dim Q As clsProject = Reload(P.FileWithPath)
+        Assert.Equal({"Chapter 1", "Chapter 2"}, Q.ChaptersAsList.Select(Function(C) C.Title))
+        Assert.Equal({"Arrival", "The inn"}, SceneTitles(Q, Q.Chapters.ChapterByIndex(1)))
+    End Sub
 End Class
