@@ -60,12 +60,14 @@ Partial Friend Class frmMain
                     ' AddChar, which gives an old-to-new map for the scene links.
                     newChar.ID = donChar.ID
                     newChar.Title = donChar.Title
+                    ' A zero ID lets AddChar give the character a new ID, as for chapters below.
+                    donChar.ID = 0
                     cProject.AddChar(donChar)
                     theID = donChar.ID
                     newChar.Tags = theID
-                    ' Collection keys must be unique. A repeated ID throws, and the merge stops in
-                    ' the Catch after part of the donor has been added.
-                    CharCollection.Add(Item:=newChar, Key:=CStr(theID))
+                    ' Keyed by the donor's ID. Collection keys must be unique. A repeated ID
+                    ' throws, and the merge stops in the Catch after part of the donor has been added.
+                    CharCollection.Add(Item:=newChar, Key:=CStr(newChar.ID))
                 End If
             Next
             'Load items
@@ -76,10 +78,11 @@ Partial Friend Class frmMain
                     Dim NewItem As New clsItem
                     NewItem.ID = donItem.ID
                     NewItem.Title = donItem.Title
+                    donItem.ID = 0
                     cProject.AddItem(donItem)
                     theID = donItem.ID
                     NewItem.Tags = theID
-                    ItemCollection.Add(NewItem, CStr(theID))
+                    ItemCollection.Add(NewItem, CStr(NewItem.ID))
                 End If
             Next
             'Load locations
@@ -90,10 +93,11 @@ Partial Friend Class frmMain
                     Dim NewLoc As New clsLocation
                     NewLoc.ID = donLoc.ID
                     NewLoc.Title = donLoc.Title
+                    donLoc.ID = 0
                     cProject.AddLocation(donLoc)
                     theID = donLoc.ID
                     NewLoc.Tags = theID
-                    LocCollection.Add(NewLoc, CStr(theID))
+                    LocCollection.Add(NewLoc, CStr(NewLoc.ID))
                 End If
             Next
             'Add chapters to get new IDs
@@ -110,40 +114,29 @@ Partial Friend Class frmMain
                 ChCollection.Add(newChap)
             Next
             'Load scenes
+            ' The new ID of a donor character, item or location, by its old ID; an ID with no
+            ' entry (a record already present) stays as it is.
+            Dim NewID = Function(Col As Collection, ID As Integer) If(Col.Contains(CStr(ID)), CInt(Col(CStr(ID)).Tags), ID)
             For Each donScene As clsScene In NewProject.Scenes
 
-                'replace old character IDs with new ones
-                For Each item As clsCharacter In CharCollection
-                    ' Count down so that removing an ID does not shift the entries still to be
-                    ' checked. An ID added at the end lies above i, so this pass does not revisit
-                    ' it.
-                    For i As Integer = donScene.CharCount To 1 Step -1
-                        If donScene.CharIDByIndex(i) = item.ID Then
-                            donScene.RemoveCharByID(item.ID)
-                            donScene.AddCharByID(CInt(item.Tags))
-                        End If
-                    Next i
-                Next item
-
-                'replace old item IDs with new ones
-                For Each item As clsItem In ItemCollection
-                    For i As Integer = donScene.ItemCount To 1 Step -1
-                        If donScene.ItemIDByIndex(i) = item.ID Then
-                            donScene.RemoveItemByID(item.ID)
-                            donScene.AddItemByID(CInt(item.Tags))
-                        End If
-                    Next i
-                Next item
-
-                'replace old location IDs with new ones
-                For Each item As clsLocation In LocCollection
-                    For i As Integer = donScene.LocationCount To 1 Step -1
-                        If donScene.LocationIDByIndex(i) = item.ID Then
-                            donScene.RemoveLocationByID(item.ID)
-                            donScene.AddLocationByID(CInt(item.Tags))
-                        End If
-                    Next i
-                Next item
+                'replace old character, item and location IDs with new ones. Each list is
+                'rebuilt in its order (the first character is the viewpoint), so a new ID that
+                'equals another record's old ID is not replaced again.
+                Dim OldIDs() As Integer = donScene.CharIDs.ToArray
+                donScene.RemoveAllChar()
+                For Each ID As Integer In OldIDs
+                    donScene.AddCharByID(NewID(CharCollection, ID))
+                Next
+                OldIDs = donScene.ItemIDs.ToArray
+                donScene.RemoveAllItems()
+                For Each ID As Integer In OldIDs
+                    donScene.AddItemByID(NewID(ItemCollection, ID))
+                Next
+                OldIDs = donScene.LocIDs.ToArray
+                donScene.RemoveAllLoc()
+                For Each ID As Integer In OldIDs
+                    donScene.AddLocationByID(NewID(LocCollection, ID))
+                Next
 
                 'add to Scenes collection with new ID
                 Dim NewScene As New clsScene

@@ -97,4 +97,44 @@ Public Class FrmMainCommandTests
         Assert.Equal({"Chapter 1", "Chapter 2"}, Q.ChaptersAsList.Select(Function(C) C.Title))
         Assert.Equal({"Arrival", "The inn"}, SceneTitles(Q, Q.Chapters.ChapterByIndex(1)))
     End Sub
+
+    ''' <summary>
+    ''' Appended characters, locations and items whose IDs the project already holds get new IDs,
+    ''' and the appended scene still names the same records, its viewpoint first.
+    ''' </summary>
+    <Fact>
+    Public Sub AppendGivesDonorRecordsNewIDsAndKeepsTheSceneLinks()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        P.LocationByID(P.AddNewLocation).Title = "Inn"
+        P.ItemByID(P.AddNewItem).Title = "Lamp"
+        Assert.True(P.CriticalSave)
+        Dim D As New clsProject
+        Assert.True(D.CreateEmptyProject(IO.Path.Combine(ProjectTests.NewFolder(), "Donor.yw7")))
+        Dim Sc As clsScene = D.SceneByID(D.AddNewScene(D.AddNewChapter))
+        Sc.Title = "Harbour scene"
+        For Each Name As String In {"Tam", "Ilse"}
+            Dim ID As Integer = D.AddNewChar
+            D.CharByID(ID).Title = Name
+            Sc.AddCharByID(ID)
+            ID = D.AddNewLocation
+            D.LocationByID(ID).Title = Name & "'s house"
+            Sc.AddLocationByID(ID)
+            ID = D.AddNewItem
+            D.ItemByID(ID).Title = Name & "'s key"
+            Sc.AddItemByID(ID)
+        Next
+        Assert.True(D.CriticalSave)
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                Using MainWindow.AnswerDialogs(D.FileWithPath)
+                    frm.AppendYWriter5ProjectToolStripMenuItem.PerformClick()
+                End Using
+            End Sub)
+        Dim Q As clsProject = Reload(P.FileWithPath)
+        Dim S As clsScene = Q.Scenes.Cast(Of clsScene).Single(Function(X) X.Title = "Harbour scene")
+        Assert.Equal({"Tam", "Ilse"}, S.CharIDs.Select(Function(ID) Q.CharByID(ID).Title))
+        Assert.Equal({"Tam's house", "Ilse's house"}, S.LocIDs.Select(Function(ID) Q.LocationByID(ID).Title))
+        Assert.Equal({"Tam's key", "Ilse's key"}, S.ItemIDs.Select(Function(ID) Q.ItemByID(ID).Title))
+        Assert.Equal(3, Q.Chars.Count)
+    End Sub
 End Class
