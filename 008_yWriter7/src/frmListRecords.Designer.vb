@@ -354,6 +354,7 @@ Partial Class frmListRecords
         'SJL
         '
         Me.SJL.AllowDrop = True
+        Me.SJL.ContextMenuStrip = Me.ContextMenuStrip1
         Me.SJL.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SJL.FocusFrameColor = System.Drawing.SystemColors.GrayText
         Me.SJL.HighlightBG = System.Drawing.Color.FromArgb(CType(CType(225, Byte), Integer), CType(CType(225, Byte), Integer), CType(CType(225, Byte), Integer))
