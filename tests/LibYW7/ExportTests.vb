@@ -107,6 +107,10 @@ Public Class ExportTests
         Assert.Contains("Chapter 2", Xhtml)
         Assert.DoesNotContain("The inn was full", Xhtml)
         Assert.Contains("The Test Novel", ZipText(Epub, ".opf"))
+        ' The book's first entry is its mimetype, stored (compression method 0).
+        Dim Head As Byte() = IO.File.ReadAllBytes(Epub)
+        Assert.Equal("mimetype", Text.Encoding.ASCII.GetString(Head, 30, 8))
+        Assert.Equal(0S, BitConverter.ToInt16(Head, 8))
     End Sub
 
     <Fact>

@@ -93,10 +93,15 @@ namespace LibLorbeto.Epub
                 var spine = new StringBuilder();
                 var images = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
 
-                using (var zip = ZipFile.Open(target, ZipArchiveMode.Create))
+                // "mimetype" must come first and stored. ZipArchive deflates every entry it makes but
+                // keeps an entry it read as it was, so the book starts as a zip of that one entry: its
+                // local header, its central record and the end record (1 entry, 54 bytes at 58). The
+                // headers share head: version 1.0, stored, 1980-01-01, the text's CRC and size, name length.
+                string head = "\u000a\0\0\0\0\0\0\0\u0021\0\u006f\u0061\u00ab\u002c\u0014\0\0\0\u0014\0\0\0\u0008\0\0\0";
+                File.WriteAllBytes(target, Encoding.GetEncoding(28591).GetBytes("PK\u0003\u0004" + head + "mimetypeapplication/epub+zip" +
+                    "PK\u0001\u0002\u0014\0" + head + new string('\0', 14) + "mimetype" + "PK\u0005\u0006\0\0\0\0\u0001\0\u0001\0\u0036\0\0\0\u003a\0\0\0\0\0"));
+                using (var zip = ZipFile.Open(target, ZipArchiveMode.Update))
                 {
-                    using (var w = new StreamWriter(zip.CreateEntry("mimetype", CompressionLevel.NoCompression).Open(), new UTF8Encoding(false)))
-                        w.Write("application/epub+zip");
                     Add(zip, "META-INF/container.xml",
                         "<?xml version=\"1.0\" encoding=\"UTF-8\"?>\n<container version=\"1.0\" xmlns=\"urn:oasis:names:tc:opendocument:xmlns:container\">\n" +
                         "<rootfiles><rootfile full-path=\"OEBPS/content.opf\" media-type=\"application/oebps-package+xml\"/></rootfiles>\n</container>\n");
