@@ -136,8 +136,10 @@ Public Class clsExportToEbook
 
     Private Function LoadRecipe(cProject As clsProject, RecipeName As String) As Boolean
         Try
-            CreateFilenameFromRecipeName(cProject.EBKFolder, RecipeName)
-            If cProject.cEbookRecipes.Contains(RecipeName) Then
+            ' An exporter saved in the program is its .ybebk file in the project's YWebk folder.
+            cRecipe = New clsEbookRecipe_Obsolete
+            If cRecipe.ConvertFromFile(CreateFilenameFromRecipeName(cProject.EBKFolder, RecipeName)) Then
+            ElseIf cProject.cEbookRecipes.Contains(RecipeName) Then
                 cRecipe = cProject.cEbookRecipes(RecipeName)
             Else
                 cLog.Add("Unknown recipe: " & RecipeName)
@@ -485,7 +487,8 @@ Public Class clsExportToEbook
             If cFile.FileOnly(CoverFile) = CoverFile Then
                 CoverFile = Path.Combine(cProject.ProjectPath, CoverFile)
             End If
-            osob.Append("--cover=" & cText.AddDoubleQuotes(CoverFile) & " ")
+            ' With no cover set, ebook-convert would be handed the project folder as the cover.
+            If cRecipe.CoverFile <> "" Then osob.Append("--cover=" & cText.AddDoubleQuotes(CoverFile) & " ")
             osob.Append("--language=" & cText.AddDoubleQuotes(cRecipe.Language) & " ")
             osob.Append("--series=" & cText.AddDoubleQuotes(cRecipe.SeriesName) & " ")
             osob.Append("--series-index=" & cText.AddDoubleQuotes(cRecipe.SeriesNumber) & " ")

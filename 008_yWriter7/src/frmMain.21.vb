@@ -321,7 +321,8 @@ Partial Friend Class frmMain
 
         ' A batch path that does not exist is skipped without any message.
         If cFile.FileExists(BatchFileToRun) Then
-            cFile.RunFileWithWait(BatchFileToRun, "")
+            ' Off Windows the script is a .sh without a run bit, so the shell is given it to read.
+            cFile.RunFileWithWait(If(LibLorbeto.Compat.App.IsWindows(), BatchFileToRun, "/bin/sh " & cText.AddQuotes(BatchFileToRun)), "")
         End If
 
     End Sub

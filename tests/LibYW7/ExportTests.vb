@@ -113,6 +113,28 @@ Public Class ExportTests
         Assert.Equal(0S, BitConverter.ToInt16(Head, 8))
     End Sub
 
+    ' An exporter made in the program is its .ybebk file in the project's YWebk folder; the
+    ' conversion script built from it gives ebook-convert no cover when the exporter sets none.
+    <Fact>
+    Public Sub ExportsToEbookThroughAnExporterFile()
+        Dim Exporter As New LibLorbeto.clsSettings
+        Exporter.sSet("Title", "Salt")
+        Exporter.sSet("ExportToEpub", True)
+        Exporter.SaveSettings(clsEpub.CreateFilenameFromExportName(P.EBKFolder, "Kindle"))
+        ' A stand-in for Calibre's converter: the script is read, not run.
+        Dim Calibre As String = ProjectTests.NewFolder()
+        IO.File.WriteAllText(IO.Path.Combine(Calibre, "ebook-convert"), "")
+        LibLorbeto.Globals.modGlobals.cSettings.sSet("CalibrePath", Calibre)
+        Dim Script As String = ""
+        Dim E As New clsExportToEbook
+        AddHandler E.RunBat, Sub(F) Script &= IO.File.ReadAllText(F)
+        Dim o As clsPickOpts = AllChapters()
+        o.RunCalibre = True
+        Assert.True(E.ExportToEbook(P, New clsEbookExportSettings, o, "Kindle", ""))
+        Assert.Contains("--title=""Salt""", Script)
+        Assert.DoesNotContain("--cover=", Script)
+    End Sub
+
     <Fact>
     Public Sub ExportsToLatex()
         ' A LaTeX profile names the header file the export starts with.
