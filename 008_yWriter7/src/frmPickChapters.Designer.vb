@@ -100,7 +100,6 @@
 		Me.cmdOk.AutoSize = True
 		Me.cmdOk.BackColor = System.Drawing.SystemColors.Control
 		Me.cmdOk.Cursor = System.Windows.Forms.Cursors.Default
-		Me.cmdOk.DialogResult = System.Windows.Forms.DialogResult.OK
 		Me.cmdOk.Font = New System.Drawing.Font("Segoe UI", 12.0!)
 		Me.cmdOk.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.cmdOk.Location = New System.Drawing.Point(636, 610)

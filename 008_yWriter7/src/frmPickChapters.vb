@@ -210,6 +210,7 @@ Friend Class frmPickChapters
         If cPickOpts.EnableLatexSelect Then
             If cmbLatexExporters.Text.Length = 0 Then
                 MsgBox("Please select a latex export profile, or create one if necessary.")
+                ' OK has no dialog result of its own, so the picker stays open for a profile.
                 Exit Sub
             Else
                 cProject.MRULatexRecipe = cmbLatexExporters.Text
@@ -244,8 +245,7 @@ Friend Class frmPickChapters
                 If cmbEbookExporters.Text = "" Then
                     MsgBox("Please select an ebook exporter before trying to create mobi/epub files.")
                     cPickOpts.RunCalibre = False
-                    ' The OK button's own DialogResult is OK, so a failed check sets Cancel to
-                    ' keep the caller from exporting.
+                    ' A failed check sets Cancel to keep the caller from exporting.
                     Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
                     Exit Sub
                 Else

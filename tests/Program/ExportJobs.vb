@@ -16,4 +16,30 @@ Public Class ExportJobTests
         Assert.True(IO.File.Exists(IO.Path.Combine(Folder, "ran.txt")))
     End Sub
 
+    ' OK with no LaTeX profile chosen says so and leaves the picker open for a profile.
+    <Fact>
+    Public Sub LatexPickerStaysOpenWithNoProfile()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim StillOpen As Boolean
+        Using Picker As New yWriter7.frmPickChapters(P, New clsPickOpts With {.EnableLatexSelect = True})
+            ' The message is closed as soon as it is up.
+            Dim CloseMessage As New Timer With {.Interval = 200}
+            AddHandler CloseMessage.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(F) F IsNot Picker).ToList.ForEach(Sub(F) F.Close())
+            AddHandler Picker.Shown,
+                Sub() Picker.BeginInvoke(
+                    Sub()
+                        CloseMessage.Start()
+                        Picker.cmdOk.PerformClick()
+                        CloseMessage.Stop()
+                        Picker.BeginInvoke(Sub()
+                                               StillOpen = Picker.Visible AndAlso Picker.DialogResult = DialogResult.None
+                                               Picker.cmdCancel.PerformClick()
+                                           End Sub)
+                    End Sub)
+            Picker.ShowDialog()
+        End Using
+        Assert.True(StillOpen)
+        P.Clear()
+    End Sub
+
 End Class
