@@ -20,4 +20,21 @@ Public Class FileTests
         Assert.True(File.Exists(Marker))
         Assert.Equal(Before, CurDir())
     End Sub
+
+    ' Restore Autobackup opens the folder it extracted the project to, as its working folder.
+    <Fact>
+    Public Sub RunFile_OpensTheFolderInTheWorkingFolderGiven()
+        Dim Extracted As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "Novel")
+        Directory.CreateDirectory(Extracted)
+        Dim Marker As String = Path.Combine(Extracted, "opened.txt")
+        Dim OldPath As String = Tests.ProjectTests.StandInOpener("echo ""$(pwd -P)/ $1"" > '" & Marker & ".part'; mv '" & Marker & ".part' '" & Marker & "'")
+        Dim F As New clsFile()
+        Try
+            F.RunFile(F.PathOnly(Extracted), F.PathOnly(Extracted))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", OldPath)
+        End Try
+        Assert.True(Threading.SpinWait.SpinUntil(Function() File.Exists(Marker), 5000))
+        Assert.Equal(F.PathOnly(Extracted) & " " & F.PathOnly(Extracted), File.ReadAllText(Marker).Trim())
+    End Sub
 End Class

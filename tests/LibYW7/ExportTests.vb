@@ -5,16 +5,12 @@ Imports Xunit
 Public Class ExportTests
     Implements IDisposable
 
-    Private ReadOnly OldPath As String = Environment.GetEnvironmentVariable("PATH")
+    Private ReadOnly OldPath As String
     Private ReadOnly P As clsProject
 
     Public Sub New()
         ' Exports open their result with xdg-open; a no-op one stands in for the desktop's.
-        Dim Bin As String = ProjectTests.NewFolder()
-        Dim Opener As String = IO.Path.Combine(Bin, "xdg-open")
-        IO.File.WriteAllText(Opener, "#!/bin/sh" & vbLf & "exit 0" & vbLf)
-        Process.Start("chmod", "+x """ & Opener & """").WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", Bin & ":" & OldPath)
+        OldPath = ProjectTests.StandInOpener("exit 0")
         P = ProjectTests.SmallProject(ProjectTests.NewFolder())
     End Sub
 

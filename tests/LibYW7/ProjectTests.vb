@@ -9,6 +9,16 @@ Public Class ProjectTests
         Return Folder
     End Function
 
+    ''' <summary>Puts an xdg-open that runs Script first on PATH, for the desktop's opener; returns the PATH before.</summary>
+    Friend Shared Function StandInOpener(Script As String) As String
+        Dim Opener As String = IO.Path.Combine(NewFolder(), "xdg-open")
+        IO.File.WriteAllText(Opener, "#!/bin/sh" & vbLf & Script & vbLf)
+        Process.Start("chmod", "+x """ & Opener & """").WaitForExit()
+        Dim OldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", IO.Path.GetDirectoryName(Opener) & ":" & OldPath)
+        Return OldPath
+    End Function
+
     ''' <summary>Two chapters with two scenes and one with one, a character as viewpoint, saved to Folder\Novel.yw7.</summary>
     Friend Shared Function SmallProject(Folder As String) As clsProject
         Dim P As New clsProject

@@ -597,19 +597,13 @@ namespace LibLorbeto.SJFile
 
         /// <summary>
         /// Opens a file, folder or web address with the program the desktop associates with it,
-        /// or, given Parameters, starts the file as a program with them. Outside Windows the
-        /// desktop's opener is xdg-open. Errors are thrown to the caller.
+        /// started in WorkingFolder where one is given. Outside Windows the desktop's opener is
+        /// xdg-open. Errors are thrown to the caller.
         /// </summary>
-        public virtual void RunFile(string Filename, string Parameters = "")
+        public virtual void RunFile(string Filename, string WorkingFolder = "")
         {
             ProcessStartInfo psi;
-            if (!string.IsNullOrEmpty(Parameters))
-            {
-                psi = new ProcessStartInfo(ProgramPath(Filename), Parameters);
-                psi.UseShellExecute = IsWindows;
-                psi.WorkingDirectory = PathOnly(Filename);
-            }
-            else if (IsWindows)
+            if (IsWindows)
             {
                 psi = new ProcessStartInfo(Filename);
                 psi.UseShellExecute = true;
@@ -621,6 +615,7 @@ namespace LibLorbeto.SJFile
                 psi = new ProcessStartInfo("xdg-open", "\"" + Filename.Replace("\"", "\\\"") + "\"");
                 psi.UseShellExecute = false;
             }
+            if (!string.IsNullOrEmpty(WorkingFolder)) psi.WorkingDirectory = WorkingFolder;
             Process.Start(psi);
         }
 
