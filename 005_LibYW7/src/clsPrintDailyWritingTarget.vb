@@ -90,8 +90,8 @@ Public Class clsPrintDailyWritingTarget
             Dim TargetPerDay As Integer = CInt((intTargetLeft - intActualWords) / intNumDays)
 
             Dim CumulativeTarget As Integer
-            ' Runs intNumDays + 1 times, so 10 days print 11 dated rows.
-            For dayloop As Integer = 0 To intNumDays
+            ' One dated row a day: 10 days print 10 rows.
+            For dayloop As Integer = 0 To intNumDays - 1
 
                 CumulativeTarget += TargetPerDay
 

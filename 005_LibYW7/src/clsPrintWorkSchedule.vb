@@ -28,6 +28,7 @@ Public Class clsPrintWorkSchedule
             Throw New Exception("Report filename not specified in " & MethodInfo.GetCurrentMethod.Name)
         End If
         Dim Stage As Integer = cOpts.OnlyThisStatus
+        If Stage = 0 Then Stage = StatusNames.Length - 1 ' the complete schedule: every status up to the last
         If Stage < 1 OrElse Stage >= StatusNames.Length Then Throw New Exception("Unknown scene status " & Stage)
 
         Dim cReport As New clsReport(ReportName & ": " & StatusNames(Stage))

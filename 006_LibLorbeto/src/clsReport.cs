@@ -19,7 +19,7 @@ namespace LibLorbeto
         private readonly string mName;
         private readonly StringBuilder mBody = new StringBuilder();
         private int mBorder = 1;
-        private string mWidth = "800";
+        private string mWidth = Globals.modGlobals.cSettings.sGet("ReportWidth", 790).ToString();
 
         public clsReport(string ReportName)
         {
@@ -162,7 +162,7 @@ namespace LibLorbeto
 
         public void SetTableWidth(int Width) { mWidth = Width.ToString(); }
 
-        /// <summary>The width in pixels the next table takes (800 until set; a percentage width counts as 800).</summary>
+        /// <summary>The width in pixels the next table takes (the ReportWidth setting until set; a percentage width counts as 800).</summary>
         public int TableWidth
         {
             get

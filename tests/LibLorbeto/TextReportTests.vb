@@ -3,10 +3,12 @@ Imports LibLorbeto
 Imports Xunit
 
 Public Class TextReportTests
-    ' Every printed report is built as HTML through clsReport.
+    ' Every printed report is built as HTML through clsReport, its tables as wide as Reports > Set report width stores.
     <Fact>
     Public Sub Report_WritesHtmlWithTable()
+        Globals.modGlobals.cSettings.sSet("ReportWidth", 1000)
         Dim R As New clsReport("Brief <Synopsis>")
+        Globals.modGlobals.cSettings.DeleteSettingByName("ReportWidth")
         R.AddTitle()
         R.SetTableBorder(0)
         R.OpenTable("cellpadding=5")
@@ -25,7 +27,7 @@ Public Class TextReportTests
         Dim Html As String = R.ReportContent
         Assert.StartsWith("<!DOCTYPE html>", Html)
         Assert.Contains("<title>Brief &lt;Synopsis&gt;</title>", Html)
-        Dim Expected() As String = {"<h1 class='centered'>Brief &lt;Synopsis&gt;</h1>", "<table border='0' width='800' cellpadding=5>", "<tr>",
+        Dim Expected() As String = {"<h1 class='centered'>Brief &lt;Synopsis&gt;</h1>", "<table border='0' width='1000' cellpadding=5>", "<tr>",
             "<td class='header'><b>Chapter</b></td>", "<td>&nbsp;</td>", "</tr>", "<tr>", "<td colspan=2>", "line 1<br />", "line 2",
             "</td>", "</tr>", "</table>", "<hr />", "Writer - ", "</body>", "</html>"}
         Dim Pos As Integer = 0

@@ -141,6 +141,34 @@ Public Class ExportTests
         Assert.Contains("Arrival", Html)
         Assert.Contains("Morning", Html)
     End Sub
+    ' Reports > Work Schedule > Complete (status 0): the work left through every status to the last.
+    <Fact>
+    Public Sub CompleteWorkScheduleListsEveryStatusBelowTheLast()
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        P.SceneByChIDAndIndex(Ch1, 1).Status = 1
+        P.SceneByChIDAndIndex(Ch1, 2).Status = 4
+        P.SceneByID(P.Chapters.ChapterByIndex(2).SceneIDByIndex(1)).Status = 5
+        Dim o As New clsPickOpts With {.OnlyThisStatus = 0, .ReportFile = IO.Path.Combine(P.ExportFolder, "Schedule.html")}
+        Call (New clsPrintWorkSchedule(P)).Print(o)
+        Dim Html As String = IO.File.ReadAllText(o.ReportFile)
+        Assert.Contains("Arrival", Html)
+        Assert.Contains("The inn", Html)
+        Assert.DoesNotContain("Morning", Html)
+    End Sub
+
+    ' Daily writing target from a start date to an end date 9 days later: 10 dated rows, the last on the end date.
+    <Fact>
+    Public Sub DailyWritingTargetHasOneRowADay()
+        P.WordTargetStartDate = Today.AddDays(1)
+        P.WordTargetEndDate = Today.AddDays(10)
+        P.WordTarget = 1000
+        Dim o As New clsPickOpts With {.ReportFile = IO.Path.Combine(P.ExportFolder, "Target.html")}
+        Call (New clsPrintDailyWritingTarget(P)).Print(o)
+        Dim Html As String = IO.File.ReadAllText(o.ReportFile)
+        Assert.Equal(11, Html.Split({"<tr>"}, StringSplitOptions.None).Length - 1)
+        Assert.Contains(CStr(Today.AddDays(10)), Html)
+    End Sub
+
     ' The synopsis numbers each scene by its chapter and its place in it.
     <Fact>
     Public Sub SynopsisNumbersScenesByChapter()
