@@ -51,7 +51,8 @@ Partial Class frmAbout
         '
         Me.LinkLabel1.AutoSize = True
         Me.LinkLabel1.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel1.Dock = System.Windows.Forms.DockStyle.Fill
+        ' Centred in its cell by its anchor, not docked: Mono draws the link of a tall middle-aligned label outside it.
+        Me.LinkLabel1.Anchor = System.Windows.Forms.AnchorStyles.Left
         Me.LinkLabel1.Location = New System.Drawing.Point(375, 0)
         Me.LinkLabel1.Name = "LinkLabel1"
         Me.LinkLabel1.Size = New System.Drawing.Size(366, 206)
@@ -65,7 +66,7 @@ Partial Class frmAbout
         '
         Me.LinkLabel2.AutoSize = True
         Me.LinkLabel2.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LinkLabel2.Anchor = System.Windows.Forms.AnchorStyles.Left
         Me.LinkLabel2.Location = New System.Drawing.Point(375, 206)
         Me.LinkLabel2.Name = "LinkLabel2"
         Me.LinkLabel2.Size = New System.Drawing.Size(366, 207)

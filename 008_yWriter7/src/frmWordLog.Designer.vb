@@ -124,6 +124,8 @@ Partial Class frmWordLog
         'ListWords
         '
         Me.ListWords.AllowDrop = True
+        ' Under Mono a list that scales itself with each font change grows over the buttons.
+        Me.ListWords.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ListWords.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)

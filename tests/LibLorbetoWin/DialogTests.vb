@@ -26,4 +26,22 @@ Public Class DialogTests
             Assert.True(Behind.Enabled)
         End Using
     End Sub
+
+    ' Help > About, Links tab: both links are drawn (under Mono a tall docked, middle-aligned link
+    ' label drew its link outside itself).
+    <Fact>
+    Public Sub AboutBox_LinksTabDrawsItsLinks()
+        Using A As New frmAbout
+            A.Show()
+            CType(A.Controls.Find("TabControl1", True)(0), TabControl).SelectedIndex = 1
+            Application.DoEvents()
+            For Each Name As String In {"LinkLabel1", "LinkLabel2"}
+                Dim L = CType(A.Controls.Find(Name, True)(0), LinkLabel)
+                Using Shot As New Drawing.Bitmap(L.Width, L.Height)
+                    L.DrawToBitmap(Shot, New Drawing.Rectangle(Drawing.Point.Empty, L.Size))
+                    Assert.True(Enumerable.Range(0, L.Width * L.Height).Any(Function(I) Shot.GetPixel(I Mod L.Width, I \ L.Width).ToArgb = L.LinkColor.ToArgb), Name)
+                End Using
+            Next
+        End Using
+    End Sub
 End Class
