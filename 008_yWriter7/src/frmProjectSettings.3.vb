@@ -157,19 +157,19 @@ Partial Friend Class frmProjectSettings
 
             Dim i As Integer = 0
 
-            ' A date equal to Date.FromOADate(0) counts as unset. Defaults give stage i the days
-            ' today + 30*i through today + 30*(i+1) - 1, so i = 0 covers days 0 to 29 and i = 1
-            ' covers days 30 to 59. Each default start then falls after the previous end, which
-            ' passes BadValues.
+            ' A date at or before Date.FromOADate(0), as a new project's 0001-01-01, counts as
+            ' unset. Defaults give stage i the days today + 30*i through today + 30*(i+1) - 1, so
+            ' i = 0 covers days 0 to 29 and i = 1 covers days 30 to 59. Each default start then
+            ' falls after the previous end, which passes BadValues.
             For i = 0 To lblDeadlineEnd.Length - 1
                 ' If the deadline start date is empty 
-                If cProject.DeadlineStartDate(i + 1) = Date.FromOADate(0) Then
+                If cProject.DeadlineStartDate(i + 1) <= Date.FromOADate(0) Then
                     ' Set default deadline start dates
                     cProject.DeadlineStartDate(i + 1) = Now.Date.AddDays(i * 30)
                 End If
 
                 ' If the deadline end date is empty 
-                If cProject.DeadlineDate(i + 1) = Date.FromOADate(0) Then
+                If cProject.DeadlineDate(i + 1) <= Date.FromOADate(0) Then
                     ' Set default deadline end dates
                     cProject.DeadlineDate(i + 1) = Now.Date.AddDays(((i + 1) * 30) - 1)
                 End If
@@ -506,13 +506,13 @@ Partial Friend Class frmProjectSettings
         Dim sFilepath = cProject.ProjectPath()
 
         Try
-            Dim filename = IO.Path.Combine(sFilepath, "Project.css")
+            Dim filename = IO.Path.Combine(sFilepath, "project.css")
 
             Dim blnOK As Boolean
 
             blnOK = True
 
-            ' An existing Project.css is replaced only if the user answers Yes.
+            ' An existing project.css is replaced only if the user answers Yes.
             If cFile.FileExists(filename) Then
                 If MsgBox("Overwrite the existing project.css file?", vbYesNo) <> vbYes Then
                     blnOK = False
