@@ -485,12 +485,12 @@ Partial Class frmMain
                 cLang.TransMsgBox("You must select at least two chapters")
                 Exit Sub
             End If
-            ChID = SelectedChapters(0)
+            ChID = SelectedChapters(1)
             cMainChapter = cProject.ChapterByID(ChID)
 
             ' The first selected chapter keeps its ID and receives every scene, in order, from the
             ' other selected chapters.
-            For I As Integer = 1 To SelectedChapters.Count - 1
+            For I As Integer = 2 To SelectedChapters.Count
                 ChID = SelectedChapters(I)
                 'Add in the scenes from the next chapter
                 For Scene As Integer = 1 To cProject.ChapterByID(ChID).SceneCount

@@ -330,9 +330,9 @@ Partial Friend Class frmMain
                 DidHowMany += 1
 
                 Select Case currentChange.ToWhat
-                    Case eRecord.Chapter
+                    Case eRecord.Chapter, eRecord.AllChapters
 
-                        'Chapter-level updates
+                        'Chapter-level updates (AllChapters: every chapter, as when renumbered)
 
                         'Should just be not refreshing grid if chapter.issuppressed=true
                         '(collecting all scene edits)

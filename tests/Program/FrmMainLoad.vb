@@ -13,16 +13,20 @@ Public Class FrmMainLoadTests
     End Class
 
     ''' <summary>
-    ''' The main window's Load with a fresh settings folder (basepath.ini in the current folder
-    ''' names it) and a project file on the command line: the project is loaded, its chapters and
-    ''' the first chapter's scenes are listed, and the title bar names it.
+    ''' Opens the main window as the program's start does: a fresh settings folder (basepath.ini in
+    ''' the current folder names it) and SmallProject's file, first changed by Prepare, on the
+    ''' command line. Act gets the shown window and the project file.
     ''' </summary>
-    <Fact>
-    Public Sub LoadOpensTheCommandLineProjectAndListsChaptersAndScenes()
+    Friend Shared Sub WithMainWindow(Prepare As Action(Of clsProject), Act As Action(Of yWriter7.frmMain, String))
         Dim folder As String = ProjectTests.NewFolder()
         Dim settings As String = IO.Path.Combine(folder, "settings")
         IO.Directory.CreateDirectory(settings)
-        Dim file As String = ProjectTests.SmallProject(folder).FileWithPath
+        Dim P As clsProject = ProjectTests.SmallProject(folder)
+        If Prepare IsNot Nothing Then
+            Prepare(P)
+            Assert.True(P.CriticalSave)
+        End If
+        Dim file As String = P.FileWithPath
         Dim oldDir As String = Environment.CurrentDirectory
         Dim oldApp = LibLorbetoWin.modMy.MyApplication
         Dim oldConfig As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
@@ -38,9 +42,7 @@ Public Class FrmMainLoadTests
             Using frm As New yWriter7.frmMain
                 frm.Show()
                 Application.DoEvents()
-                Assert.Equal(2, frm.SJLChapters.Items.Count)
-                Assert.Equal(2, frm.SJLScenes.Items.Count)
-                Assert.Contains("The Test Novel", frm.Text)
+                Act(frm, file)
                 frm.Hide()
             End Using
         Finally
@@ -48,6 +50,19 @@ Public Class FrmMainLoadTests
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", oldConfig)
             Environment.CurrentDirectory = oldDir
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The main window's Load with a project file on the command line: the project is loaded, its
+    ''' chapters and the first chapter's scenes are listed, and the title bar names it.
+    ''' </summary>
+    <Fact>
+    Public Sub LoadOpensTheCommandLineProjectAndListsChaptersAndScenes()
+        WithMainWindow(Nothing, Sub(frm, file)
+                                    Assert.Equal(2, frm.SJLChapters.Items.Count)
+                                    Assert.Equal(2, frm.SJLScenes.Items.Count)
+                                    Assert.Contains("The Test Novel", frm.Text)
+                                End Sub)
     End Sub
 
 End Class

@@ -124,6 +124,7 @@ Namespace MainFormSubs
                     End If
                     AfterID = ChID
                 Next
+                modSorting.UpdateChapterSortOrder(P)
             Catch ex As Exception
                 cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
             End Try
