@@ -377,7 +377,8 @@ Partial Friend Class frmMain
 
 
     ''' <summary>
-    ''' Drops onto the "All" lists use Move, while drops onto the "Used" lists use Copy.
+    ''' Drops onto the "All" lists use Move, while drops onto the "Used" lists use Copy. A record
+    ''' dropped onto a "Used" list is handed on as one to add to the selected scenes.
     ''' </summary>
     Private Sub SJLCharAll_DragDrop(sender As Object, e As DragEventArgs) Handles SJLCharAll.DragDrop
         YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Move, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
@@ -396,19 +397,19 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub SJLCharUsed_DragDrop(sender As Object, e As DragEventArgs) Handles SJLCharUsed.DragDrop
-        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
+        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, If(DraggingWhat = eRecord.Character, eRecord.AddChar, DraggingWhat))
         DraggingWhat = eRecord.None
     End Sub
 
 
     Private Sub SJLItemsUsed_DragDrop(sender As Object, e As DragEventArgs) Handles SJLItemsUsed.DragDrop
-        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
+        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, If(DraggingWhat = eRecord.Item, eRecord.AddItem, DraggingWhat))
         DraggingWhat = eRecord.None
     End Sub
 
 
     Private Sub SJLLocUsed_DragDrop(sender As Object, e As DragEventArgs) Handles SJLLocUsed.DragDrop
-        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, DraggingWhat)
+        YWSubs.modSubs.HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, False, modMainCutPaste.GetSelectedSceneIDs(Me), cProject, If(DraggingWhat = eRecord.Location, eRecord.AddLoc, DraggingWhat))
         DraggingWhat = eRecord.None
     End Sub
 

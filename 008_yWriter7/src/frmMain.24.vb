@@ -160,7 +160,7 @@ Partial Friend Class frmMain
 
     Private Sub SJLItemsAll_ItemDrag(sender As Object, e As DragEventArgs) Handles SJLItemsAll.ItemDrag
         Try
-            DraggingWhat = LibYW7.eRecord.Terms
+            DraggingWhat = LibYW7.eRecord.Itemlist
             DragHandler.StoreDraggingRows(CType(sender, LibLorbetoControls.CustomControls.SJList))
 
         Catch ex As Exception

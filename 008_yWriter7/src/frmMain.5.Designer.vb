@@ -198,6 +198,7 @@ Partial Class frmMain
         TableLayoutPanel4.TabIndex = 32
         SJLCharAll.AccessibleRole = AccessibleRole.List
         SJLCharAll.AllowDrop = True
+        SJLCharAll.ContextMenuStrip = ctxSJLRC
         SJLCharAll.Dock = DockStyle.Fill
         SJLCharAll.FocusedItem = Nothing
         SJLCharAll.FocusedRow = Nothing
@@ -213,6 +214,7 @@ Partial Class frmMain
         SJLCharAll.TabIndex = 0
         SJLCharUsed.AccessibleRole = AccessibleRole.List
         SJLCharUsed.AllowDrop = True
+        SJLCharUsed.ContextMenuStrip = ctxSJLRC
         SJLCharUsed.Dock = DockStyle.Fill
         SJLCharUsed.FocusedItem = Nothing
         SJLCharUsed.FocusedRow = Nothing

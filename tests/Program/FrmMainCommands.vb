@@ -39,6 +39,11 @@ Public Class FrmMainCommandsTests
         List.FocusRowByKey(ID.ToString)
     End Sub
 
+    ''' <summary>Runs the window's own event handler Name for a control's event.</summary>
+    Private Shared Sub RunHandler(frm As yWriter7.frmMain, Name As String, Sender As Control, e As EventArgs)
+        GetType(yWriter7.frmMain).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {Sender, e})
+    End Sub
+
     ''' <summary>Opens each menu of the path in turn, as a user does, and clicks its last item.</summary>
     Private Shared Sub ClickMenu(ParamArray Path() As ToolStripMenuItem)
         For Each Menu As ToolStripMenuItem In Path.Take(Path.Length - 1)
@@ -91,6 +96,41 @@ Public Class FrmMainCommandsTests
                                                      Assert.Equal({Ch2, Ch1}, Q.ChaptersAsList.Select(Function(C) C.ID).ToArray)
                                                      Assert.Equal({1, 2}, Q.ChaptersAsList.Select(Function(C) C.SortOrder).ToArray)
                                                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The scene tab's character lists: a character dragged from "All Characters" to "In this
+    ''' scene" is added, and that list's right-click menu makes it the viewpoint.
+    ''' </summary>
+    <Fact>
+    Public Sub SceneCharacterLists_DragInAndSetAsViewpoint()
+        Dim Rosa As Integer
+        FrmMainLoadTests.WithMainWindow(Sub(P)
+                                            Rosa = P.AddNewChar
+                                            P.CharByID(Rosa).Title = "Rosa"
+                                        End Sub,
+                                        Sub(frm, file)
+                                            Dim Arrival As Integer = CInt(frm.SJLScenes.Items(0).Key)
+                                            SelectOnly(frm.SJLScenes, Arrival)
+                                            frm.TabControlScene.SelectedTab = frm.tabSceneCharacters
+                                            Dim Drag As New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)
+                                            SelectOnly(frm.SJLCharAll, Rosa)
+                                            RunHandler(frm, "SJLCharAll_ItemDrag", frm.SJLCharAll, Drag)
+                                            RunHandler(frm, "SJLCharUsed_DragDrop", frm.SJLCharUsed, Drag)
+                                            Settle()
+                                            SelectOnly(frm.SJLCharUsed, Rosa)
+                                            ' A right-click: the window message that opens a control's context menu.
+                                            Dim At As Point = frm.SJLCharUsed.PointToScreen(New Point(5, 5))
+                                            Dim RightClick As Message = Message.Create(frm.SJLCharUsed.Handle, &H7B, frm.SJLCharUsed.Handle, New IntPtr(At.Y << 16 Or At.X))
+                                            GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.SJLCharUsed, {RightClick})
+                                            Assert.True(frm.ctxSJLRC.Visible)
+                                            frm.ctxSetVPSJ.PerformClick()
+                                            frm.ctxSJLRC.Close()
+                                            ClickMenu(frm.mnuProject, frm.mnuSaveProj)
+                                            Dim S As clsScene = Loaded(file).SceneByID(Arrival)
+                                            Assert.Contains(Rosa, S.CharIDs)
+                                            Assert.Equal(Rosa, S.ViewPointID)
+                                        End Sub)
     End Sub
 
 End Class
