@@ -640,7 +640,7 @@ Partial Friend Class frmMain
 
         ' Nothing is copied unless this final warning is confirmed, whatever was answered above.
         If cLang.TransMsgBox("Warning! This will update the DESCRIPTION for all selected scenes, using the first line from each. Are you sure?", MsgBoxStyle.YesNo) = vbYes Then
-            CopyFirstLineTo(eCopyWhat.Desc, eCopyWhere.SelectedScenes, SkipNoDesc, Replace)
+            CopyFirstLineTo(eCopyWhat.Scene, eCopyWhere.Desc, SkipNoDesc, Replace)
         End If
     End Sub
 

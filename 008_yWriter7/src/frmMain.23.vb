@@ -31,7 +31,7 @@ Partial Friend Class frmMain
         ' The confirmation comes after the options, and answering No leaves every scene unchanged.
         If cLang.TransMsgBox("Warning! This will update the DESCRIPTION for scenes in ALL selected chapters, using the first line from each scene. Are you sure?",
                                 MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-            CopyFirstLineTo(eCopyWhat.ToSelectedChapters, eCopyWhere.ToDescription, bReplaceExisting, bSkipExisting)
+            CopyFirstLineTo(eCopyWhat.Chapter, eCopyWhere.Desc, bReplaceExisting, bSkipExisting)
         End If
     End Sub
 
@@ -48,7 +48,7 @@ Partial Friend Class frmMain
 
         If cLang.TransMsgBox("Warning! This will update the DESCRIPTION for EVERY SCENE in the project, using the first line from each. Are you sure?",
                                 MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-            CopyFirstLineTo(eCopyWhat.AllScenes, eCopyWhere.ToDescription, bReplaceExisting, bSkipExisting)
+            CopyFirstLineTo(eCopyWhat.All, eCopyWhere.Desc, bReplaceExisting, bSkipExisting)
         End If
     End Sub
 

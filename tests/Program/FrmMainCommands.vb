@@ -133,4 +133,35 @@ Public Class FrmMainCommandsTests
                                         End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Scene > Copy first line to scene description: selected scenes, then selected chapters, then
+    ''' all scenes, adding to what is there (so the scenes the first two filled have it twice).
+    ''' </summary>
+    <Fact>
+    Public Sub CopyFirstLineToDescription_FromEachMenuItem()
+        FrmMainLoadTests.WithMainWindow(Nothing, Sub(frm, file)
+                                                     Dim Ch2 As Integer = CInt(frm.SJLChapters.Items(1).Key)
+                                                     Dim Arrival As Integer = CInt(frm.SJLScenes.Items(0).Key)
+                                                     SelectOnly(frm.SJLScenes, Arrival)
+                                                     Using Answering("Yes", "Yes")
+                                                         ClickMenu(frm.mnuScene, frm.mnuCopyFirstLineToDesc, frm.mnuToSelectedScenesDesc)
+                                                     End Using
+                                                     SelectOnly(frm.SJLChapters, Ch2)
+                                                     Using Answering("Yes", "Yes")
+                                                         ClickMenu(frm.mnuScene, frm.mnuCopyFirstLineToDesc, frm.mnuToSelectedChaptersDesc)
+                                                     End Using
+                                                     ' Neither skipping nor replacing: the first line is added below what is there.
+                                                     Using Answering("No", "No", "Yes")
+                                                         ClickMenu(frm.mnuScene, frm.mnuCopyFirstLineToDesc, frm.mnuToAllScenesDesc)
+                                                     End Using
+                                                     ClickMenu(frm.mnuProject, frm.mnuSaveProj)
+                                                     Dim Q As clsProject = Loaded(file)
+                                                     Dim Descs As String() = Q.ChaptersAsList.SelectMany(Function(C) C.SceneIDs).Select(Function(ID) Q.SceneByID(ID).DescText).ToArray
+                                                     Assert.Equal({2, 1, 2}, Descs.Select(Function(D) D.Split(ControlChars.Lf).Length).ToArray)
+                                                     Assert.StartsWith("Edmund came to the town", Descs(0))
+                                                     Assert.StartsWith("The inn was full of", Descs(1))
+                                                     Assert.StartsWith("In the morning", Descs(2))
+                                                 End Sub)
+    End Sub
+
 End Class
