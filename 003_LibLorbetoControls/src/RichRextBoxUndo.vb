@@ -117,13 +117,21 @@ Public Class RichTextBoxUndo
         ''' </summary>
         Public Shadows Property Rtf As String
             Get
-                If LibLorbeto.Compat.App.IsWindows() Then Return MyBase.Rtf
-                Return System.Text.RegularExpressions.Regex.Replace(MyBase.Rtf, "\\par\s*\}\s*$", "}")
+                Return WithoutLastPar(MyBase.Rtf)
             End Get
             Set(value As String)
                 MyBase.Rtf = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' RTF read from a rich text box, less the \par Mono writes after the last paragraph. Shared,
+        ''' so RTF passed through any other rich text box is set back without an added line too.
+        ''' </summary>
+        Public Shared Function WithoutLastPar(Rtf As String) As String
+            If LibLorbeto.Compat.App.IsWindows() Then Return Rtf
+            Return System.Text.RegularExpressions.Regex.Replace(Rtf, "\\par\s*\}\s*$", "}")
+        End Function
 
         ''' <summary>
         ''' Streams the whole content out as RTF in the UTF-8 code page. The callback fills the

@@ -19,7 +19,8 @@ Public Class clsRTF
             RTB.Text = strRTF
         End Try
 
-        Return RTB.Rtf
+        ' Under Mono the box's RTF ends in a \par that adds an empty line where it is set again.
+        Return LibLorbetoControls.RichTextBoxUndo.WithoutLastPar(RTB.Rtf)
 
     End Function
 

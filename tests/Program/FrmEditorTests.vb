@@ -1,0 +1,49 @@
+Imports LibYW7
+Imports Xunit
+
+''' <summary>The scene editor on the small project's first scene, opened from the main window.</summary>
+Public Class FrmEditorTests
+
+    ''' <summary>
+    ''' Opens the first scene in the editor as the main window does and runs Body with the editor,
+    ''' the project file and the scene's ID. Prepare may change the project before it is saved.
+    ''' </summary>
+    Private Shared Sub WithEditor(Prepare As Action(Of clsProject, clsScene), Body As Action(Of yWriter7.frmEditor, String, Integer))
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Sc As clsScene = P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1)
+        Prepare(P, Sc)
+        Assert.True(P.CriticalSave)
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                frm.EditScene(Sc.ID)
+                Application.DoEvents()
+                Using Ed As yWriter7.frmEditor = Application.OpenForms.OfType(Of yWriter7.frmEditor).Single
+             Body(Ed, P.FileWithPath, Sc.ID)
+                End Using
+            End Sub)
+    End Sub
+
+    ''' <summary>The first scene's markup as the project file holds it.</summary>
+    Private Shared Function SavedMarkup(File As String) As String
+        Dim Q As New clsProject
+        Assert.True(Q.LoadProjV7(File))
+        Return Q.SceneByChIDAndIndex(Q.Chapters.ChapterByIndex(1).ID, 1).Markup
+    End Function
+
+    ' Marking known names and turning spelling off and on set the box's RTF from its own RTF
+    ' through a rich text box; under Mono that must not add an empty line each time.
+    <Fact>
+    Public Sub MarkingNamesAndSpelling_AddNoEmptyLine()
+        WithEditor(Sub(P, Sc) Return,
+            Sub(Ed, File, ScID)
+                Dim Before As String = Ed.txtMain.Text
+                Ed.mnuMarkKnownChar_Click(Nothing, Nothing)
+                Ed.mnuMarkKnownChar_Click(Nothing, Nothing)
+                Ed.mnuSpellingOn_Click(Nothing, Nothing)
+                Ed.mnuSpellingOn_Click(Nothing, Nothing)
+                Assert.Equal(Before, Ed.txtMain.Text)
+                Ed.cmdSave.PerformClick()
+                Assert.Equal("Edmund came to the town on a wet night.", SavedMarkup(File))
+            End Sub)
+    End Sub
+End Class
