@@ -46,4 +46,25 @@ Public Class FrmEditorTests
                 Assert.Equal("Edmund came to the town on a wet night.", SavedMarkup(File))
             End Sub)
     End Sub
+
+    ' Each record tab's list of the scene's records shows its first row, selected, once the tab is
+    ' shown: under Mono the list's panel takes its size only then.
+    <Fact>
+    Public Sub RecordTabs_ShowTheScenesRows()
+        WithEditor(Sub(P, Sc)
+                Sc.AddLocationByID(P.AddNewLocation)
+                Sc.AddItemByID(P.AddNewItem)
+            End Sub,
+            Sub(Ed, File, ScID)
+                For Each Tab As (Page As TabPage, List As LibLorbetoControls.CustomControls.SJList) In
+                        {(Ed.TabCharacters, Ed.ListCharUsed), (Ed.TabLocations, Ed.ListLocUsed), (Ed.TabItems, Ed.ListItemsUsed)}
+                    Ed.TabControlMain.SelectedTab = Tab.Page
+                    Application.DoEvents()
+                    Tab.List.Items(0).Selected = True
+                    Tab.List.RedrawBody()
+                    Dim Shown As Bitmap = Tab.List.Controls(0).Controls.OfType(Of PictureBox).Single.BackgroundImage
+                    Assert.Contains(Tab.List.UnfocusedRowBG.ToArgb, Enumerable.Range(0, Shown.Height).Select(Function(Y) Shown.GetPixel(2, Y).ToArgb))
+                Next
+            End Sub)
+    End Sub
 End Class

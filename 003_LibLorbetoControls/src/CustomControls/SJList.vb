@@ -1747,7 +1747,11 @@ Partial Public Class SJList
             Return 0
         End If
     End Function
-    Private Sub ListControl_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    ''' <summary>
+    ''' Under Mono the docked panel of a list on a tab not yet shown takes its size only when the
+    ''' tab is shown, after the list's own resize, so the panel's resize lays the view out too.
+    ''' </summary>
+    Private Sub ListControl_Resize(sender As Object, e As EventArgs) Handles Me.Resize, PanelMain.Resize
         RepositionControls()
         CreateBackgroundIfNeeded()
         DrawGrid()
