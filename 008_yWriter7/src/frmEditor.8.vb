@@ -220,10 +220,10 @@ Partial Friend Class frmEditor
 
     Private Sub ApplyHighlight(ByVal HLColour As Color, ByVal ColourIndex As Integer)
         Try
-            ' The back colour is always set. Plain-text mode also wraps the selection in tags,
-            ' e.g. index 2 turns "word" into "[h2]word[/h2]" before tidying.
+            ' The back colour is always set. Where highlights live in the text as tags, the
+            ' selection is also wrapped in them, e.g. index 2 turns "word" into "[h2]word[/h2]".
             txtMain.SelectionBackColor = HLColour
-            If cProject.PlainTextMode Then
+            If AlignAndHighlightAsTags() Then
                 Dim s As String, e As String
                 s = "[h" & ColourIndex & "]"
                 e = "[/h" & ColourIndex & "]"
@@ -247,7 +247,7 @@ Partial Friend Class frmEditor
 
     Private Sub ClearSelectedHighlight()
         Try
-            If cProject.PlainTextMode = False Then
+            If Not AlignAndHighlightAsTags() Then
                 Dim sr As String = txtMain.SelectedRtf
                 ' Each RTF control word can be ended by a single space, and that space belongs to
                 ' the control word. Strip the spaced form first so no stray space is left in the
@@ -259,8 +259,8 @@ Partial Friend Class frmEditor
                 ' Resets the visible back colour to the editor's own background.
                 txtMain.SelectionBackColor = txtMain.BackColor
             Else
-                ' In plain-text mode the highlight lives in [hN] tags, so the tags are removed
-                ' instead of the colour.
+                ' Here the highlight lives in [hN] tags, so the tags are removed instead of the
+                ' colour.
                 txtMain.SelectedText = StripMarkupHighlighting(cRTF, txtMain.SelectedText)
             End If
             SceneDirty.Push(True)

@@ -188,11 +188,20 @@ Partial Friend Class frmEditor
         PasteClipboardToWindow()
     End Sub
 
+    ''' <summary>
+    ''' Plain text mode keeps formatting as markup tags in the text. Mono's rich text box writes no
+    ''' alignment or highlight into its RTF (and shows no highlight), so there these two are kept as
+    ''' [c], [r] and [hN] tags in the text too, which the saved markup keeps.
+    ''' </summary>
+    Private Function AlignAndHighlightAsTags() As Boolean
+        Return cProject.PlainTextMode OrElse LibLorbetoWin.App.App.IsMono()
+    End Function
+
     Private Sub tsbLeftAlign_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbLeftAlign.Click
         Try
             txtMain.SelectionAlignment = HorizontalAlignment.Left
             ' Left is the default, so stripping the alignment tags is enough and none is added.
-            If cProject.PlainTextMode Then
+            If AlignAndHighlightAsTags() Then
                 Dim theText As String = txtMain.SelectedText
                 theText = StripMarkupAlignment(cRTF, theText)
                 txtMain.SelectedText = theText
@@ -203,9 +212,9 @@ Partial Friend Class frmEditor
     Private Sub tsbAlignRight_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbAlignRight.Click
         Try
             txtMain.SelectionAlignment = HorizontalAlignment.Right
-            ' In plain text mode alignment also lives in the text as [r]...[/r]. Old alignment
-            ' tags are stripped first so tags never nest.
-            If cProject.PlainTextMode Then
+            ' Where alignment lives in the text as tags, it is [r]...[/r]. Old alignment tags are
+            ' stripped first so tags never nest.
+            If AlignAndHighlightAsTags() Then
                 Dim theText As String = txtMain.SelectedText
                 theText = StripMarkupAlignment(cRTF, theText)
                 theText = "[r]" & theText & "[/r]"
@@ -219,7 +228,7 @@ Partial Friend Class frmEditor
         Try
             txtMain.SelectionAlignment = HorizontalAlignment.Center
             ' Same as right alignment, using [c]...[/c].
-            If cProject.PlainTextMode Then
+            If AlignAndHighlightAsTags() Then
                 Dim theText As String = txtMain.SelectedText
                 theText = StripMarkupAlignment(cRTF, theText)
                 theText = "[c]" & theText & "[/c]"

@@ -30,6 +30,23 @@ Public Class FrmEditorTests
         Return Q.SceneByChIDAndIndex(Q.Chapters.ChapterByIndex(1).ID, 1).Markup
     End Function
 
+    ' Under Mono the box writes no alignment or highlight into its RTF: a centred and a highlighted
+    ' word are kept as tags through a save, the scene's reopening and another save.
+    <Fact>
+    Public Sub AlignmentAndHighlight_SurviveSaveAndReopen()
+        WithEditor(Sub(P, Sc) Return,
+            Sub(Ed, File, ScID)
+                Ed.txtMain.Select(0, 6)
+                Ed.tsbAlignCentre.PerformClick()
+                Ed.txtMain.Select(Ed.txtMain.TextLength - 6, 5)
+                Ed.tsmHighlight.DropDownItems(0).PerformClick()
+                Ed.cmdSave.PerformClick()
+                Ed.EditScene(ScID)
+                Ed.cmdSave.PerformClick()
+                Assert.Matches("^\[c\]Edmund\[/c\] came to the town on a wet \[h\d\]night\[/h\d\]\.$", SavedMarkup(File))
+            End Sub)
+    End Sub
+
     ' Marking known names and turning spelling off and on set the box's RTF from its own RTF
     ' through a rich text box; under Mono that must not add an empty line each time.
     <Fact>
