@@ -1,0 +1,87 @@
+Imports LibYW7
+Imports Xunit
+
+''' <summary>The scene editor on the small project's first scene, opened from the main window.</summary>
+Public Class FrmEditorTests
+
+    ''' <summary>
+    ''' Opens the first scene in the editor as the main window does and runs Body with the editor,
+    ''' the project file and the scene's ID. Prepare may change the project before it is saved.
+    ''' </summary>
+    Private Shared Sub WithEditor(Prepare As Action(Of clsProject, clsScene), Body As Action(Of yWriter7.frmEditor, String, Integer))
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Sc As clsScene = P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1)
+        Prepare(P, Sc)
+        Assert.True(P.CriticalSave)
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                frm.EditScene(Sc.ID)
+                Application.DoEvents()
+                Using Ed As yWriter7.frmEditor = Application.OpenForms.OfType(Of yWriter7.frmEditor).Single
+             Body(Ed, P.FileWithPath, Sc.ID)
+                End Using
+            End Sub)
+    End Sub
+
+    ''' <summary>The first scene's markup as the project file holds it.</summary>
+    Private Shared Function SavedMarkup(File As String) As String
+        Dim Q As New clsProject
+        Assert.True(Q.LoadProjV7(File))
+        Return Q.SceneByChIDAndIndex(Q.Chapters.ChapterByIndex(1).ID, 1).Markup
+    End Function
+
+    ' Under Mono the box writes no alignment or highlight into its RTF: a centred and a highlighted
+    ' word are kept as tags through a save, the scene's reopening and another save.
+    <Fact>
+    Public Sub AlignmentAndHighlight_SurviveSaveAndReopen()
+        WithEditor(Sub(P, Sc) Return,
+            Sub(Ed, File, ScID)
+                Ed.txtMain.Select(0, 6)
+                Ed.tsbAlignCentre.PerformClick()
+                Ed.txtMain.Select(Ed.txtMain.TextLength - 6, 5)
+                Ed.tsmHighlight.DropDownItems(0).PerformClick()
+                Ed.cmdSave.PerformClick()
+                Ed.EditScene(ScID)
+                Ed.cmdSave.PerformClick()
+                Assert.Matches("^\[c\]Edmund\[/c\] came to the town on a wet \[h\d\]night\[/h\d\]\.$", SavedMarkup(File))
+            End Sub)
+    End Sub
+
+    ' Marking known names and turning spelling off and on set the box's RTF from its own RTF
+    ' through a rich text box; under Mono that must not add an empty line each time.
+    <Fact>
+    Public Sub MarkingNamesAndSpelling_AddNoEmptyLine()
+        WithEditor(Sub(P, Sc) Return,
+            Sub(Ed, File, ScID)
+                Dim Before As String = Ed.txtMain.Text
+                Ed.mnuMarkKnownChar_Click(Nothing, Nothing)
+                Ed.mnuMarkKnownChar_Click(Nothing, Nothing)
+                Ed.mnuSpellingOn_Click(Nothing, Nothing)
+                Ed.mnuSpellingOn_Click(Nothing, Nothing)
+                Assert.Equal(Before, Ed.txtMain.Text)
+                Ed.cmdSave.PerformClick()
+                Assert.Equal("Edmund came to the town on a wet night.", SavedMarkup(File))
+            End Sub)
+    End Sub
+
+    ' Each record tab's list of the scene's records shows its first row, selected, once the tab is
+    ' shown: under Mono the list's panel takes its size only then.
+    <Fact>
+    Public Sub RecordTabs_ShowTheScenesRows()
+        WithEditor(Sub(P, Sc)
+                Sc.AddLocationByID(P.AddNewLocation)
+                Sc.AddItemByID(P.AddNewItem)
+            End Sub,
+            Sub(Ed, File, ScID)
+                For Each Tab As (Page As TabPage, List As LibLorbetoControls.CustomControls.SJList) In
+                        {(Ed.TabCharacters, Ed.ListCharUsed), (Ed.TabLocations, Ed.ListLocUsed), (Ed.TabItems, Ed.ListItemsUsed)}
+                    Ed.TabControlMain.SelectedTab = Tab.Page
+                    Application.DoEvents()
+                    Tab.List.Items(0).Selected = True
+                    Tab.List.RedrawBody()
+                    Dim Shown As Bitmap = Tab.List.Controls(0).Controls.OfType(Of PictureBox).Single.BackgroundImage
+                    Assert.Contains(Tab.List.UnfocusedRowBG.ToArgb, Enumerable.Range(0, Shown.Height).Select(Function(Y) Shown.GetPixel(2, Y).ToArgb))
+                Next
+            End Sub)
+    End Sub
+End Class
