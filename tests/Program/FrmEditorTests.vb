@@ -18,7 +18,7 @@ Public Class FrmEditorTests
                 frm.EditScene(Sc.ID)
                 Application.DoEvents()
                 Using Ed As yWriter7.frmEditor = Application.OpenForms.OfType(Of yWriter7.frmEditor).Single
-             Body(Ed, P.FileWithPath, Sc.ID)
+                    Body(Ed, P.FileWithPath, Sc.ID)
                 End Using
             End Sub)
     End Sub
@@ -69,9 +69,9 @@ Public Class FrmEditorTests
     <Fact>
     Public Sub RecordTabs_ShowTheScenesRows()
         WithEditor(Sub(P, Sc)
-                Sc.AddLocationByID(P.AddNewLocation)
-                Sc.AddItemByID(P.AddNewItem)
-            End Sub,
+                       Sc.AddLocationByID(P.AddNewLocation)
+                       Sc.AddItemByID(P.AddNewItem)
+                   End Sub,
             Sub(Ed, File, ScID)
                 For Each Tab As (Page As TabPage, List As LibLorbetoControls.CustomControls.SJList) In
                         {(Ed.TabCharacters, Ed.ListCharUsed), (Ed.TabLocations, Ed.ListLocUsed), (Ed.TabItems, Ed.ListItemsUsed)}
@@ -84,4 +84,5 @@ Public Class FrmEditorTests
                 Next
             End Sub)
     End Sub
+
 End Class
