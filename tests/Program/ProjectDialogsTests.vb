@@ -34,9 +34,8 @@ Public Class ProjectDialogsTests
     Public Sub CreatedProjectCssIsTheOneTheEbookExportTakes()
         Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
         Dim OldPath As String = ProjectTests.StandInOpener("exit 0")
-        Using F As New yWriter7.frmProjectSettings(P), Closer As New Timer With {.Interval = 100, .Enabled = True}
-            ' Answers the message box the button shows.
-            AddHandler Closer.Tick, Sub() Application.OpenForms.OfType(Of Form).Where(Function(M) M.Modal).ToList.ForEach(Sub(M) M.Close())
+        ' The message box the button shows is closed.
+        Using F As New yWriter7.frmProjectSettings(P), Closer As Timer = MainWindow.AnswerDialogs()
             F.Show()
             F.TabControl1.SelectedTab = F.TabPage6
             F.cmdWriteCSS.PerformClick()
