@@ -399,9 +399,8 @@ Partial Friend Class frmMain
                             rtbBody.SelectAll()
                             rtbBody.SelectionAlignment = HorizontalAlignment.Center
                             rtbBody.SelectionFont = New Font(FontName, FontSize)
-
+                            rtbContent.SelectedRtf = rtbBody.Rtf
                         End If
-                        rtbContent.SelectedRtf = rtbBody.Rtf
                     End If
 
                     Markup = cParse.MarkupWithParsedVars(Scene, New clsCollection(Of String), eFinalExportType.ForRTF, "")

@@ -74,6 +74,26 @@ Public Class FrmMainCommandTests
         Assert.Equal(1, Text.Split({"* * *"}, StringSplitOptions.None).Length - 1)
     End Sub
 
+    ''' <summary>A scene appended to the previous one is exported with no divider and no second chapter heading.</summary>
+    <Fact>
+    Public Sub RtfExportOfChaptersAddsNothingBeforeAnAppendedScene()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Ch1 As clsChapter = P.Chapters.ChapterByIndex(1)
+        P.SceneByChIDAndIndex(Ch1.ID, 2).AppendToPrevious = True
+        Assert.True(P.CriticalSave)
+        Dim Rtf As String = IO.Path.Combine(P.ProjectPath, "Chapter 1.rtf")
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                frm.SJLChapters.Items(Ch1.ID.ToString).Selected = True
+                Using MainWindow.AnswerDialogs(Rtf)
+                    frm.ToRTFToolStripMenuItem.PerformClick()
+                End Using
+            End Sub)
+        Dim Text As String = IO.File.ReadAllText(Rtf)
+        Assert.Contains("The inn was full of", Text)
+        Assert.Equal(1, Text.Split({"Chapter 1"}, StringSplitOptions.None).Length - 1)
+    End Sub
+
     ''' <summary>With drag operations disabled, dragging the last chapter or scene onto the first moves nothing.</summary>
     <Fact>
     Public Sub DisabledDragLeavesChaptersAndScenesInOrder()
