@@ -347,10 +347,12 @@ Partial Friend Class frmMain
                     ctxRemoveSJ.Enabled = True
                     ctxSetVPSJ.Enabled = True
                     ctxCopySJ.Enabled = True
+                    ctxAddToAllSelectedScenes.Enabled = True
                 End If
             End If
 
             If Clipboard.ContainsText Then ctxPasteSJ.Enabled = True
+            ctxAddNewSJ.Enabled = True
 
             ' This resets any enabling done above. The viewpoint entry shows only for the
             ' used-character list when it has more than one row and scenes are selected.

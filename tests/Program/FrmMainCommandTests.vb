@@ -276,6 +276,42 @@ Public Class FrmMainCommandTests
     End Sub
 
     ''' <summary>
+    ''' The scene tab's record lists' right-click menu: "Add to all selected scenes" from "All
+    ''' Characters" adds the selected character to both selected scenes, and "Add new" adds a location.
+    ''' </summary>
+    <Fact>
+    Public Sub SceneRecordListsMenu_AddToAllSelectedScenesAndAddNew()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Rosa As Integer = P.AddNewChar
+        P.CharByID(Rosa).Title = "Rosa"
+        Assert.True(P.CriticalSave)
+        Dim file As String = P.FileWithPath
+        MainWindow.WithMainWindow(file,
+            Sub(frm)
+                Dim Scenes As Integer() = {CInt(frm.SJLScenes.Items(0).Key), CInt(frm.SJLScenes.Items(1).Key)}
+                frm.SJLScenes.Items(0).Selected = True
+                frm.SJLScenes.Items(1).Selected = True
+                frm.TabControlScene.SelectedTab = frm.tabSceneCharacters
+                SelectOnly(frm.SJLCharAll, Rosa)
+                For Each Clicked As (List As Control, Item As ToolStripMenuItem) In {(frm.SJLCharAll, frm.ctxAddToAllSelectedScenes), (frm.SJLLocAll, frm.ctxAddNewSJ)}
+                    Dim List As Control = Clicked.List
+                    ' A right-click: the window message that opens a control's context menu.
+                    Dim At As Point = List.PointToScreen(New Point(5, 5))
+                    Dim RightClick As Message = Message.Create(List.Handle, &H7B, List.Handle, New IntPtr(At.Y << 16 Or At.X))
+                    GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(List, {RightClick})
+                    Using MainWindow.AnswerDialogs("OK")
+                        Clicked.Item.PerformClick()
+                    End Using
+                    frm.ctxSJLRC.Close()
+                Next
+                ClickMenu(frm.mnuProject, frm.mnuSaveProj)
+                Dim Q As clsProject = Reload(file)
+                Assert.All(Scenes, Sub(ID) Assert.Contains(Rosa, Q.SceneByID(ID).CharIDs))
+                Assert.Equal(1, Q.Locations.Count)
+            End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Scene > Copy first line to scene description: selected scenes, then selected chapters, then
     ''' all scenes, adding to what is there (so the scenes the first two filled have it twice).
     ''' </summary>
