@@ -74,6 +74,26 @@ Public Class FrmMainCommandTests
         Assert.Equal(1, Text.Split({"* * *"}, StringSplitOptions.None).Length - 1)
     End Sub
 
+    ''' <summary>A scene appended to the previous one is exported with no divider and no second chapter heading.</summary>
+    <Fact>
+    Public Sub RtfExportOfChaptersAddsNothingBeforeAnAppendedScene()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Ch1 As clsChapter = P.Chapters.ChapterByIndex(1)
+        P.SceneByChIDAndIndex(Ch1.ID, 2).AppendToPrevious = True
+        Assert.True(P.CriticalSave)
+        Dim Rtf As String = IO.Path.Combine(P.ProjectPath, "Chapter 1.rtf")
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                frm.SJLChapters.Items(Ch1.ID.ToString).Selected = True
+                Using MainWindow.AnswerDialogs(Rtf)
+                    frm.ToRTFToolStripMenuItem.PerformClick()
+                End Using
+            End Sub)
+        Dim Text As String = IO.File.ReadAllText(Rtf)
+        Assert.Contains("The inn was full of", Text)
+        Assert.Equal(1, Text.Split({"Chapter 1"}, StringSplitOptions.None).Length - 1)
+    End Sub
+
     ''' <summary>With drag operations disabled, dragging the last chapter or scene onto the first moves nothing.</summary>
     <Fact>
     Public Sub DisabledDragLeavesChaptersAndScenesInOrder()
@@ -252,6 +272,42 @@ Public Class FrmMainCommandTests
                 Dim S As clsScene = Reload(file).SceneByID(Arrival)
                 Assert.Contains(Rosa, S.CharIDs)
                 Assert.Equal(Rosa, S.ViewPointID)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The scene tab's record lists' right-click menu: "Add to all selected scenes" from "All
+    ''' Characters" adds the selected character to both selected scenes, and "Add new" adds a location.
+    ''' </summary>
+    <Fact>
+    Public Sub SceneRecordListsMenu_AddToAllSelectedScenesAndAddNew()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Rosa As Integer = P.AddNewChar
+        P.CharByID(Rosa).Title = "Rosa"
+        Assert.True(P.CriticalSave)
+        Dim file As String = P.FileWithPath
+        MainWindow.WithMainWindow(file,
+            Sub(frm)
+                Dim Scenes As Integer() = {CInt(frm.SJLScenes.Items(0).Key), CInt(frm.SJLScenes.Items(1).Key)}
+                frm.SJLScenes.Items(0).Selected = True
+                frm.SJLScenes.Items(1).Selected = True
+                frm.TabControlScene.SelectedTab = frm.tabSceneCharacters
+                SelectOnly(frm.SJLCharAll, Rosa)
+                For Each Clicked As (List As Control, Item As ToolStripMenuItem) In {(frm.SJLCharAll, frm.ctxAddToAllSelectedScenes), (frm.SJLLocAll, frm.ctxAddNewSJ)}
+                    Dim List As Control = Clicked.List
+                    ' A right-click: the window message that opens a control's context menu.
+                    Dim At As Point = List.PointToScreen(New Point(5, 5))
+                    Dim RightClick As Message = Message.Create(List.Handle, &H7B, List.Handle, New IntPtr(At.Y << 16 Or At.X))
+                    GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(List, {RightClick})
+                    Using MainWindow.AnswerDialogs("OK")
+                        Clicked.Item.PerformClick()
+                    End Using
+                    frm.ctxSJLRC.Close()
+                Next
+                ClickMenu(frm.mnuProject, frm.mnuSaveProj)
+                Dim Q As clsProject = Reload(file)
+                Assert.All(Scenes, Sub(ID) Assert.Contains(Rosa, Q.SceneByID(ID).CharIDs))
+                Assert.Equal(1, Q.Locations.Count)
             End Sub)
     End Sub
 
