@@ -124,7 +124,7 @@ Partial Friend Class frmEditor
                 ' entries present, Count - 1 = 1, giving "Highlight 1", and the next one gets
                 ' "Highlight 2".
                 .Text = "Highlight " & tsmHighlight.DropDownItems.Count - 1
-                .Name = "colour_" & Index.ToString
+                .Name = "colour_" & (Index + 1).ToString
             End With
 
             ' New colours always go in just above the two fixed entries at the bottom, so they

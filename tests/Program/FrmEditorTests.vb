@@ -47,6 +47,21 @@ Public Class FrmEditorTests
             End Sub)
     End Sub
 
+    ' The font bar's "Highlight 1" writes the same [h1] tag as Ctrl+Shift+1, which the exports and
+    ' the highlights report read as the first colour.
+    <Fact>
+    Public Sub HighlightMenu_WritesTheKeysTag()
+        WithEditor(Sub(P, Sc) Return,
+            Sub(Ed, File, ScID)
+                Ed.txtMain.Select(0, 6)
+                Ed.tsmHighlight.DropDownItems(0).PerformClick()
+                Ed.txtMain.Select(Ed.txtMain.TextLength - 6, 5)
+                GetType(Control).GetMethod("OnKeyDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(Ed.txtMain, {New KeyEventArgs(Keys.Control Or Keys.Shift Or Keys.D1)})
+                Ed.cmdSave.PerformClick()
+                Assert.Equal("[h1]Edmund[/h1] came to the town on a wet [h1]night[/h1].", SavedMarkup(File))
+            End Sub)
+    End Sub
+
     ' Marking known names and turning spelling off and on set the box's RTF from its own RTF
     ' through a rich text box; under Mono that must not add an empty line each time.
     <Fact>
