@@ -192,7 +192,7 @@ Partial Friend Class frmEditor
 
             ''Create RTF code from the markup tab
             Dim t As String = rtbMarkup.Text
-            t = cRTF.MarkupToRtf(t, DefaultEditorFont, False)
+            t = MarkupToEditorRTF(t)
 
             ''Load the RTF code into the content tab
             txtMain.Rtf = t

@@ -409,7 +409,7 @@ Partial Class frmEditor
             If strArray.Length > 0 Then
                 cLog.Add("Truncating the selected scene, removing everything after the first marker.")
                 ' The current scene keeps only the text before the first marker.
-                txtMain.Rtf = cRTF.MarkupToRTF(strArray(0), DefaultEditorFont, False)
+                txtMain.Rtf = MarkupToEditorRTF(strArray(0))
 
                 Dim NewScene As clsScene
                 ' Parts are added from last to first, each at the position right after the current

@@ -358,11 +358,7 @@ Partial Friend Class frmEditor
                 If cProject.PlainTextMode Then
                     txtMain.Text = Scene.Markup
                 Else
-                    ' Under Mono alignment and highlights live as tags in the text: each [c], [r]
-                    ' and [hN] tag goes into the text as it is, as a raw RTF block, so saving keeps it.
-                    Dim Markup As String = Scene.Markup
-                    If AlignAndHighlightAsTags() Then Markup = System.Text.RegularExpressions.Regex.Replace(Markup, "\[/?(c|r|h\d*)\]", "<rtf>$0/rtf>", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-                    txtMain.Rtf = cRTF.MarkupToRTF(Markup, DefaultEditorFont, False)
+                    txtMain.Rtf = MarkupToEditorRTF(Scene.Markup)
                 End If
             End If
 

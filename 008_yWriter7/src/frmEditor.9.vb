@@ -197,6 +197,15 @@ Partial Friend Class frmEditor
         Return cProject.PlainTextMode OrElse LibLorbetoWin.App.App.IsMono()
     End Function
 
+    ''' <summary>
+    ''' Under Mono alignment and highlights live as tags in the text: each [c], [r] and [hN] tag goes
+    ''' into the text as it is, as a raw RTF block, so saving keeps it.
+    ''' </summary>
+    Private Function MarkupToEditorRTF(Markup As String) As String
+        If AlignAndHighlightAsTags() Then Markup = System.Text.RegularExpressions.Regex.Replace(Markup, "\[/?(c|r|h\d*)\]", "<rtf>$0/rtf>", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        Return cRTF.MarkupToRTF(Markup, DefaultEditorFont, False)
+    End Function
+
     Private Sub tsbLeftAlign_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbLeftAlign.Click
         Try
             txtMain.SelectionAlignment = HorizontalAlignment.Left

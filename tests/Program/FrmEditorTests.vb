@@ -62,6 +62,32 @@ Public Class FrmEditorTests
             End Sub)
     End Sub
 
+    ' Scene > Split scene on '* * *' keeps the centred paragraph before the marker centred.
+    <Fact>
+    Public Sub SplitScene_KeepsAlignment()
+        WithEditor(Sub(P, Sc) Sc.Markup = "[c]Edmund came.[/c]" & vbLf & "* * *" & vbLf & "Later.",
+            Sub(Ed, File, ScID)
+                Using MainWindow.AnswerDialogs("Yes")
+                    Ed.mnuSplitScene0.PerformClick()
+                End Using
+                Ed.cmdSave.PerformClick()
+                Assert.Equal("[c]Edmund came.[/c]", SavedMarkup(File))
+            End Sub)
+    End Sub
+
+    ' The Raw Markup tab's Store keeps a centred paragraph centred.
+    <Fact>
+    Public Sub RawMarkupStore_KeepsAlignment()
+        WithEditor(Sub(P, Sc) Sc.Markup = "[c]Edmund came to the town on a wet night.[/c]",
+            Sub(Ed, File, ScID)
+                Ed.TabControlMain.SelectedTab = Ed.tabMarkup
+                Application.DoEvents()
+                Ed.cmdStore.PerformClick()
+                Ed.cmdSave.PerformClick()
+                Assert.Equal("[c]Edmund came to the town on a wet night.[/c]", SavedMarkup(File))
+            End Sub)
+    End Sub
+
     ' Marking known names and turning spelling off and on set the box's RTF from its own RTF
     ' through a rich text box; under Mono that must not add an empty line each time.
     <Fact>
