@@ -119,7 +119,7 @@ Partial Class frmEditor
         End If
         ' Copy effect because the record is being linked into the scene. The "All" lists use Move
         ' because the record leaves the scene.
-        HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, Nothing, MakeSceneIDCollection, cProject, DraggingWhat)
+        HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, Nothing, MakeSceneIDCollection, cProject, eRecord.AddChar)
 
         DraggingWhat = eRecord.NotSet
     End Sub
@@ -157,7 +157,7 @@ Partial Class frmEditor
             e.Effect = DragDropEffects.None
             Exit Sub
         End If
-        HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, Nothing, MakeSceneIDCollection, cProject, DraggingWhat)
+        HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, Nothing, MakeSceneIDCollection, cProject, eRecord.AddItem)
         DraggingWhat = eRecord.NotSet
     End Sub
 
@@ -166,7 +166,7 @@ Partial Class frmEditor
             e.Effect = DragDropEffects.None
             Exit Sub
         End If
-        HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, Nothing, MakeSceneIDCollection, cProject, DraggingWhat)
+        HandleRecordsDrop(DragHandler, sender, e, DragDropEffects.Copy, Nothing, MakeSceneIDCollection, cProject, eRecord.AddLoc)
 
         DraggingWhat = eRecord.NotSet
     End Sub

@@ -85,4 +85,26 @@ Public Class FrmEditorTests
             End Sub)
     End Sub
 
+    ' A character, a location and an item dragged from the "All" lists onto the scene's lists are
+    ' added to the scene.
+    <Fact>
+    Public Sub RecordsDraggedFromAllLists_AreAddedToTheScene()
+        Dim IDs() As Integer = Nothing
+        WithEditor(Sub(P, Sc) IDs = {P.AddNewChar, P.AddNewLocation, P.AddNewItem},
+            Sub(Ed, File, ScID)
+                Dim Drag As New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+                For Each L As (All As LibLorbetoControls.CustomControls.SJList, Used As LibLorbetoControls.CustomControls.SJList, ID As Integer) In
+                        {(Ed.ListCharAll, Ed.ListCharUsed, IDs(0)), (Ed.ListLocAll, Ed.ListLocUsed, IDs(1)), (Ed.ListItemsAll, Ed.ListItemsUsed, IDs(2))}
+                    L.All.FocusRowByKey(L.ID.ToString)
+                    GetType(yWriter7.frmEditor).GetMethod(L.All.Name & "_ItemDrag", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ed, {L.All, Drag})
+                    GetType(yWriter7.frmEditor).GetMethod(L.Used.Name & "_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ed, {L.Used, Drag})
+                Next
+                Ed.cmdSave.PerformClick()
+                Dim Q As New clsProject
+                Assert.True(Q.LoadProjV7(File))
+                Dim S As clsScene = Q.SceneByID(ScID)
+                Assert.Equal({IDs(0), IDs(1), IDs(2)}, {S.CharIDs.Last, S.LocIDs.LastOrDefault, S.ItemIDs.LastOrDefault})
+            End Sub)
+    End Sub
+
 End Class
