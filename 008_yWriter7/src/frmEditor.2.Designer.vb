@@ -572,7 +572,7 @@ Partial Class frmEditor
         Me.cmbViewpoint.Cursor = System.Windows.Forms.Cursors.Default
         Me.cmbViewpoint.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbViewpoint.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.cmbViewpoint.Location = New System.Drawing.Point(164, 341)
+        Me.cmbViewpoint.Location = New System.Drawing.Point(164, 401)
         Me.cmbViewpoint.Margin = New System.Windows.Forms.Padding(4, 9, 4, 4)
         Me.cmbViewpoint.MaxDropDownItems = 12
         Me.cmbViewpoint.Name = "cmbViewpoint"
@@ -588,7 +588,7 @@ Partial Class frmEditor
         Me.cmdEditChar.BackColor = System.Drawing.SystemColors.Control
         Me.cmdEditChar.Cursor = System.Windows.Forms.Cursors.Default
         Me.cmdEditChar.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.cmdEditChar.Location = New System.Drawing.Point(509, 339)
+        Me.cmdEditChar.Location = New System.Drawing.Point(509, 399)
         Me.cmdEditChar.Margin = New System.Windows.Forms.Padding(4)
         Me.cmdEditChar.Name = "cmdEditChar"
         Me.cmdEditChar.RightToLeft = System.Windows.Forms.RightToLeft.No

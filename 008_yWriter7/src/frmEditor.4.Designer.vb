@@ -690,7 +690,7 @@ Partial Class frmEditor
         'Label5
         '
         Me.Label5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.Label5.Location = New System.Drawing.Point(17, 344)
+        Me.Label5.Location = New System.Drawing.Point(17, 404)
         Me.Label5.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(139, 20)
@@ -707,7 +707,7 @@ Partial Class frmEditor
         Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel5.Controls.Add(Me.txtCharNotes, 0, 0)
         Me.TableLayoutPanel5.Controls.Add(Me.txtCharDesc, 0, 0)
-        Me.TableLayoutPanel5.Location = New System.Drawing.Point(9, 154)
+        Me.TableLayoutPanel5.Location = New System.Drawing.Point(9, 214)
         Me.TableLayoutPanel5.Margin = New System.Windows.Forms.Padding(4)
         Me.TableLayoutPanel5.Name = "TableLayoutPanel5"
         Me.TableLayoutPanel5.RowCount = 1
@@ -718,7 +718,7 @@ Partial Class frmEditor
         'Label7
         '
         Me.Label7.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.Label7.Location = New System.Drawing.Point(530, 117)
+        Me.Label7.Location = New System.Drawing.Point(530, 177)
         Me.Label7.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(122, 28)
@@ -729,7 +729,7 @@ Partial Class frmEditor
         'Label6
         '
         Me.Label6.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.Label6.Location = New System.Drawing.Point(22, 117)
+        Me.Label6.Location = New System.Drawing.Point(22, 177)
         Me.Label6.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(149, 28)
@@ -740,7 +740,7 @@ Partial Class frmEditor
         'lblSelectedCharTitle
         '
         Me.lblSelectedCharTitle.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.lblSelectedCharTitle.Location = New System.Drawing.Point(176, 117)
+        Me.lblSelectedCharTitle.Location = New System.Drawing.Point(176, 177)
         Me.lblSelectedCharTitle.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.lblSelectedCharTitle.Name = "lblSelectedCharTitle"
         Me.lblSelectedCharTitle.Size = New System.Drawing.Size(211, 28)
@@ -751,7 +751,7 @@ Partial Class frmEditor
         '
         Me.lblSelectedCharFullName.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.lblSelectedCharFullName.Location = New System.Drawing.Point(660, 117)
+        Me.lblSelectedCharFullName.Location = New System.Drawing.Point(660, 177)
         Me.lblSelectedCharFullName.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.lblSelectedCharFullName.Name = "lblSelectedCharFullName"
         Me.lblSelectedCharFullName.Size = New System.Drawing.Size(277, 28)
@@ -762,7 +762,7 @@ Partial Class frmEditor
         '
         Me.lblSelectedCharID.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.lblSelectedCharID.BackColor = System.Drawing.Color.White
-        Me.lblSelectedCharID.Location = New System.Drawing.Point(420, 118)
+        Me.lblSelectedCharID.Location = New System.Drawing.Point(420, 178)
         Me.lblSelectedCharID.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.lblSelectedCharID.Name = "lblSelectedCharID"
         Me.lblSelectedCharID.Size = New System.Drawing.Size(15, 20)
@@ -786,7 +786,7 @@ Partial Class frmEditor
         Me.TableLayoutPanel4.Padding = New System.Windows.Forms.Padding(4)
         Me.TableLayoutPanel4.RowCount = 1
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel4.Size = New System.Drawing.Size(1016, 105)
+        Me.TableLayoutPanel4.Size = New System.Drawing.Size(1016, 165)
         Me.TableLayoutPanel4.TabIndex = 33
         '
         'ListCharUsed

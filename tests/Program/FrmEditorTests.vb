@@ -107,4 +107,19 @@ Public Class FrmEditorTests
             End Sub)
     End Sub
 
+    ' Under Mono the Characters tab is laid out 22 px shorter than designed and its two lists are
+    ' the only controls that shrink: each still has room for four rows below its header.
+    <Fact>
+    Public Sub CharacterLists_ShowSeveralRows()
+        WithEditor(Sub(P, Sc) Return,
+            Sub(Ed, File, ScID)
+                Ed.TabControlMain.SelectedTab = Ed.TabCharacters
+                Application.DoEvents()
+                For Each List As LibLorbetoControls.CustomControls.SJList In {Ed.ListCharUsed, Ed.ListCharAll}
+                    Dim View As PictureBox = List.Controls(0).Controls.OfType(Of PictureBox).Single
+                    Assert.InRange(List.RowIndexAt(View.Height), 3, Integer.MaxValue)
+                Next
+            End Sub)
+    End Sub
+
 End Class
