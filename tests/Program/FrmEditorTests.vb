@@ -126,4 +126,41 @@ Public Class FrmEditorTests
             End Sub)
     End Sub
 
+    ' A character, a location and an item dragged from the "All" lists onto the scene's lists are
+    ' added to the scene.
+    <Fact>
+    Public Sub RecordsDraggedFromAllLists_AreAddedToTheScene()
+        Dim IDs() As Integer = Nothing
+        WithEditor(Sub(P, Sc) IDs = {P.AddNewChar, P.AddNewLocation, P.AddNewItem},
+            Sub(Ed, File, ScID)
+                Dim Drag As New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+                For Each L As (All As LibLorbetoControls.CustomControls.SJList, Used As LibLorbetoControls.CustomControls.SJList, ID As Integer) In
+                        {(Ed.ListCharAll, Ed.ListCharUsed, IDs(0)), (Ed.ListLocAll, Ed.ListLocUsed, IDs(1)), (Ed.ListItemsAll, Ed.ListItemsUsed, IDs(2))}
+                    L.All.FocusRowByKey(L.ID.ToString)
+                    GetType(yWriter7.frmEditor).GetMethod(L.All.Name & "_ItemDrag", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ed, {L.All, Drag})
+                    GetType(yWriter7.frmEditor).GetMethod(L.Used.Name & "_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ed, {L.Used, Drag})
+                Next
+                Ed.cmdSave.PerformClick()
+                Dim Q As New clsProject
+                Assert.True(Q.LoadProjV7(File))
+                Dim S As clsScene = Q.SceneByID(ScID)
+                Assert.Equal({IDs(0), IDs(1), IDs(2)}, {S.CharIDs.Last, S.LocIDs.LastOrDefault, S.ItemIDs.LastOrDefault})
+            End Sub)
+    End Sub
+
+    ' Under Mono the Characters tab is laid out 22 px shorter than designed and its two lists are
+    ' the only controls that shrink: each still has room for four rows below its header.
+    <Fact>
+    Public Sub CharacterLists_ShowSeveralRows()
+        WithEditor(Sub(P, Sc) Return,
+            Sub(Ed, File, ScID)
+                Ed.TabControlMain.SelectedTab = Ed.TabCharacters
+                Application.DoEvents()
+                For Each List As LibLorbetoControls.CustomControls.SJList In {Ed.ListCharUsed, Ed.ListCharAll}
+                    Dim View As PictureBox = List.Controls(0).Controls.OfType(Of PictureBox).Single
+                    Assert.InRange(List.RowIndexAt(View.Height), 3, Integer.MaxValue)
+                Next
+            End Sub)
+    End Sub
+
 End Class
