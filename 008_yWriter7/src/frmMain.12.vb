@@ -543,9 +543,9 @@ Partial Class frmMain
             ' is not changed while it is being enumerated. Scenes with empty content are never
             ' compared.
             For Each aScene In cProject.Scenes
-                If (aScene.Markup <> "Delete" And aScene.Markup <> "") Then
+                If (aScene.Markup <> "Delete" And aScene.Markup <> "") And Not cProject.ChapterThatOwns(aScene.ID).IsTrash Then
                     For Each bScene In cProject.Scenes
-                        If aScene.ID <> bScene.ID Then
+                        If aScene.ID <> bScene.ID And Not cProject.ChapterThatOwns(bScene.ID).IsTrash Then
                             ' Leading and trailing whitespace is ignored when comparing content.
                             ' When descriptions are the same length, aScene is marked and bScene
                             ' kept.
@@ -568,7 +568,7 @@ Partial Class frmMain
                 For ScInd = cChapter.SceneCount To 1 Step -1
                     Dim ScID As Integer = cProject.SceneByChIDAndIndex(cChapter.ID, ScInd).ID
                     aScene = cProject.SceneByID(ScID)
-                    If aScene.Markup = "Delete" Then
+                    If aScene.Markup = "Delete" And Not cChapter.IsTrash Then
                         Call cProject.DeleteSceneByID(ScID)
                     End If
                 Next

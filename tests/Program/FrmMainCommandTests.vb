@@ -55,6 +55,32 @@ Public Class FrmMainCommandTests
         Assert.Equal({"Edmund came to the town on a wet night.", "The inn was full of [b]noise[/b]."}, Left)
     End Sub
 
+    ''' <summary>
+    ''' Both scenes of a chapter cloned and the first clone deleted to Trash: the live scene is no
+    ''' duplicate of that copy and stays in its chapter, and one of the live pair goes to Trash.
+    ''' </summary>
+    <Fact>
+    Public Sub DeleteDuplicateScenesLeavesTheLiveSceneOfACopyInTrash()
+        Dim file As String = ProjectTests.SmallProject(ProjectTests.NewFolder()).FileWithPath
+        MainWindow.WithMainWindow(file,
+            Sub(frm)
+                frm.SJLScenes.Items(0).Selected = True
+                frm.SJLScenes.Items(1).Selected = True
+                frm.DuplicateThisSceneToolStripMenuItem.PerformClick()
+                Settle()
+                SelectOnly(frm.SJLScenes, CInt(frm.SJLScenes.Items(2).Key))
+                Using MainWindow.AnswerDialogs("Yes")
+                    frm.mnuRemoveScene.PerformClick()
+                End Using
+                Using MainWindow.AnswerDialogs("Yes", "OK")
+                    frm.DeleteDuplicateScenesToolStripMenuItem.PerformClick()
+                End Using
+            End Sub)
+        Dim Q As clsProject = Reload(file)
+        Assert.Equal({"Arrival", "The inn"}, SceneTitles(Q, Q.Chapters.ChapterByIndex(1)))
+        Assert.Equal({"Arrival", "The inn"}, SceneTitles(Q, Q.TrashChapter))
+    End Sub
+
     ''' <summary>Of two exported chapters, only the scenes inside the first are parted by a divider.</summary>
     <Fact>
     Public Sub RtfExportOfChaptersPutsDividersOnlyBetweenScenesOfAChapter()
