@@ -113,6 +113,7 @@ Partial Friend Class frmMain
                 newChap.Tags = theID
                 ChCollection.Add(newChap)
             Next
+            UpdateChapterSortOrder(cProject)
             'Load scenes
             ' The new ID of a donor character, item or location, by its old ID; an ID with no
             ' entry (a record already present) stays as it is.
@@ -156,14 +157,14 @@ Partial Friend Class frmMain
                 Else
                     For Each ch As clsChapter In ChCollection
                         'replace old chapter ID with new one in case this is the chapter the scene belongs to
-                        If donScene.BelongsToChID = ch.ID Then donScene.BelongsToChID = CInt(ch.Tags)
+                        If donScene.BelongsToChID = ch.ID Then donScene.BelongsToChID = CInt(ch.Tags) : Exit For
                     Next
                 End If
 
                 ' Same approach as chapters: zero the ID so a new one is given, with the old ID
                 ' kept in NewScene.ID.
                 donScene.ID = 0
-                cProject.AddSceneToProjectAndChapter(donScene, donScene.BelongsToChID)
+                If ChCollection.Count = 0 Then cProject.AddSceneToProjectAndChapter(donScene, donScene.BelongsToChID) Else cProject.Scenes.AddScene(donScene)
                 theID = donScene.ID
                 NewScene.Tags = theID 'handle new chapter IDs later
                 ScnCollection.Add(NewScene)

@@ -164,6 +164,35 @@ Public Class FrmMainCommandTests
         Assert.Equal(3, Q.Chars.Count)
     End Sub
 
+    ''' <summary>
+    ''' A donor of three chapters appended after the project's chapters: each keeps only its own
+    ''' scenes, in donor order, and the chapters are numbered in their new order.
+    ''' </summary>
+    <Fact>
+    Public Sub AppendPutsEachDonorSceneInItsOwnChapterAfterTheProjects()
+        Dim file As String = ProjectTests.SmallProject(ProjectTests.NewFolder()).FileWithPath
+        Dim D As New clsProject
+        Assert.True(D.CreateEmptyProject(IO.Path.Combine(ProjectTests.NewFolder(), "Donor.yw7")))
+        For Each Part As String In {"A", "B", "C"}
+            Dim Ch As Integer = D.AddNewChapter
+            D.ChapterByID(Ch).Title = "Part " & Part
+            D.ChapterByID(Ch).SortOrder = D.ChapterCount
+            D.SceneByID(D.AddNewScene(Ch)).Title = Part & "1"
+            D.SceneByID(D.AddNewScene(Ch)).Title = Part & "2"
+        Next
+        Assert.True(D.CriticalSave)
+        MainWindow.WithMainWindow(file,
+            Sub(frm)
+                Using MainWindow.AnswerDialogs(D.FileWithPath)
+                    frm.AppendYWriter5ProjectToolStripMenuItem.PerformClick()
+                End Using
+            End Sub)
+        Dim Q As clsProject = Reload(file)
+        Assert.Equal({"Chapter 1", "Chapter 2", "Part A", "Part B", "Part C"}, Q.ChaptersAsList.Select(Function(C) C.Title))
+        Assert.Equal({"A1 A2", "B1 B2", "C1 C2"}, Q.ChaptersAsList.Skip(2).Select(Function(C) String.Join(" ", SceneTitles(Q, C))))
+        Assert.Equal({1, 2, 3, 4, 5}, Q.ChaptersAsList.Select(Function(C) C.SortOrder))
+    End Sub
+
     ''' <summary>Lets the window's update queue (a 250 ms timer) run.</summary>
     Private Shared Sub Settle()
         Dim Until As Date = Now.AddMilliseconds(800)
