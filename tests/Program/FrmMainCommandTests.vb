@@ -55,6 +55,32 @@ Public Class FrmMainCommandTests
         Assert.Equal({"Edmund came to the town on a wet night.", "The inn was full of [b]noise[/b]."}, Left)
     End Sub
 
+    ''' <summary>
+    ''' Both scenes of a chapter cloned and the first clone deleted to Trash: the live scene is no
+    ''' duplicate of that copy and stays in its chapter, and one of the live pair goes to Trash.
+    ''' </summary>
+    <Fact>
+    Public Sub DeleteDuplicateScenesLeavesTheLiveSceneOfACopyInTrash()
+        Dim file As String = ProjectTests.SmallProject(ProjectTests.NewFolder()).FileWithPath
+        MainWindow.WithMainWindow(file,
+            Sub(frm)
+                frm.SJLScenes.Items(0).Selected = True
+                frm.SJLScenes.Items(1).Selected = True
+                frm.DuplicateThisSceneToolStripMenuItem.PerformClick()
+                Settle()
+                SelectOnly(frm.SJLScenes, CInt(frm.SJLScenes.Items(2).Key))
+                Using MainWindow.AnswerDialogs("Yes")
+                    frm.mnuRemoveScene.PerformClick()
+                End Using
+                Using MainWindow.AnswerDialogs("Yes", "OK")
+                    frm.DeleteDuplicateScenesToolStripMenuItem.PerformClick()
+                End Using
+            End Sub)
+        Dim Q As clsProject = Reload(file)
+        Assert.Equal({"Arrival", "The inn"}, SceneTitles(Q, Q.Chapters.ChapterByIndex(1)))
+        Assert.Equal({"Arrival", "The inn"}, SceneTitles(Q, Q.TrashChapter))
+    End Sub
+
     ''' <summary>Of two exported chapters, only the scenes inside the first are parted by a divider.</summary>
     <Fact>
     Public Sub RtfExportOfChaptersPutsDividersOnlyBetweenScenesOfAChapter()
@@ -156,6 +182,35 @@ Public Class FrmMainCommandTests
         Assert.Equal({"Tam's house", "Ilse's house"}, S.LocIDs.Select(Function(ID) Q.LocationByID(ID).Title))
         Assert.Equal({"Tam's key", "Ilse's key"}, S.ItemIDs.Select(Function(ID) Q.ItemByID(ID).Title))
         Assert.Equal(3, Q.Chars.Count)
+    End Sub
+
+    ''' <summary>
+    ''' A donor of three chapters appended after the project's chapters: each keeps only its own
+    ''' scenes, in donor order, and the chapters are numbered in their new order.
+    ''' </summary>
+    <Fact>
+    Public Sub AppendPutsEachDonorSceneInItsOwnChapterAfterTheProjects()
+        Dim file As String = ProjectTests.SmallProject(ProjectTests.NewFolder()).FileWithPath
+        Dim D As New clsProject
+        Assert.True(D.CreateEmptyProject(IO.Path.Combine(ProjectTests.NewFolder(), "Donor.yw7")))
+        For Each Part As String In {"A", "B", "C"}
+            Dim Ch As Integer = D.AddNewChapter
+            D.ChapterByID(Ch).Title = "Part " & Part
+            D.ChapterByID(Ch).SortOrder = D.ChapterCount
+            D.SceneByID(D.AddNewScene(Ch)).Title = Part & "1"
+            D.SceneByID(D.AddNewScene(Ch)).Title = Part & "2"
+        Next
+        Assert.True(D.CriticalSave)
+        MainWindow.WithMainWindow(file,
+            Sub(frm)
+                Using MainWindow.AnswerDialogs(D.FileWithPath)
+                    frm.AppendYWriter5ProjectToolStripMenuItem.PerformClick()
+                End Using
+            End Sub)
+        Dim Q As clsProject = Reload(file)
+        Assert.Equal({"Chapter 1", "Chapter 2", "Part A", "Part B", "Part C"}, Q.ChaptersAsList.Select(Function(C) C.Title))
+        Assert.Equal({"A1 A2", "B1 B2", "C1 C2"}, Q.ChaptersAsList.Skip(2).Select(Function(C) String.Join(" ", SceneTitles(Q, C))))
+        Assert.Equal({1, 2, 3, 4, 5}, Q.ChaptersAsList.Select(Function(C) C.SortOrder))
     End Sub
 
     ''' <summary>Lets the window's update queue (a 250 ms timer) run.</summary>
