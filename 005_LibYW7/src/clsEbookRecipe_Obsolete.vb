@@ -326,7 +326,7 @@ Public Class clsEbookRecipe_Obsolete
     Dim Sett As clsSetting
     Dim mySet As New clsSettings
 
-    cFields.Collection("ExporterTags").Clear()
+    cFields.Collection("Tags").Clear()
 
     ' If loading fails, False is returned and the other fields are left unchanged.
     If mySet.LoadSettings(Filename, True) = True Then
@@ -346,7 +346,7 @@ Public Class clsEbookRecipe_Obsolete
 
         ElseIf Sett.Key.StartsWith("EXPORTERTAGS_", StringComparison.CurrentCultureIgnoreCase) = True Then
 
-          cFields.Collection("ExporterTags").Add(Sett.Value.ToString, "", Nothing, Nothing)
+          cFields.Collection("Tags").Add(Sett.Value.ToString, "", Nothing, Nothing)
 
         ElseIf Sett.Key = "Tags" Then
           BookTags = SettingValue

@@ -42,4 +42,28 @@ Public Class ExportJobTests
         P.Clear()
     End Sub
 
+    ' /EBOOK with an exporter whose Tag Filter is "print" (its ExporterTags set, as its window
+    ' saves it): the scene that requires "print" goes in, the one that requires "epub" stays out.
+    <Fact>
+    Public Sub EbookExportKeepsTheScenesOfTheExportersTags()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        P.SceneByChIDAndIndex(Ch1, 1).UseExporterTags = True
+        P.SceneByChIDAndIndex(Ch1, 1).AddToActiveExporterTags("print")
+        P.SceneByChIDAndIndex(Ch1, 2).UseExporterTags = True
+        P.SceneByChIDAndIndex(Ch1, 2).AddToActiveExporterTags("epub")
+        Assert.True(P.CriticalSave)
+        ' Neither epub nor mobi: the export stops at the HTML that Calibre would convert.
+        Dim Exporter As New LibLorbeto.clsSettings
+        Exporter.sSet("ExportToEpub", False)
+        Exporter.sSet("ExportToMobi", False)
+        Exporter.AddToSet("ExporterTags", "print")
+        Exporter.SaveSettings(clsEpub.CreateFilenameFromExportName(P.EBKFolder, "Print"))
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm) GetType(yWriter7.frmMain).GetMethod("ExportToEbook", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {New clsEbookExportSettings With {.DoNotShowForm = True}, "Print"}))
+        Dim Html As String = IO.File.ReadAllText(IO.Path.Combine(P.ExportFolder, "Print.html"))
+        Assert.Contains("Edmund came to the town on a wet night.", Html)
+        Assert.DoesNotContain("The inn was full", Html)
+    End Sub
+
 End Class
