@@ -71,11 +71,10 @@ Public Class clsPrintDailyWritingTarget
             cReport.CloseRow()
 
             Dim intNumDays As Integer
-            ' If today is after the start date, days are counted from today without the +1. For an
-            ' end date on the 10th and today the 5th, that gives 5. Otherwise the span is
-            ' inclusive: the 1st to the 10th gives 10.
+            ' If today is after the start date, days are counted from today. Both ends count: for
+            ' an end date on the 10th and today the 5th, that gives 6; the 1st to the 10th gives 10.
             If Now.Date > StartDate Then
-                intNumDays = (EndDate - Now.Date).Days
+                intNumDays = (EndDate - Now.Date).Days + 1
                 StartDate = Now.Date
             Else
                 intNumDays = (EndDate - StartDate).Days + 1

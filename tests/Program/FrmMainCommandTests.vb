@@ -288,4 +288,18 @@ Public Class FrmMainCommandTests
             End Sub)
     End Sub
 
+    ''' <summary>Reports > Daily Writing Target after the start date: one row a day from today through the end date.</summary>
+    <Fact>
+    Public Sub DailyWritingTarget_AfterTheStartDate_RunsThroughTheEndDate()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        P.WordTargetStartDate = Today.AddDays(-4)
+        P.WordTargetEndDate = Today.AddDays(5)
+        P.WordTarget = 1000
+        Assert.True(P.CriticalSave)
+        MainWindow.WithMainWindow(P.FileWithPath, Sub(frm) ClickMenu(frm.mnuPrint, frm.mnuDailyWritingTargetToolStripMenuItem))
+        Dim Html As String = IO.File.ReadAllText(IO.Path.Combine(P.ExportFolder, "Daily Writing Target.html"))
+        Assert.Equal(7, Html.Split({"<tr>"}, StringSplitOptions.None).Length - 1)
+        Assert.Contains(CStr(Today.AddDays(5)), Html)
+    End Sub
+
 End Class
