@@ -85,17 +85,7 @@ Public Class FrmMainCommandTests
     <Fact>
     Public Sub RtfExportOfChaptersPutsDividersOnlyBetweenScenesOfAChapter()
         Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
-        Dim Rtf As String = IO.Path.Combine(P.ProjectPath, "Chapters.rtf")
-        MainWindow.WithMainWindow(P.FileWithPath,
-            Sub(frm)
-                For Each Ch As clsChapter In P.ChaptersAsList
-                    frm.SJLChapters.Items(Ch.ID.ToString).Selected = True
-                Next
-                Using MainWindow.AnswerDialogs(Rtf)
-                    frm.ToRTFToolStripMenuItem.PerformClick()
-                End Using
-            End Sub)
-        Dim Text As String = IO.File.ReadAllText(Rtf)
+        Dim Text As String = ChaptersToRtf(P, P.ChaptersAsList.ToArray)
         Assert.Contains("the rain had stopped", Text)
         Assert.Equal(1, Text.Split({"* * *"}, StringSplitOptions.None).Length - 1)
     End Sub
@@ -107,15 +97,7 @@ Public Class FrmMainCommandTests
         Dim Ch1 As clsChapter = P.Chapters.ChapterByIndex(1)
         P.SceneByChIDAndIndex(Ch1.ID, 2).AppendToPrevious = True
         Assert.True(P.CriticalSave)
-        Dim Rtf As String = IO.Path.Combine(P.ProjectPath, "Chapter 1.rtf")
-        MainWindow.WithMainWindow(P.FileWithPath,
-            Sub(frm)
-                frm.SJLChapters.Items(Ch1.ID.ToString).Selected = True
-                Using MainWindow.AnswerDialogs(Rtf)
-                    frm.ToRTFToolStripMenuItem.PerformClick()
-                End Using
-            End Sub)
-        Dim Text As String = IO.File.ReadAllText(Rtf)
+        Dim Text As String = ChaptersToRtf(P, Ch1)
         Assert.Contains("The inn was full of", Text)
         Assert.Equal(1, Text.Split({"Chapter 1"}, StringSplitOptions.None).Length - 1)
     End Sub
@@ -232,6 +214,37 @@ Public Class FrmMainCommandTests
         GetType(yWriter7.frmMain).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {Sender, e})
     End Sub
 
+    ''' <summary>The small project with one more character, Rosa, whose ID is given back.</summary>
+    Private Shared Function ProjectWithRosa(ByRef Rosa As Integer) As String
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Rosa = P.AddNewChar
+        P.CharByID(Rosa).Title = "Rosa"
+        Assert.True(P.CriticalSave)
+        Return P.FileWithPath
+    End Function
+
+    ''' <summary>Exports the given chapters through the chapter list's To RTF and gives back the file's text.</summary>
+    Private Shared Function ChaptersToRtf(P As clsProject, ParamArray Chapters() As clsChapter) As String
+        Dim Rtf As String = IO.Path.Combine(P.ProjectPath, "Chapters.rtf")
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                For Each Ch As clsChapter In Chapters
+                    frm.SJLChapters.Items(Ch.ID.ToString).Selected = True
+                Next
+                Using MainWindow.AnswerDialogs(Rtf)
+                    frm.ToRTFToolStripMenuItem.PerformClick()
+                End Using
+            End Sub)
+        Return IO.File.ReadAllText(Rtf)
+    End Function
+
+    ''' <summary>A right-click: the window message that opens a control's context menu.</summary>
+    Private Shared Sub RightClick(List As Control)
+        Dim At As Point = List.PointToScreen(New Point(5, 5))
+        Dim Msg As Message = Message.Create(List.Handle, &H7B, List.Handle, New IntPtr(At.Y << 16 Or At.X))
+        GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(List, {Msg})
+    End Sub
+
     ''' <summary>Opens each menu of the path in turn, as a user does, and clicks its last item.</summary>
     Private Shared Sub ClickMenu(ParamArray Path() As ToolStripMenuItem)
         For Each Menu As ToolStripMenuItem In Path.Take(Path.Length - 1)
@@ -300,11 +313,8 @@ Public Class FrmMainCommandTests
     ''' </summary>
     <Fact>
     Public Sub SceneCharacterLists_DragInAndSetAsViewpoint()
-        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
-        Dim Rosa As Integer = P.AddNewChar
-        P.CharByID(Rosa).Title = "Rosa"
-        Assert.True(P.CriticalSave)
-        Dim file As String = P.FileWithPath
+        Dim Rosa As Integer
+        Dim file As String = ProjectWithRosa(Rosa)
         MainWindow.WithMainWindow(file,
             Sub(frm)
                 Dim Arrival As Integer = CInt(frm.SJLScenes.Items(0).Key)
@@ -316,10 +326,7 @@ Public Class FrmMainCommandTests
                 RunHandler(frm, "SJLCharUsed_DragDrop", frm.SJLCharUsed, Drag)
                 Settle()
                 SelectOnly(frm.SJLCharUsed, Rosa)
-                ' A right-click: the window message that opens a control's context menu.
-                Dim At As Point = frm.SJLCharUsed.PointToScreen(New Point(5, 5))
-                Dim RightClick As Message = Message.Create(frm.SJLCharUsed.Handle, &H7B, frm.SJLCharUsed.Handle, New IntPtr(At.Y << 16 Or At.X))
-                GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.SJLCharUsed, {RightClick})
+                RightClick(frm.SJLCharUsed)
                 Assert.True(frm.ctxSJLRC.Visible)
                 frm.ctxSetVPSJ.PerformClick()
                 frm.ctxSJLRC.Close()
@@ -336,11 +343,8 @@ Public Class FrmMainCommandTests
     ''' </summary>
     <Fact>
     Public Sub SceneRecordListsMenu_AddToAllSelectedScenesAndAddNew()
-        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
-        Dim Rosa As Integer = P.AddNewChar
-        P.CharByID(Rosa).Title = "Rosa"
-        Assert.True(P.CriticalSave)
-        Dim file As String = P.FileWithPath
+        Dim Rosa As Integer
+        Dim file As String = ProjectWithRosa(Rosa)
         MainWindow.WithMainWindow(file,
             Sub(frm)
                 Dim Scenes As Integer() = {CInt(frm.SJLScenes.Items(0).Key), CInt(frm.SJLScenes.Items(1).Key)}
@@ -349,11 +353,7 @@ Public Class FrmMainCommandTests
                 frm.TabControlScene.SelectedTab = frm.tabSceneCharacters
                 SelectOnly(frm.SJLCharAll, Rosa)
                 For Each Clicked As (List As Control, Item As ToolStripMenuItem) In {(frm.SJLCharAll, frm.ctxAddToAllSelectedScenes), (frm.SJLLocAll, frm.ctxAddNewSJ)}
-                    Dim List As Control = Clicked.List
-                    ' A right-click: the window message that opens a control's context menu.
-                    Dim At As Point = List.PointToScreen(New Point(5, 5))
-                    Dim RightClick As Message = Message.Create(List.Handle, &H7B, List.Handle, New IntPtr(At.Y << 16 Or At.X))
-                    GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(List, {RightClick})
+                    RightClick(Clicked.List)
                     Using MainWindow.AnswerDialogs("OK")
                         Clicked.Item.PerformClick()
                     End Using
