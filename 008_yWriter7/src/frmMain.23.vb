@@ -239,9 +239,9 @@ Partial Friend Class frmMain
                         cScene.AddLocationByID(iID)
                     End If
                 Next
-                ' The focused scene row is passed for every selected scene, and the used lists are
-                ' refilled only when this returns True.
-                If UpdateListItemFromSceneNew(SJLScenes.FocusedItem(), intSC, True) Then
+                ' Each selected scene's own row is updated, and the used lists are refilled only
+                ' when this returns True.
+                If UpdateListItemFromSceneNew(SJLScenes.Items(intSC.ToString), intSC, True) Then
                     cFill.FillPresent(cProject, eRecord.Item, intSC, SJLItemsUsed, False, True, True)
                     cFill.FillPresent(cProject, eRecord.Character, intSC, SJLCharUsed, False, False, True)
                     cFill.FillPresent(cProject, eRecord.Location, intSC, SJLLocUsed, False, False, True)

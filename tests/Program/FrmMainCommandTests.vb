@@ -352,6 +352,7 @@ Public Class FrmMainCommandTests
                 frm.SJLScenes.Items(1).Selected = True
                 frm.TabControlScene.SelectedTab = frm.tabSceneCharacters
                 SelectOnly(frm.SJLCharAll, Rosa)
+                Dim Titles As String() = Scenes.Select(Function(ID) frm.SJLScenes.Items(ID.ToString).Subitems(2).Text).ToArray
                 For Each Clicked As (List As Control, Item As ToolStripMenuItem) In {(frm.SJLCharAll, frm.ctxAddToAllSelectedScenes), (frm.SJLLocAll, frm.ctxAddNewSJ)}
                     RightClick(Clicked.List)
                     Using MainWindow.AnswerDialogs("OK")
@@ -359,6 +360,9 @@ Public Class FrmMainCommandTests
                     End Using
                     frm.ctxSJLRC.Close()
                 Next
+                ' Each selected scene's own row shows its title and the added character at once.
+                Assert.Equal(Titles, Scenes.Select(Function(ID) frm.SJLScenes.Items(ID.ToString).Subitems(2).Text))
+                Assert.All(Scenes, Sub(ID) Assert.Contains("Rosa", frm.SJLScenes.Items(ID.ToString).Subitems(7).Text))
                 ClickMenu(frm.mnuProject, frm.mnuSaveProj)
                 Dim Q As clsProject = Reload(file)
                 Assert.All(Scenes, Sub(ID) Assert.Contains(Rosa, Q.SceneByID(ID).CharIDs))
