@@ -494,6 +494,7 @@ Friend Class frmPickChapters
             Next
             ' RunCalibre is now an output setting, not a preset processing setting
             cPickOpts.PickedFilename = Presets.ExporterFilename
+            cPickOpts.RecipeFilenameForPreset = Presets.ExporterFilename
             cPickOpts.RunCalibre = False
             cPickOpts.EbookExporterName = ""
             ' A preset runs the ebook step only when it names an exporter. Otherwise RunCalibre
@@ -502,6 +503,7 @@ Friend Class frmPickChapters
                 cPickOpts.RunCalibre = True
                 cPickOpts.EbookExporterName = Presets.EbookExporter
             End If
+            cPickOpts.EbookRecipeName = cPickOpts.EbookExporterName
             ExportMobiOverride = Presets.ExportMobiOverride
             ExportEpubOverride = Presets.ExportEpubOverride
             cPickOpts.SelectedEbookPreset = cmbPresets.Text

@@ -66,4 +66,43 @@ Public Class ExportJobTests
         Assert.DoesNotContain("The inn was full", Html)
     End Sub
 
+    ' Export Project > to epub/mobi, picker > Presets > PrintPreset (Export Filename MyPresetBook,
+    ' exporter Print, Tag Filter "print") after exporter Other ("epub") was used last: the HTML
+    ' is MyPresetBook.html and holds the "print" scene, not the "epub" one.
+    <Fact>
+    Public Sub EbookExportOfAPresetPickedInThePickerUsesItsFilenameAndExporter()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        For Each Tag As String In {"print", "epub"}
+            Dim Sc As clsScene = P.SceneByChIDAndIndex(Ch1, If(Tag = "print", 1, 2))
+            Sc.UseExporterTags = True
+            Sc.AddToActiveExporterTags(Tag)
+            Dim Exporter As New LibLorbeto.clsSettings
+            Exporter.sSet("ExportToEpub", False)
+            Exporter.sSet("ExportToMobi", False)
+            Exporter.AddToSet("ExporterTags", Tag)
+            Exporter.SaveSettings(clsEpub.CreateFilenameFromExportName(P.EBKFolder, If(Tag = "print", "Print", "Other")))
+        Next
+        P.MRUEbookRecipe = "Other"
+        Dim Preset As New clsPreset With {.Name = "PrintPreset", .RecipeFilename = "MyPresetBook", .EbookRecipeKey = "Print", .LEGACY_ChIDsSemiColonSeparated = Ch1 & ";"}
+        P.cPresets.Add(Preset, Preset.Name)
+        Assert.True(P.CriticalSave)
+        Dim Pick As New Timer With {.Interval = 200}
+        AddHandler Pick.Tick,
+            Sub()
+                Dim Picker = Application.OpenForms.OfType(Of yWriter7.frmPickChapters).FirstOrDefault
+                If Picker Is Nothing OrElse Not Picker.Visible Then Return
+                Pick.Stop()
+                Picker.optPresets.Checked = True
+                Picker.cmbPresets.SelectedItem = "PrintPreset"
+                Picker.cmdOk.PerformClick()
+            End Sub
+        Pick.Start()
+        MainWindow.WithMainWindow(P.FileWithPath, Sub(frm) frm.ToEbookToolStripMenuItem.PerformClick())
+        Pick.Stop()
+        Dim Html As String = IO.File.ReadAllText(IO.Path.Combine(P.ExportFolder, "MyPresetBook.html"))
+        Assert.Contains("Edmund came to the town on a wet night.", Html)
+        Assert.DoesNotContain("The inn was full", Html)
+    End Sub
+
 End Class
