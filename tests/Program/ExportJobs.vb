@@ -42,6 +42,16 @@ Public Class ExportJobTests
         P.Clear()
     End Sub
 
+    ' An ebook exporter file whose Tag Filter is Tag (its ExporterTags set, as its window saves
+    ' it). Neither epub nor mobi: the export stops at the HTML that Calibre would convert.
+    Private Shared Sub SaveExporter(P As clsProject, Name As String, Tag As String)
+        Dim Exporter As New LibLorbeto.clsSettings
+        Exporter.sSet("ExportToEpub", False)
+        Exporter.sSet("ExportToMobi", False)
+        Exporter.AddToSet("ExporterTags", Tag)
+        Exporter.SaveSettings(clsEpub.CreateFilenameFromExportName(P.EBKFolder, Name))
+    End Sub
+
     ' /EBOOK with an exporter whose Tag Filter is "print" (its ExporterTags set, as its window
     ' saves it): the scene that requires "print" goes in, the one that requires "epub" stays out.
     <Fact>
@@ -53,12 +63,7 @@ Public Class ExportJobTests
         P.SceneByChIDAndIndex(Ch1, 2).UseExporterTags = True
         P.SceneByChIDAndIndex(Ch1, 2).AddToActiveExporterTags("epub")
         Assert.True(P.CriticalSave)
-        ' Neither epub nor mobi: the export stops at the HTML that Calibre would convert.
-        Dim Exporter As New LibLorbeto.clsSettings
-        Exporter.sSet("ExportToEpub", False)
-        Exporter.sSet("ExportToMobi", False)
-        Exporter.AddToSet("ExporterTags", "print")
-        Exporter.SaveSettings(clsEpub.CreateFilenameFromExportName(P.EBKFolder, "Print"))
+        SaveExporter(P, "Print", "print")
         MainWindow.WithMainWindow(P.FileWithPath,
             Sub(frm) GetType(yWriter7.frmMain).GetMethod("ExportToEbook", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {New clsEbookExportSettings With {.DoNotShowForm = True}, "Print"}))
         Dim Html As String = IO.File.ReadAllText(IO.Path.Combine(P.ExportFolder, "Print.html"))
@@ -77,11 +82,7 @@ Public Class ExportJobTests
             Dim Sc As clsScene = P.SceneByChIDAndIndex(Ch1, If(Tag = "print", 1, 2))
             Sc.UseExporterTags = True
             Sc.AddToActiveExporterTags(Tag)
-            Dim Exporter As New LibLorbeto.clsSettings
-            Exporter.sSet("ExportToEpub", False)
-            Exporter.sSet("ExportToMobi", False)
-            Exporter.AddToSet("ExporterTags", Tag)
-            Exporter.SaveSettings(clsEpub.CreateFilenameFromExportName(P.EBKFolder, If(Tag = "print", "Print", "Other")))
+            SaveExporter(P, If(Tag = "print", "Print", "Other"), Tag)
         Next
         P.MRUEbookRecipe = "Other"
         Dim Preset As New clsPreset With {.Name = "PrintPreset", .RecipeFilename = "MyPresetBook", .EbookRecipeKey = "Print", .LEGACY_ChIDsSemiColonSeparated = Ch1 & ";"}
