@@ -250,6 +250,7 @@ Friend Class frmPickChapters
                     Exit Sub
                 Else
                     cPickOpts.EbookExporterName = cmbEbookExporters.Text
+                    cPickOpts.EbookRecipeName = cPickOpts.EbookExporterName
                     cPickOpts.PauseBatch = chkPause.Checked
                     If chkPause.Checked Then
                         MsgBox("With Pause checked, yWriter will not respond until you close the Calibre command windows.")

@@ -71,11 +71,9 @@ Public Class ExportJobTests
         Assert.DoesNotContain("The inn was full", Html)
     End Sub
 
-    ' Export Project > to epub/mobi, picker > Presets > PrintPreset (Export Filename MyPresetBook,
-    ' exporter Print, Tag Filter "print") after exporter Other ("epub") was used last: the HTML
-    ' is MyPresetBook.html and holds the "print" scene, not the "epub" one.
-    <Fact>
-    Public Sub EbookExportOfAPresetPickedInThePickerUsesItsFilenameAndExporter()
+    ' A project whose first scene requires Tag "print" and second "epub", with exporters Print
+    ' ("print") and Other ("epub"), and Other used last.
+    Private Shared Function ProjectWithPrintAndOtherExporters() As clsProject
         Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
         Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
         For Each Tag As String In {"print", "epub"}
@@ -85,8 +83,12 @@ Public Class ExportJobTests
             SaveExporter(P, If(Tag = "print", "Print", "Other"), Tag)
         Next
         P.MRUEbookRecipe = "Other"
-        Dim Preset As New clsPreset With {.Name = "PrintPreset", .RecipeFilename = "MyPresetBook", .EbookRecipeKey = "Print", .LEGACY_ChIDsSemiColonSeparated = Ch1 & ";"}
-        P.cPresets.Add(Preset, Preset.Name)
+        Return P
+    End Function
+
+    ' Export Project > to epub/mobi (using Calibre) with Choose run in the picker, then OK; the
+    ' HTML it writes is read back and must hold the "print" scene, not the "epub" one.
+    Private Shared Sub EbookExportThroughThePicker(P As clsProject, HtmlName As String, Choose As Action(Of yWriter7.frmPickChapters))
         Assert.True(P.CriticalSave)
         Dim Pick As New Timer With {.Interval = 200}
         AddHandler Pick.Tick,
@@ -94,16 +96,40 @@ Public Class ExportJobTests
                 Dim Picker = Application.OpenForms.OfType(Of yWriter7.frmPickChapters).FirstOrDefault
                 If Picker Is Nothing OrElse Not Picker.Visible Then Return
                 Pick.Stop()
-                Picker.optPresets.Checked = True
-                Picker.cmbPresets.SelectedItem = "PrintPreset"
+                Choose(Picker)
                 Picker.cmdOk.PerformClick()
             End Sub
         Pick.Start()
         MainWindow.WithMainWindow(P.FileWithPath, Sub(frm) frm.ToEbookToolStripMenuItem.PerformClick())
         Pick.Stop()
-        Dim Html As String = IO.File.ReadAllText(IO.Path.Combine(P.ExportFolder, "MyPresetBook.html"))
+        Dim Html As String = IO.File.ReadAllText(IO.Path.Combine(P.ExportFolder, HtmlName))
         Assert.Contains("Edmund came to the town on a wet night.", Html)
         Assert.DoesNotContain("The inn was full", Html)
+    End Sub
+
+    ' Picker > Presets > PrintPreset (Export Filename MyPresetBook, exporter Print) after Other
+    ' was used last: the HTML is MyPresetBook.html, filtered by Print.
+    <Fact>
+    Public Sub EbookExportOfAPresetPickedInThePickerUsesItsFilenameAndExporter()
+        Dim P As clsProject = ProjectWithPrintAndOtherExporters()
+        Dim Preset As New clsPreset With {.Name = "PrintPreset", .RecipeFilename = "MyPresetBook", .EbookRecipeKey = "Print", .LEGACY_ChIDsSemiColonSeparated = P.Chapters.ChapterByIndex(1).ID & ";"}
+        P.cPresets.Add(Preset, Preset.Name)
+        EbookExportThroughThePicker(P, "MyPresetBook.html",
+            Sub(Picker)
+                Picker.optPresets.Checked = True
+                Picker.cmbPresets.SelectedItem = "PrintPreset"
+            End Sub)
+    End Sub
+
+    ' Picker in Chapters mode, Create Ebook ticked, exporter Print picked after Other was used
+    ' last: the first run already writes Print.html, filtered by Print.
+    <Fact>
+    Public Sub EbookExportOfAnExporterPickedInChaptersModeUsesItAtOnce()
+        EbookExportThroughThePicker(ProjectWithPrintAndOtherExporters(), "Print.html",
+            Sub(Picker)
+                Picker.chkShowMobiEpubSelect.Checked = True
+                Picker.cmbEbookExporters.SelectedItem = "Print"
+            End Sub)
     End Sub
 
 End Class
