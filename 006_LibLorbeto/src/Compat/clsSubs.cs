@@ -77,9 +77,11 @@ namespace LibLorbeto.Compat
             public static string PathWithSlash()
             {
                 string result;
-                // Combines the current directory with the separator constant so the result ends in
+                // Appends the separator constant to the current directory so the result ends in
                 // a path separator.
-                result = System.IO.Path.Combine( Environment.CurrentDirectory, LibLorbeto.SJFile.modSubs.SEPCHAR);
+                result = Environment.CurrentDirectory;
+                if (!result.EndsWith(LibLorbeto.SJFile.modSubs.SEPCHAR))
+                    result += LibLorbeto.SJFile.modSubs.SEPCHAR;
 
                 return result;
             }
