@@ -53,7 +53,7 @@ namespace LibLorbeto.GenericSortComponent
             System.IComparable valX = (System.IComparable)pInfo.GetValue(x, null);
             System.IComparable valY = (System.IComparable)pInfo.GetValue(y, null);
 
-            if ((int)mvarSortOrder == (int)SortOrder.Ascending)
+            if (mvarSortOrder == SortOrder.Ascending)
             {
                 sortResult = valX.CompareTo(valY);
             }
