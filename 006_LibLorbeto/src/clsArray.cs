@@ -23,8 +23,7 @@ namespace LibLorbeto
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				var ex2 = ex;
-				Globals.modGlobals.cLog.AddAction(ex2, System.Reflection.MethodBase.GetCurrentMethod());
+				Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod());
 				ProjectData.ClearProjectError();
 			}
 
@@ -45,8 +44,7 @@ namespace LibLorbeto
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				var ex2 = ex;
-				Globals.modGlobals.cLog.AddAction(ex2, System.Reflection.MethodBase.GetCurrentMethod());
+				Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod());
 				ProjectData.ClearProjectError();
 			}
 		}

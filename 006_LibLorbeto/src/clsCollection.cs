@@ -119,7 +119,6 @@ namespace LibLorbeto
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var ex2 = ex;
                 functionReturnValue = false;
                 ProjectData.ClearProjectError();
             }
@@ -147,7 +146,6 @@ namespace LibLorbeto
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var ex2 = ex;
                 result = "";
                 ProjectData.ClearProjectError();
             }
@@ -166,7 +164,6 @@ namespace LibLorbeto
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var ex2 = ex;
                 result = "";
                 ProjectData.ClearProjectError();
             }
@@ -204,8 +201,7 @@ namespace LibLorbeto
                 catch (Exception ex)
                 {
                     ProjectData.SetProjectError(ex);
-                    var ex2 = ex;
-                    throw new Exception("Index '" + Conversions.ToString(Index) + "' out of bounds", ex2);
+                    throw new Exception("Index '" + Conversions.ToString(Index) + "' out of bounds", ex);
                 }
             }
         }
@@ -219,8 +215,7 @@ namespace LibLorbeto
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var ex2 = ex;
-                throw new Exception("ID " + Conversions.ToString(ID) + " not present", ex2);
+                throw new Exception("ID " + Conversions.ToString(ID) + " not present", ex);
             }
         }
 
@@ -233,8 +228,7 @@ namespace LibLorbeto
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var ex2 = ex;
-                throw new Exception("Key '" + Key + "' not present", ex2);
+                throw new Exception("Key '" + Key + "' not present", ex);
             }
         }
 
@@ -247,8 +241,7 @@ namespace LibLorbeto
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var ex2 = ex;
-                throw new Exception("Index '" + Conversions.ToString(Index) + "' out of bounds", ex2);
+                throw new Exception("Index '" + Conversions.ToString(Index) + "' out of bounds", ex);
             }
         }
 
@@ -261,8 +254,7 @@ namespace LibLorbeto
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var ex2 = ex;
-                throw new Exception("Key '" + Key + "' not present", ex2);
+                throw new Exception("Key '" + Key + "' not present", ex);
             }
         }
 
@@ -275,8 +267,7 @@ namespace LibLorbeto
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var ex2 = ex;
-                throw new Exception("Index '" + Conversions.ToString(Index) + "' out of bounds", ex2);
+                throw new Exception("Index '" + Conversions.ToString(Index) + "' out of bounds", ex);
             }
         }
 
@@ -289,8 +280,7 @@ namespace LibLorbeto
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var ex2 = ex;
-                throw new Exception("Key '" + Key + "' not present", ex2);
+                throw new Exception("Key '" + Key + "' not present", ex);
             }
         }
 
@@ -302,10 +292,9 @@ namespace LibLorbeto
         {
             Collection<T> cReturn = new Collection<T>();
 
-            foreach (var clsloopVariable in cCol)
+            foreach (var oMember in cCol)
             {
-                var clsItem = clsloopVariable;
-                cReturn.Add(clsItem.Item);
+                cReturn.Add(oMember.Item);
             }
 
             return cReturn.GetEnumerator();

@@ -71,8 +71,7 @@ namespace LibLorbeto
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var ex2 = ex;
-                Globals.modGlobals.cLog.AddAction(ex2, MethodBase.GetCurrentMethod());
+                Globals.modGlobals.cLog.AddAction(ex, MethodBase.GetCurrentMethod());
                 ProjectData.ClearProjectError();
             }
 
@@ -138,8 +137,7 @@ namespace LibLorbeto
         } catch (Exception ex)
         {
             ProjectData.SetProjectError(ex);
-            var ex2 = ex;
-            Globals.modGlobals.cLog.AddAction(ex2, MethodBase.GetCurrentMethod());
+            Globals.modGlobals.cLog.AddAction(ex, MethodBase.GetCurrentMethod());
             ProjectData.ClearProjectError();
         }
 
@@ -171,9 +169,7 @@ namespace LibLorbeto
 
         foreach (var sArrItem in Arr)
         {
-            object vItem = sArrItem;
-
-            cReturn.Add(Conversions.ToString(vItem), null, null, null);
+            cReturn.Add(sArrItem, null, null, null);
         }
 
         return cReturn;

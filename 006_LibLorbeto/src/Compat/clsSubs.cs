@@ -100,7 +100,6 @@ namespace LibLorbeto.Compat
                 }
                 catch (Exception ex)
                 {
-                    var e = ex;
                     Globals.modGlobals.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod());
                     result = "";
                 }
