@@ -187,12 +187,12 @@ namespace LibLorbeto.Epub
             }
         }
 
-        private static string X(string Text) { return SecurityElement.Escape(Text ?? ""); }
+        private static string XmlEscape(string Text) { return SecurityElement.Escape(Text ?? ""); }
 
         private static string Page(string Title, string Body)
         {
             return "<?xml version=\"1.0\" encoding=\"UTF-8\"?>\n<!DOCTYPE html>\n" +
-                "<html xmlns=\"http://www.w3.org/1999/xhtml\" xmlns:epub=\"http://www.idpf.org/2007/ops\">\n<head>\n<title>" + X(Title) + "</title>\n" +
+                "<html xmlns=\"http://www.w3.org/1999/xhtml\" xmlns:epub=\"http://www.idpf.org/2007/ops\">\n<head>\n<title>" + XmlEscape(Title) + "</title>\n" +
                 "<link rel=\"stylesheet\" type=\"text/css\" href=\"../Styles/style.css\" />\n</head>\n<body>\n" + Body + "\n</body>\n</html>\n";
         }
 
@@ -219,7 +219,7 @@ namespace LibLorbeto.Epub
             catch (XmlException)
             {
                 string text = WebUtility.HtmlDecode(Regex.Replace(Html, "<[^>]*>", ""));
-                return string.Concat(text.Split('\n').Select(l => l.Trim()).Where(l => l.Length > 0).Select(l => "<p>" + X(l) + "</p>\n"));
+                return string.Concat(text.Split('\n').Select(l => l.Trim()).Where(l => l.Length > 0).Select(l => "<p>" + XmlEscape(l) + "</p>\n"));
             }
         }
 
@@ -247,26 +247,26 @@ namespace LibLorbeto.Epub
 
         private static string Nav(string Title, List<KeyValuePair<string, string>> Toc, string BodyStart)
         {
-            var sb = new StringBuilder("<nav epub:type=\"toc\" id=\"toc\">\n<h1>" + X(Title) + "</h1>\n<ol>\n");
-            foreach (var t in Toc) sb.Append("<li><a href=\"").Append(X(t.Key)).Append("\">").Append(X(t.Value)).Append("</a></li>\n");
+            var sb = new StringBuilder("<nav epub:type=\"toc\" id=\"toc\">\n<h1>" + XmlEscape(Title) + "</h1>\n<ol>\n");
+            foreach (var t in Toc) sb.Append("<li><a href=\"").Append(XmlEscape(t.Key)).Append("\">").Append(XmlEscape(t.Value)).Append("</a></li>\n");
             sb.Append("</ol>\n</nav>\n");
             if (BodyStart != null)
-                sb.Append("<nav epub:type=\"landmarks\" hidden=\"hidden\">\n<ol>\n<li><a epub:type=\"bodymatter\" href=\"").Append(X(BodyStart)).Append("\">Start</a></li>\n</ol>\n</nav>\n");
+                sb.Append("<nav epub:type=\"landmarks\" hidden=\"hidden\">\n<ol>\n<li><a epub:type=\"bodymatter\" href=\"").Append(XmlEscape(BodyStart)).Append("\">Start</a></li>\n</ol>\n</nav>\n");
             return Page(Title, sb.ToString()).Replace("../Styles/", "Styles/");
         }
 
         private static string Ncx(string Id, string Title, List<KeyValuePair<string, string>> Toc)
         {
             var sb = new StringBuilder("<?xml version=\"1.0\" encoding=\"UTF-8\"?>\n<ncx xmlns=\"http://www.daisy.org/z3986/2005/ncx/\" version=\"2005-1\">\n<head>\n");
-            sb.Append("<meta name=\"dtb:uid\" content=\"").Append(X(Id)).Append("\"/>\n<meta name=\"dtb:depth\" content=\"1\"/>\n");
+            sb.Append("<meta name=\"dtb:uid\" content=\"").Append(XmlEscape(Id)).Append("\"/>\n<meta name=\"dtb:depth\" content=\"1\"/>\n");
             sb.Append("<meta name=\"dtb:totalPageCount\" content=\"0\"/>\n<meta name=\"dtb:maxPageNumber\" content=\"0\"/>\n</head>\n");
-            sb.Append("<docTitle><text>").Append(X(Title)).Append("</text></docTitle>\n<navMap>\n");
+            sb.Append("<docTitle><text>").Append(XmlEscape(Title)).Append("</text></docTitle>\n<navMap>\n");
             int n = 0;
             foreach (var t in Toc)
             {
                 n++;
-                sb.Append("<navPoint id=\"np").Append(n).Append("\" playOrder=\"").Append(n).Append("\"><navLabel><text>").Append(X(t.Value))
-                  .Append("</text></navLabel><content src=\"").Append(X(t.Key)).Append("\"/></navPoint>\n");
+                sb.Append("<navPoint id=\"np").Append(n).Append("\" playOrder=\"").Append(n).Append("\"><navLabel><text>").Append(XmlEscape(t.Value))
+                  .Append("</text></navLabel><content src=\"").Append(XmlEscape(t.Key)).Append("\"/></navPoint>\n");
             }
             return sb.Append("</navMap>\n</ncx>\n").ToString();
         }
@@ -275,20 +275,20 @@ namespace LibLorbeto.Epub
         {
             var sb = new StringBuilder("<?xml version=\"1.0\" encoding=\"UTF-8\"?>\n<package xmlns=\"http://www.idpf.org/2007/opf\" version=\"3.0\" unique-identifier=\"bookid\">\n");
             sb.Append("<metadata xmlns:dc=\"http://purl.org/dc/elements/1.1/\">\n");
-            sb.Append("<dc:identifier id=\"bookid\">").Append(X(Id)).Append("</dc:identifier>\n");
-            sb.Append("<dc:title>").Append(X(Title)).Append("</dc:title>\n");
-            sb.Append("<dc:language>").Append(X(Language)).Append("</dc:language>\n");
+            sb.Append("<dc:identifier id=\"bookid\">").Append(XmlEscape(Id)).Append("</dc:identifier>\n");
+            sb.Append("<dc:title>").Append(XmlEscape(Title)).Append("</dc:title>\n");
+            sb.Append("<dc:language>").Append(XmlEscape(Language)).Append("</dc:language>\n");
             if (!string.IsNullOrEmpty(Author))
             {
-                sb.Append("<dc:creator id=\"creator\">").Append(X(Author)).Append("</dc:creator>\n");
+                sb.Append("<dc:creator id=\"creator\">").Append(XmlEscape(Author)).Append("</dc:creator>\n");
                 sb.Append("<meta refines=\"#creator\" property=\"role\" scheme=\"marc:relators\">aut</meta>\n");
-                if (!string.IsNullOrEmpty(AuthorSort)) sb.Append("<meta refines=\"#creator\" property=\"file-as\">").Append(X(AuthorSort)).Append("</meta>\n");
+                if (!string.IsNullOrEmpty(AuthorSort)) sb.Append("<meta refines=\"#creator\" property=\"file-as\">").Append(XmlEscape(AuthorSort)).Append("</meta>\n");
             }
-            if (!string.IsNullOrEmpty(Description)) sb.Append("<dc:description>").Append(X(Description)).Append("</dc:description>\n");
-            if (!string.IsNullOrEmpty(Publisher)) sb.Append("<dc:publisher>").Append(X(Publisher)).Append("</dc:publisher>\n");
-            if (!string.IsNullOrEmpty(Date)) sb.Append("<dc:date>").Append(X(Date)).Append("</dc:date>\n");
+            if (!string.IsNullOrEmpty(Description)) sb.Append("<dc:description>").Append(XmlEscape(Description)).Append("</dc:description>\n");
+            if (!string.IsNullOrEmpty(Publisher)) sb.Append("<dc:publisher>").Append(XmlEscape(Publisher)).Append("</dc:publisher>\n");
+            if (!string.IsNullOrEmpty(Date)) sb.Append("<dc:date>").Append(XmlEscape(Date)).Append("</dc:date>\n");
             foreach (string s in (Subjects ?? "").Split(';', ',').Select(x => x.Trim()).Where(x => x.Length > 0))
-                sb.Append("<dc:subject>").Append(X(s)).Append("</dc:subject>\n");
+                sb.Append("<dc:subject>").Append(XmlEscape(s)).Append("</dc:subject>\n");
             sb.Append("<meta property=\"dcterms:modified\">").Append(DateTime.UtcNow.ToString("yyyy-MM-dd'T'HH:mm:ss'Z'", System.Globalization.CultureInfo.InvariantCulture)).Append("</meta>\n");
             if (Manifest.Contains("id=\"cover-image\"")) sb.Append("<meta name=\"cover\" content=\"cover-image\"/>\n");
             sb.Append("</metadata>\n<manifest>\n").Append(Manifest).Append("</manifest>\n<spine toc=\"ncx\">\n").Append(Spine).Append("</spine>\n</package>\n");
