@@ -29,7 +29,7 @@ Friend Class frmSpellingMistakes
         Text = "Spelling Mistakes"
     End Sub
 
-    Private Sub frmSpellingMistakes_Shown(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+    Private Sub frmSpellingMistakes_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
         ' Filled each time it is shown again, since closing only hides it.
         If Visible Then FillList()
     End Sub
