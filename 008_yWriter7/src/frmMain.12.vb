@@ -14,9 +14,6 @@ Imports yWriter7.MainFormSubs.modMainDisplay
 Partial Class frmMain
     Inherits Form
 
-
-
-
 #Region "New Item Menu clicks"
 
     ''' <summary>

@@ -10,7 +10,6 @@ Imports yWriter7.MainFormSubs
 Partial Friend Class frmMain
     Inherits System.Windows.Forms.Form
 
-
     ''' <summary>
     ''' Skipped while a range is being shift-selected, while several scenes are selected, while the
     ''' mouse is still held on the list, or while code changes the selection under

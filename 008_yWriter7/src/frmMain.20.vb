@@ -8,7 +8,6 @@ Imports yWriter7.MainFormSubs
 Partial Class frmMain
     Inherits System.Windows.Forms.Form
 
-
     Private Sub tsmCopyChapters_Click(sender As System.Object, e As System.EventArgs) Handles tsmCopyChapters.Click
 
         Dim clsIDs As clsCollection(Of Integer)

@@ -11,10 +11,6 @@ Imports yWriter7.YWSubs
 Partial Friend Class frmMain
     Inherits Form
 
-
-#Disable Warning IDE0051 ' Remove unused private members
-#Enable Warning IDE0051 ' Remove unused private members
-
     Private Sub frmMain_Load(eventSender As Object, eventArgs As EventArgs) Handles MyBase.Load
 
         Console.WriteLine("Initialising")

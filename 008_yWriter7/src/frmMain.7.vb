@@ -10,7 +10,6 @@ Imports yWriter7.MainFormSubs
 Partial Friend Class frmMain
     Inherits System.Windows.Forms.Form
 
-
 #Region "Cut Paste SJL"
 
     Private Sub DeleteSelectedNotes()

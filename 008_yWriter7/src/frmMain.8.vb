@@ -12,7 +12,6 @@ Imports yWriter7.YWSubs
 Partial Friend Class frmMain
     Inherits Form
 
-
     '********** These events are in the main part, but reference controls from the designer file **********
 
 #Region "Menu Handlers"
