@@ -305,7 +305,7 @@ Partial Friend Class frmEditor
 
         For Each RowSel As LibLorbetoControls.CustomControls.clsRow In lb.SelectedItems
             ' The row Name has to hold an integer record ID, or CInt throws.
-            cScn.Add(CInt(RowSel.Name.ToString()), "", Nothing, Nothing)
+            cScn.Add(CInt(RowSel.Name), "", Nothing, Nothing)
         Next
         ' Nothing is copied with no selection, or from a list that is none of these six.
         If cScn.Count > 0 Then

@@ -670,7 +670,7 @@ Partial Friend Class frmEditor
             'Update the scene title in the scene combo
             'This will catch scenes in new chapters as well
             For Each cmbItem As clsComboItem In cmbScene.Items
-                SCItem = DirectCast(cmbItem, clsComboItem)
+                SCItem = cmbItem
 
                 If SCItem.ID = ID Then
                     NewTitle = cProject.SceneByID(ID).Title

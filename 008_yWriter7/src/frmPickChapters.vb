@@ -290,7 +290,7 @@ Friend Class frmPickChapters
         For i As Integer = cPickOpts.FirstFile To cPickOpts.LastFile
             FileID = CStr(cProject.Chapters.ChapterByIndex(i).ID)
             If cPickOpts.WithUnused = True Or cProject.ChapterByID(CInt(FileID)).Unused = False Then
-                cPickOpts.colPickedChIDs.Add(CType(FileID, Integer), CType(FileID, String))
+                cPickOpts.colPickedChIDs.Add(CType(FileID, Integer), FileID)
             End If
         Next
     End Sub

@@ -146,10 +146,10 @@ Friend Class frmWordTarget
                 f = False
                 Exit Sub
             End If
-            lblWordsPerDay.Text = CInt(WordsPerDay)
+            lblWordsPerDay.Text = WordsPerDay
 
-            lblTotalWords.Text = CInt(intStartCount + WordsToWrite)
-            lblMid.Text = CInt(WordsSoFar) & " done (" & Format(PCent, "0.0%") & ")"
+            lblTotalWords.Text = intStartCount + WordsToWrite
+            lblMid.Text = WordsSoFar & " done (" & Format(PCent, "0.0%") & ")"
 
             ProgressBar1.Minimum = 0
             ProgressBar1.Maximum = WordsToWrite
