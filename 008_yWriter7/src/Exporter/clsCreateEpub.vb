@@ -138,14 +138,14 @@ Namespace Exporter
                     ' These are substring tests, so "amazon.co" covers amazon.com and
                     ' amazon.co.uk, and "google.co" covers any google.com address, not just Play
                     ' links.
-                    Dim containsKoboleanLink = url.IndexOf("kobo.co", StringComparison.OrdinalIgnoreCase) >= 0
+                    Dim containsKoboLink = url.IndexOf("kobo.co", StringComparison.OrdinalIgnoreCase) >= 0
                     Dim containsAmazonLink = url.IndexOf("amazon.co", StringComparison.OrdinalIgnoreCase) >= 0
                     Dim containsGoogleLink = url.IndexOf("google.co", StringComparison.OrdinalIgnoreCase) >= 0 OrElse
                                               url.IndexOf("play.google", StringComparison.OrdinalIgnoreCase) >= 0
 
                     ' Kobo links are allowed for either "rakuten" or "kobo". The tag is compared
                     ' trimmed and lowercased.
-                    If containsKoboleanLink AndAlso targetVendor <> "rakuten" AndAlso targetVendor <> "kobo" Then
+                    If containsKoboLink AndAlso targetVendor <> "rakuten" AndAlso targetVendor <> "kobo" Then
                         RaiseValidationError(S, url, "Kobo links are not permitted for this export tag.")
                         Return False
                     End If
