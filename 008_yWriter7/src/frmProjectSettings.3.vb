@@ -20,7 +20,7 @@ Partial Friend Class frmProjectSettings
     Private Sub cmdSave_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdSave.Click
         Dim sProcess As String
         Dim i As Integer
-        Dim yw7Sigh As Integer
+        Dim ChosenVersion As Integer
 
         Try
             sProcess = "Checking for invalid dates"
@@ -85,22 +85,22 @@ Partial Friend Class frmProjectSettings
 
             cProject.AppendToEbookPath = txtAppendToEbookExportPath.Text
 
-            ' yw7Sigh stays 0 if none of the three format options is checked.
-            yw7Sigh = 0
+            ' ChosenVersion stays 0 if none of the three format options is checked.
+            ChosenVersion = 0
             If optYW5.Checked = True Then
-                yw7Sigh = 5
+                ChosenVersion = 5
             ElseIf optYW6.Checked = True Then
-                yw7Sigh = 6
+                ChosenVersion = 6
             ElseIf optYW7.Checked = True Then
-                yw7Sigh = 7
+                ChosenVersion = 7
             End If
 
             cProject.PlainTextMode = chkPlainTextMode.Checked
 
             ' PanelYWFormat.Tag holds the version read at load. ChangeProjectVersion runs only
             ' when the chosen format differs from it.
-            If yw7Sigh <> Val(PanelYWFormat.Tag.ToString) Then
-                cProject.ChangeProjectVersion(yw7Sigh)
+            If ChosenVersion <> Val(PanelYWFormat.Tag.ToString) Then
+                cProject.ChangeProjectVersion(ChosenVersion)
             End If
 
             DialogResult = DialogResult.OK
