@@ -496,11 +496,11 @@ Public Class frmExportSetup
 
                         LibLorbetoWin.Globals.modGlobals.cFile.RunFile(IO.Path.Combine(cProject.MakeEbookExportPath(), EpubFilename))
                         '------ Try running optional code after Epub generated
-                        Dim strRunAfterEcscribeAvailable As String = LibLorbetoWin.Globals.modGlobals.cSettings.sGet("RunAfterGeneratingEpub", "")
+                        Dim strRunAfterGeneratingEpub As String = LibLorbetoWin.Globals.modGlobals.cSettings.sGet("RunAfterGeneratingEpub", "")
                         ' The post-step runs only when the setting is filled and the file exists.
                         ' It runs in its own folder with the stored parameters.
-                        If strRunAfterEcscribeAvailable.Length > 0 And LibLorbetoWin.Globals.modGlobals.cFile.FileExists(strRunAfterEcscribeAvailable) = True Then
-                            LibLorbetoWin.Globals.modGlobals.cFile.RunFileHidden(strRunAfterEcscribeAvailable, LibLorbetoWin.Globals.modGlobals.cFile.PathOnly(strRunAfterEcscribeAvailable), LibLorbetoWin.Globals.modGlobals.cSettings.sGet("RunAfterGeneratingEpubParams", ""))
+                        If strRunAfterGeneratingEpub.Length > 0 And LibLorbetoWin.Globals.modGlobals.cFile.FileExists(strRunAfterGeneratingEpub) = True Then
+                            LibLorbetoWin.Globals.modGlobals.cFile.RunFileHidden(strRunAfterGeneratingEpub, LibLorbetoWin.Globals.modGlobals.cFile.PathOnly(strRunAfterGeneratingEpub), LibLorbetoWin.Globals.modGlobals.cSettings.sGet("RunAfterGeneratingEpubParams", ""))
                         End If
                         ' The check runs after the optional post-step, so it checks the file as
                         ' that step left it.
