@@ -183,11 +183,9 @@ Public Class clsExporter
                 If InputPart.SourceChapter.ActiveContent Then
                     OutputPart = New clsOutputRecord(InputPart.SourceProjectRecord, InputPart.SourceChapter)
                     For Each SceneOrInclude In InputPart.Content
-                        '##PI1a.1
                         If SceneOrInclude.IsContent Then
 
                             If Not SceneOrInclude.Content.IsContentFor(ProjectRecord.RequestedExportType) Then
-                                '##PI1a.2
                                 If SceneOrInclude.Content.EffectiveAppendToPrevious AndAlso OutputRecords.Count > 0 Then
                                     Dim PrevRecord = OutputRecords(OutputRecords.Count - 1)
                                     If PrevRecord.SourceProjectRecord.SourceProjectPath.Equals(InputPart.SourceProjectRecord.SourceProjectPath, StringComparison.OrdinalIgnoreCase) AndAlso PrevRecord.SourceChapter.ID = InputPart.SourceChapter.ID Then
@@ -234,7 +232,6 @@ Public Class clsExporter
                         End If
                     Next
 
-                    '##ITO1a.1
                     AddSplitOutputRecords(OutputRecords, OutputPart)
 
                 End If
@@ -258,7 +255,6 @@ Public Class clsExporter
 
         For Each O In OutputRecords
 
-            '##ITO1b.1
             If ExportType = eGenerateType.HTML Then
                 Dim HTMLDivider = O.SourceProjectRecord.Project.HtmlSceneDivider
 
@@ -323,7 +319,6 @@ Public Class clsExporter
                 Dim cleanedFromContent = cCleanup.ClearUnwanted(Content.LoadedContent, ExportType)
                 Dim convertToContent = ""
 
-                '##DTA1d.1
                 If ConvertToFrom(Content, cleanedFromContent, ExportType, convertToContent) Then
 
                     ' Inline code moved out during loading by ExtractInlineCode is put back only
@@ -400,22 +395,18 @@ Public Class clsExporter
 
             strResult = ""
 
-            '##DTF1a.1
             Select Case eTo
 
-                '##DTF1b.1
                 Case eGenerateType.HTML
 
                     Select Case Content.CurrentType
                         Case eGenerateType.HTML
-                            '##DTF1d.1
                             strContent = ResolveImagePaths(strContent, Content.CurrentType, Content.SourceProjectRecord.ProjectExportFolder)
 
                             strResult = strContent
 
                         Case eGenerateType.markup
 
-                            '##DTF1d.1
                             strContent = ResolveImagePaths(strContent, Content.CurrentType, Content.SourceProjectRecord.ProjectExportFolder)
 
                             strResult = cMarkupToHTML.MarkupToHTMLExport(strContent, True)
@@ -427,7 +418,6 @@ Public Class clsExporter
                     End Select
 
 
-                    '##DTF1b.1
                 Case eGenerateType.RTF
 
                     Select Case Content.CurrentType
@@ -452,7 +442,6 @@ Public Class clsExporter
 
                         Case eGenerateType.Latex
 
-                            '##DTF1d.1
                             strContent = ResolveImagePaths(strContent, Content.CurrentType, Content.SourceProjectRecord.ProjectLatexFolder)
 
                             ' NB: No change in formatting, just cleaned to remove unwanted crap
@@ -460,7 +449,6 @@ Public Class clsExporter
 
                         Case eGenerateType.markup
 
-                            '##DTF1d.1
                             strContent = ResolveImagePaths(strContent, Content.CurrentType, Content.SourceProjectRecord.ProjectExportFolder)
 
                             ' Single-quote handling comes from the recipe's LaTeX settings for
@@ -474,7 +462,6 @@ Public Class clsExporter
 
                     End Select
 
-                    '##DTF1b.1
                 Case eGenerateType.UItext
 
                     Select Case Content.CurrentType
@@ -909,35 +896,28 @@ Public Class clsExporter
 
         For Each NestedO In IncludedOutputRecords
 
-            '##DNPI1a.1
             If PI.SceneIDs.Count > 0 Then
 
                 Dim FilteredOutputChapter As New clsOutputRecord(NestedO.SourceProjectRecord, NestedO.SourceChapter)
                 FilteredOutputChapter.EmbeddedChapterTitle = NestedO.EmbeddedChapterTitle
                 FilteredOutputChapter.EmbeddedChapterTitleRemoved = NestedO.EmbeddedChapterTitleRemoved
-                '##DNPI1b.1
                 For Each NestedC In NestedO.Content
-                    '##DNPI1c.1
                     If PI.SceneIDs.Contains(NestedC.SourceScene.ID) Then
-                        '##DNPI1d.1
                         If SingleSceneIsContentForExport(NestedC, PI, ProjectRecord.RequestedExportType) Then
                             FilteredOutputChapter.Content.Add(NestedC)
                         End If
                     End If
                 Next
-                '##DNPI1e.1
                 If FilteredOutputChapter.Content.Count > 0 Then
                     OutputRecords.Add(FilteredOutputChapter)
                 End If
 
             ElseIf PI.ChapterIDs.Count > 0 Then
-                '##DNPI2a.1
                 If PI.ChapterIDs.Contains(NestedO.SourceChapter.ID) Then
                     OutputRecords.Add(NestedO)
                 End If
 
             ElseIf Not PI.PresetName = "" Then
-                '##DNPI3a.1
                 OutputRecords.Add(NestedO)
 
             Else
@@ -965,7 +945,6 @@ Public Class clsExporter
 
         ProjectIncludeRecords = GetProjectIncludeRecords(PI)
 
-        '##DAPI1a.4
         If Not PI.HasScenes Then
             ReplaceParentVariables(ProjectIncludeRecords)
             Records.AddRange(ProjectIncludeRecords)
@@ -978,7 +957,6 @@ Public Class clsExporter
 
         For Each PrjIncOut In ProjectIncludeRecords
 
-            '##DAPI1a.5
             If Records.Count > 0 Then
 
                 PreviousRecord = Records(Records.Count - 1)
@@ -986,13 +964,11 @@ Public Class clsExporter
                 SameProject = String.Equals(PreviousRecord.SourceProjectRecord.SourceProjectPath, PrjIncOut.SourceProjectRecord.SourceProjectPath, StringComparison.OrdinalIgnoreCase)
                 SameChapter = PreviousRecord.SourceChapter.ID = PrjIncOut.SourceChapter.ID
 
-                '##DAPI1a.6
                 If SameProject AndAlso SameChapter Then
 
                     ' Join all scenes together in the same chapter and same project
                     ' from separate exports of the same chapter -- preserves the project
                     ' include order.
-                    '##DAPI1b.1
                     For Each PrjIncContent In PrjIncOut.Content
                         PreviousRecord.Content.Add(PrjIncContent.CreateWithoutChapterMarker)
                     Next
@@ -1262,16 +1238,13 @@ Public Class clsExporter
                 End If
                 OutputPart = New clsOutputRecord(InputPart.SourceProjectRecord, InputPart.SourceChapter)
                 For Each SceneOrInclude In InputPart.Content
-                    '##GOR1a.1
                     If SceneOrInclude.IsContent Then
 
                         ' Filter content according to recipe
-                        '##GOR1b.1
                         If SceneOrInclude.Content.PassesExporterTags(CurrentRecipe.ActiveTags) Then
 
                             ' Assign filtered content into output bands
                             ' filter content by export type
-                            '##GOR1c.1
                             If ForProjectInclude OrElse SceneOrInclude.Content.IsContentFor(RequestedExportType) Then
 
                                 ' Content marked to append joins the open record. If that record
@@ -1319,7 +1292,6 @@ Public Class clsExporter
                                 ' Don't bother with append_previous on the first scene of the file
 
                                 ' Include a single scene into the current output chapter as an inline include
-                                '##GOR1g.1
                                 If OutputPart.Content.Count > 0 Then
                                     AddSingleSceneIncludeContent(OutputPart, SceneOrInclude.ProjectInclude, True)
                                 Else
@@ -1365,7 +1337,6 @@ Public Class clsExporter
                     End If
                 Next
 
-                '##ITO1a.1
                 AddSplitOutputRecords(LatestOutputRecords, OutputPart)
 
             End If
@@ -1387,7 +1358,6 @@ Public Class clsExporter
 
         IncludeRecords = GetProjectIncludeRecords(PI)
 
-        '##PID1c.2
         For Each IncRec In IncludeRecords
             For Each IncCont In IncRec.Content
                 If IncCont.PassesExporterTags(CurrentRecipe.ActiveTags) AndAlso SingleSceneIsContentForExport(IncCont, PI, ExportType) Then
@@ -1405,7 +1375,6 @@ Public Class clsExporter
     ''' </summary>
     Private Function SingleSceneIsContentForExport(C As clsContentRecord, PI As clsProjectInclude, ExportType As eGenerateType) As Boolean
 
-        '##SSI1b.4
         If PI.ParentExportWhen IsNot Nothing Then
             Return PI.ParentExportWhen.IsFor(ExportType)
         End If
@@ -1795,7 +1764,6 @@ Public Class clsExporter
 
         IncludeRecords = GetProjectIncludeRecords(PI)
 
-        '##ASSI1d.2
         For Each IncRec In IncludeRecords
 
             ' replace parent variables in embedded chapter title first
