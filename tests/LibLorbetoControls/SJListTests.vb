@@ -9,7 +9,7 @@ Public Class SJListTests
         Return L
     End Function
 
-    Private Shared Function Keys(L As SJList) As String()
+    Private Shared Function RowKeys(L As SJList) As String()
         Return Enumerable.Range(0, L.Count).Select(Function(I) L.Items(I).Key).ToArray()
     End Function
 
@@ -25,13 +25,13 @@ Public Class SJListTests
             L.Add("2", "Bravo", "10")
             L.SetupSort(1, SortOrder.Ascending)
             L.DrawGrid()
-            Assert.Equal(New String() {"3", "2", "1"}, Keys(L))
+            Assert.Equal(New String() {"3", "2", "1"}, RowKeys(L))
             L.SetupSort(0, SortOrder.Descending)
             L.DrawGrid()
-            Assert.Equal(New String() {"3", "2", "1"}, Keys(L))
+            Assert.Equal(New String() {"3", "2", "1"}, RowKeys(L))
             L.SetupSort(0, SortOrder.Ascending)
             L.DrawGrid()
-            Assert.Equal(New String() {"1", "2", "3"}, Keys(L))
+            Assert.Equal(New String() {"1", "2", "3"}, RowKeys(L))
             L.FocusRowByKey("2")
             Assert.Equal(New String() {"2"}, L.SelectedKeys())
             Assert.Same(L.Items("2"), L.FocusedRow)
