@@ -62,8 +62,7 @@ Public Class SJListTests
             L.DrawGrid()
             Assert.Equal(0, L.TopItem().Index)
             L.EnsureVisible(50)
-            Dim Top As Integer = L.TopItem().Index
-            Assert.InRange(Top, 30, 50)
+            Assert.InRange(L.TopItem().Index, 30, 50)
         End Using
     End Sub
 End Class

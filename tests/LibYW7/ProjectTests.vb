@@ -47,8 +47,7 @@ Public Class ProjectTests
 
     <Fact>
     Public Sub SavedProjectLoadsBackWithItsChaptersScenesAndText()
-        Dim Folder As String = NewFolder()
-        Dim P As clsProject = SmallProject(Folder)
+        Dim P As clsProject = SmallProject(NewFolder())
         Dim File As String = P.FileWithPath
         P.Clear()
 

@@ -277,8 +277,7 @@ Public Class FrmMainCommandTests
         Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
         P.Chapters.ChapterByIndex(1).Title = "Chapter 7"
         Assert.True(P.CriticalSave)
-        Dim file As String = P.FileWithPath
-        MainWindow.WithMainWindow(file,
+        MainWindow.WithMainWindow(P.FileWithPath,
             Sub(frm)
                 Using MainWindow.AnswerDialogs("Yes")
                     ClickMenu(frm.mnuChapters, frm.mnuRenumber)
