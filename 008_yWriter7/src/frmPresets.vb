@@ -267,9 +267,8 @@ Public Class frmPresets
     Private Sub cmdEditMobiEpub_Click(sender As Object, e As EventArgs) Handles cmdEditMobiEpub.Click
         Try
             Dim frm As frmMobiEpub = New frmMobiEpub(Me.cProject, Me.cmbEbookExporters.Text)
-            ' A result of 1 is DialogResult.OK; the combo is only refilled when the edit was
-            ' confirmed.
-            If frm.ShowDialog = 1 Then
+            ' The combo is only refilled when the edit was confirmed.
+            If frm.ShowDialog = DialogResult.OK Then
                 cProject.MRUEbookRecipe = frm.txtExportName.Text
                 FillEbookExporters()
             End If
@@ -294,7 +293,7 @@ Public Class frmPresets
             ProfileString = ReadLatexExporter(Me.cProject, cmbLatexExporters.Text)
             ' If the profile cannot be loaded into the form, the editor is not shown.
             If frm.DataToForm(ProfileString) Then
-                If frm.ShowDialog() = 1 Then
+                If frm.ShowDialog() = DialogResult.OK Then
                     ProfileString = frm.FormToData()
                     SaveLatexExporter(cProject, ProfileString)
                     Me.FillLatexExporters()
