@@ -3,7 +3,7 @@ Imports LibLorbeto
 Imports LibLorbeto.SJSpell
 Imports Xunit
 
-Public Class NetSpellTests
+Public Class SpellTests
     Private Shared Function NewSpeller(ByRef DataPath As String) As clsSpell
         DataPath = NetServer.TempFolder()
         Directory.CreateDirectory(Path.Combine(DataPath, "Dict"))
