@@ -16,8 +16,7 @@ Public Class clsFile
 
 #Region "File Object"
     Public Function FileObject(ByVal Filename As String) As LibLorbeto.clsFileType
-        Dim FoundFile As New LibLorbeto.clsFileType(Filename)
-        Return FoundFile
+        Return New LibLorbeto.clsFileType(Filename)
     End Function
 #End Region
 

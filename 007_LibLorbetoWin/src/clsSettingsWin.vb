@@ -27,22 +27,19 @@ Public Class clsSettingsWin
     ''' </summary>
     Public Function AutoSettingsFile() As String
         Dim fs As clsFindSettingsFolder = New clsFindSettingsFolder()
-        Dim SettingsFileName As String = IO.Path.Combine(fs.FindSettingsFolder("settings.ini", False), "settings.ini")
-        Return SettingsFileName
+        Return IO.Path.Combine(fs.FindSettingsFolder("settings.ini", False), "settings.ini")
     End Function
 
 
     Public Function AutoSettingsFile(SuggestedFilename As String) As String
         Dim fs As clsFindSettingsFolder = New clsFindSettingsFolder()
-        Dim SettingsFileName As String = IO.Path.Combine(fs.FindSettingsFolder(SuggestedFilename, False), SuggestedFilename)
-        Return SettingsFileName
+        Return IO.Path.Combine(fs.FindSettingsFolder(SuggestedFilename, False), SuggestedFilename)
     End Function
 
 
     Public Function AutoSettingsFolder(ContainsThisFilename As String) As String
         Dim fs As clsFindSettingsFolder = New clsFindSettingsFolder()
-        Dim SettingsFolder As String = fs.FindSettingsFolder(ContainsThisFilename, False)
-        Return SettingsFolder
+        Return fs.FindSettingsFolder(ContainsThisFilename, False)
     End Function
 
     ''' <summary>

@@ -34,8 +34,7 @@ Public Class clsSite
     End Property
     Public Property Name() As String
         Get
-            Dim Sitename As String = mvarName
-            Return Sitename
+            Return mvarName
         End Get
         Set(ByVal Value As String)
             mvarName = Value
