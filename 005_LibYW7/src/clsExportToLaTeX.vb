@@ -368,9 +368,7 @@ Public Class clsExportToLaTeX
         ' unchanged.
         SceneSep = Replace(SceneSep, "#", "\#")
         SceneSep = Replace(SceneSep, "\\#", "\#") 'In case it has already been done, don't want to do it twice.
-        Dim FinalSceneSep As String = StartSceneSep & "\setsubsecheadstyle{\bfseries\centering}" & "\subsection*{}" & "\begin{center}" & SceneSep & "\end{center}"
-
-        Return FinalSceneSep
+        Return StartSceneSep & "\setsubsecheadstyle{\bfseries\centering}" & "\subsection*{}" & "\begin{center}" & SceneSep & "\end{center}"
     End Function
 
     Private Function MarkupToLatex(Markup As String) As String

@@ -251,9 +251,7 @@ Public Class clsExportToRTFNew
 
     Private Function ReplaceBreaks(strMarkup As String) As String
 
-        Dim result As String = CompatStd.Replace(strMarkup, "<RTFBRK>", "[pb]")
-
-        Return result
+        Return CompatStd.Replace(strMarkup, "<RTFBRK>", "[pb]")
     End Function
 
     ''' <summary>

@@ -1208,8 +1208,7 @@ Partial Public Class clsProject
   End Function
   Public ReadOnly Property NoteByID(ByVal ID As Integer) As clsNote
     Get
-      Dim cN As clsNote = cNotes.ByID(ID)
-      Return cN
+      Return cNotes.ByID(ID)
     End Get
   End Property
   ''' <summary>
@@ -2951,8 +2950,7 @@ Partial Public Class clsProject
       Dim intChID As Integer = cSc.BelongsToChID
       Return ChapterByID(intChID)
     Catch ex As Exception
-      Dim cC As New clsChapter
-      Return cC
+      Return New clsChapter
     End Try
   End Function
   Public Function ScenesInChapter(ChID As Integer, WithUnused As Boolean) As clsCollection(Of clsScene)

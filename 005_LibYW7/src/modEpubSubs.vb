@@ -95,8 +95,7 @@ Public Module modEpubSubs
     ''' platform separator.
     ''' </summary>
     Public Function CreateFilenameFromRecipeName(ByVal strSettingsPath As String, ByVal strSettingsName As String) As String
-        Dim strFilename As String = IO.Path.Combine(strSettingsPath, strSettingsName & ".ybebk")
-        Return strFilename
+        Return IO.Path.Combine(strSettingsPath, strSettingsName & ".ybebk")
     End Function
     Public Sub ConvertOldEbkTemplates(ByVal P As clsProject)
         '----------------------------------------------------------------------------
