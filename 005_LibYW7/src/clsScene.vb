@@ -788,7 +788,7 @@ Public Class clsScene
             ' An empty list is handled apart from the insert at position 1.
             If mvarCharIDs.Count = 0 Then
                 If (NewViewpointID > 0) Then
-                    ' Bug fix #1 - Wasn't holding specified VP if re-inserting the only character
+                    ' Holds the specified VP when the only character is re-inserted
                     mvarCharIDs.Add(NewViewpointID, CStr(NewViewpointID))
                 End If
             Else
@@ -813,7 +813,7 @@ Public Class clsScene
                 End If
                 If CharCount() = 0 Then
                     If (NewViewpointID > 0) Then
-                        ' Bug fix #1 - Wasn't holding specified VP if re-inserting the only character
+                        ' Holds the specified VP when the only character is re-inserted
                         mvarCharIDs.Add(NewViewpointID, CStr(NewViewpointID))
                     End If
                 Else
