@@ -28,8 +28,8 @@ Public Class clsEbookRecipe_Obsolete
 
   Public Property RecipeTitle As String
     Get
-      ' Getters name the field after the property and most setters leave the name out; keep the
-      ' two identical when renaming.
+      ' Getters and setters name the field after the property; keep the two identical when
+      ' renaming.
       Return cFields.Str("RecipeTitle", "The Book RecipeTitle")
     End Get
     Set(value As String)
@@ -247,7 +247,6 @@ Public Class clsEbookRecipe_Obsolete
       Return cFields.Str("BookTags", "")
     End Get
     Set(value As String)
-      ' The field is named here, unlike the other setters.
       cFields.Str("BookTags") = value
     End Set
   End Property
