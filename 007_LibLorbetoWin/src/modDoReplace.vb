@@ -49,7 +49,7 @@ Public Module modDoReplace
         If Options.FindType = FindType.FindAll Then
 
             Dim S As String
-            S = txtMain.Text.ToString()
+            S = txtMain.Text
 
             ' Empty text returns False without starting a search.
             If S.Length = 0 Then
