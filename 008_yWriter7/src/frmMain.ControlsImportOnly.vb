@@ -1,6 +1,0 @@
-Imports LibLorbetoControls.CustomControls
-
-Partial Friend Class frmMain
-	Inherits Form
-
-End Class
