@@ -9,7 +9,7 @@ Public Class SJListTests
         Return L
     End Function
 
-    Private Shared Function Keys(L As SJList) As String()
+    Private Shared Function RowKeys(L As SJList) As String()
         Return Enumerable.Range(0, L.Count).Select(Function(I) L.Items(I).Key).ToArray()
     End Function
 
@@ -25,13 +25,13 @@ Public Class SJListTests
             L.Add("2", "Bravo", "10")
             L.SetupSort(1, SortOrder.Ascending)
             L.DrawGrid()
-            Assert.Equal(New String() {"3", "2", "1"}, Keys(L))
+            Assert.Equal(New String() {"3", "2", "1"}, RowKeys(L))
             L.SetupSort(0, SortOrder.Descending)
             L.DrawGrid()
-            Assert.Equal(New String() {"3", "2", "1"}, Keys(L))
+            Assert.Equal(New String() {"3", "2", "1"}, RowKeys(L))
             L.SetupSort(0, SortOrder.Ascending)
             L.DrawGrid()
-            Assert.Equal(New String() {"1", "2", "3"}, Keys(L))
+            Assert.Equal(New String() {"1", "2", "3"}, RowKeys(L))
             L.FocusRowByKey("2")
             Assert.Equal(New String() {"2"}, L.SelectedKeys())
             Assert.Same(L.Items("2"), L.FocusedRow)
@@ -62,8 +62,7 @@ Public Class SJListTests
             L.DrawGrid()
             Assert.Equal(0, L.TopItem().Index)
             L.EnsureVisible(50)
-            Dim Top As Integer = L.TopItem().Index
-            Assert.InRange(Top, 30, 50)
+            Assert.InRange(L.TopItem().Index, 30, 50)
         End Using
     End Sub
 End Class
