@@ -381,6 +381,8 @@ Protected moChannelColor As Color = Color.Empty
 		e.Graphics.FillRectangle(brW, New Rectangle(New Point(LeftArrowImage.Width, Me.Height - 1), New Size(Me.Width - RightArrowImage.Width, 1)))
 
 		e.Graphics.FillRectangle(br, New Rectangle(New Point(LeftArrowImage.Width, 1), New Size(Me.Width - RightArrowImage.Width, Me.Height - 2)))
+		br.Dispose()
+		brW.Dispose()
 
 		' The thumb is drawn before the right arrow, so the arrow covers any part of the thumb
 		' that reaches into it.
@@ -441,9 +443,9 @@ Protected moChannelColor As Color = Color.Empty
 		Dim rtrs As New Rectangle(New Point(DrawLeft, 1), New Size(ThumbWidth, Me.Height - 2))
 		e.Graphics.DrawImage(ThumbRightSpanImage, rtrs)
 
-		DrawLeft = DrawLeft + (ThumbWidth / 2)
+		DrawLeft = DrawLeft + ThumbWidth
 
-		Dim rtr As New Rectangle(New Point(DrawLeft, 1), New Size(ThumbWidth, Me.Height - 2))
+		Dim rtr As New Rectangle(New Point(DrawLeft, 1), New Size(ThumbRightImage.Width, Me.Height - 2))
 		e.Graphics.DrawImage(ThumbRightImage, rtr)
 
 	End Sub
@@ -474,7 +476,7 @@ Protected moChannelColor As Color = Color.Empty
 
 			Dim rtLeftTrack As New Rectangle(New Point(LeftArrowImage.Width, 1), New Size(moThumbLeft, LeftArrowImage.Height))
 
-			Dim rtRightTrack As New Rectangle(New Point(moThumbLeft + CalcThumbWidth(), 1), New Size(rtRightArrow.Left, LeftArrowImage.Height))
+			Dim rtRightTrack As New Rectangle(New Point(thumbLeft + thumbwidth, 1), New Size(rtRightArrow.Left - (thumbLeft + thumbwidth), LeftArrowImage.Height))
 
 			'Left Arrow Clicked
 
@@ -507,9 +509,9 @@ Protected moChannelColor As Color = Color.Empty
 		Dim OldVal As Integer = moValue
 
 		If Dir = ArrowDirection.Left Then
-			' Here the lower clamp is 0 and the upper clamp is GetRealRange.
-			If moValue - ScrollAmount < 0 Then
-				moValue = 0
+			' Here the lower clamp is Minimum and the upper clamp is GetRealRange.
+			If moValue - ScrollAmount < Minimum Then
+				moValue = Minimum
 			Else
 				moValue -= ScrollAmount
 			End If
@@ -641,6 +643,7 @@ Protected moChannelColor As Color = Color.Empty
 		' The alpha of 120 makes the overlay partly see-through over the channel color.
 		Dim TintedBrush As Color = Color.FromArgb(120, moChannelColor)
 
+		If ThumbBrush IsNot Nothing Then ThumbBrush.Dispose()
 		ThumbBrush = New SolidBrush(TintedBrush)
 
 	End Sub
@@ -686,10 +689,10 @@ Friend Class ScrollbarControlDesignerH
 
 			If prop IsNot Nothing Then
 
-				' With AutoSize on, only the top and bottom edges can be dragged in the designer.
+				' With AutoSize on, only the left and right edges can be dragged in the designer.
 				' Otherwise all four edges can.
 				If CType(prop.GetValue(Component), Boolean) = True Then
-					rules = SelectionRules.Moveable Or SelectionRules.TopSizeable Or SelectionRules.BottomSizeable Or SelectionRules.Visible
+					rules = SelectionRules.Moveable Or SelectionRules.LeftSizeable Or SelectionRules.RightSizeable Or SelectionRules.Visible
 
 				Else
 					rules = SelectionRules.Moveable Or SelectionRules.LeftSizeable Or SelectionRules.RightSizeable Or SelectionRules.TopSizeable Or
