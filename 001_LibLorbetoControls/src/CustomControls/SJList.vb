@@ -627,12 +627,12 @@ Public Class SJList
         UseHeaderRow = True
         Try
             mvarHeaderRow.Cells.Clear()
+            ColWidths.Clear()
             For Each H As String In HeaderRow
                 Dim c As New clsCell
                 c.Text = H
                 mvarHeaderRow.Cells.Add(c, "", Nothing, Nothing)
-                ' Column widths are only appended to here, so widths from an earlier header call
-                ' are kept.
+                ' Each header column starts with a default width.
                 ColWidths.Add(New SizeF(50, 10))
             Next
         Catch ex As Exception
@@ -948,6 +948,7 @@ Public Class SJList
             End If
             ' The header bitmap is never narrower than the client area, so its background reaches
             ' the right edge.
+            If HeaderBitmap IsNot Nothing Then HeaderBitmap.Dispose()
             HeaderBitmap = New Bitmap(w, h)
         Catch ex As Exception
             HeaderBitmap = New Bitmap(50, 50)
@@ -959,6 +960,7 @@ Public Class SJList
             Dim h As Integer = GetRequiredBodyHeight()
             Dim w As Integer = Me.GridWidthRequired
             VisibleRows = CalcVisibleRows()
+            If GridBitmap IsNot Nothing Then GridBitmap.Dispose()
             Try
                 ' Bitmap rejects a width or height below 1, so a collapsed control gets a 1x1 grid
                 ' instead.
@@ -1353,6 +1355,7 @@ Public Class SJList
                             PenMiddle = New SolidBrush(Color.FromArgb(170, Cell.BG))
                             PenRight = New SolidBrush(Color.FromArgb(230, Cell.BG))
                             If Not Transparent Then
+                                LineBG.Dispose()
                                 LineBG = New SolidBrush(Cell.BG)
                                 G.FillRectangle(LineBG, LeftOffset, TopOffset, C, RowHeight() - 1)
                             End If
@@ -1401,7 +1404,7 @@ Public Class SJList
                             G.DrawRectangle(FocusPen, 0, TopOffset, GridBitmap.Width - 1, RowHeight() - 1)
                         Else
                             Try
-                                G.DrawRectangle(FocusPen, 0, TopOffset, ColWidths(Col).Width, RowHeight() - 1)
+                                G.DrawRectangle(FocusPen, 0, TopOffset, ColWidths(0).Width, RowHeight() - 1)
                             Catch ex As Exception
                                 cLog.AddAction(ex, MethodBase.GetCurrentMethod)
                             End Try
@@ -1410,6 +1413,14 @@ Public Class SJList
                 End If
             End If
 
+            IconsBM.Dispose()
+            LineBG.Dispose()
+            StringFG.Dispose()
+            SplitterBrush.Dispose()
+            SplitterLeft.Dispose()
+            SplitterMiddle.Dispose()
+            SplitterRight.Dispose()
+            FocusPen.Dispose()
         Catch ex As Exception
             cLog.AddAction(ex, MethodBase.GetCurrentMethod)
         End Try
@@ -1651,10 +1662,10 @@ Public Class SJList
         GridRows.Clear()
         GridRows.SuppressUpdate()
         For Each r As clsRow In Rows
-            ' Re-adding through AddRow sets each row's DefaultAlignment to None again. It also
+            ' Re-adding keeps each row's DefaultAlignment. It also
             ' swaps a clr_GridBG background for BodyBG again. Keys cannot clash because the rows
             ' came from this same collection.
-            Me.AddRow(r)
+            Me.Add(r, r.DefaultAlignment)
         Next
         ' Suppression is cleared rather than resumed, which drops any outer SuppressUpdate on
         ' GridRows.
@@ -1935,6 +1946,7 @@ Public Class SJList
 
     Public Sub MakeTop(RowIndex As Integer)
         CalcTopRowIndex(RowIndex)
+        ScrollV.Value = TopRowIndex
         RedrawBody()
     End Sub
     Public Sub RedrawBody()
@@ -2110,7 +2122,11 @@ Public Class SJList
                         Dim i As Integer = MouseOnSplitter(e.Location)
                         If i >= 0 Then
                             Me.Cursor = Cursors.SizeWE
+                        Else
+                            ResetMouseCursor()
                         End If
+                    Else
+                        ResetMouseCursor()
                     End If
                 Case MouseTask.HighlightRect
                     ResetMouseCursor()
@@ -2192,10 +2208,13 @@ Public Class SJList
                         If e.Button = Windows.Forms.MouseButtons.Left Then
                             RedrawNoSort()
                         End If
+                    Case MouseTask.HighlightRect
+                        DoingWhat = MouseTask.None
                     Case Else
-                        ' Releasing the mouse sets both the selection and the focus to the row
-                        ' under the pointer. Releasing over empty space clears both.
-                        If Not modMy.MyComputer.Keyboard.ShiftKeyDown And AllowSelectableRows Then
+                        ' Releasing the mouse below the header sets the focus to the row under the
+                        ' pointer, and selects it unless Ctrl is held. Releasing over empty space
+                        ' clears both.
+                        If Not modMy.MyComputer.Keyboard.ShiftKeyDown And AllowSelectableRows And e.Y >= HeaderHeight() Then
                             ' This sets the Shift-click anchor. It is a collection index, taken
                             ' from the row under the pointer on a release made without Shift.
                             TempFirstSelected = RowIndexAt(e.Y)
@@ -2204,7 +2223,9 @@ Public Class SJList
                                     DeselectAllAndDefocus()
                                     DeselectIfNotDragging = False
                                 End If
-                                GridRows(TempFirstSelected).Selected = True
+                                If Not modMy.MyComputer.Keyboard.CtrlKeyDown Then
+                                    GridRows(TempFirstSelected).Selected = True
+                                End If
                                 mvarFocusedIndex = TempFirstSelected
                                 RaiseEvent SelectedIndexChanged(Me, New System.EventArgs)
                             Else
