@@ -1,7 +1,7 @@
 Namespace CustomControls
 Public Class clsRowHighlight
 
-    Public Sub HighlightTarget(ByVal e As Windows.Forms.DragEventArgs, ByVal TargetList As SJList, ByVal HighlightRect As Rectangle)
+    Public Sub HighlightTarget(ByVal e As Windows.Forms.DragEventArgs, ByVal TargetList As SJList, ByRef HighlightRect As Rectangle)
         Dim TargetItem As clsRow
         Dim p As Point
         ' Drag coordinates arrive in screen space and must be converted to client space before
@@ -21,12 +21,15 @@ Public Class clsRowHighlight
                 Dim myGraphics As Graphics = TargetList.CreateGraphics()
                 ' An alpha of 64 out of 255 gives roughly quarter opacity, so the row beneath
                 ' still shows through the system highlight colour.
-                myGraphics.FillRectangle(New SolidBrush(Color.FromArgb(64, Color.FromKnownColor(KnownColor.Highlight))), HighlightRect)
+                Using highlightBrush As New SolidBrush(Color.FromArgb(64, Color.FromKnownColor(KnownColor.Highlight)))
+                    myGraphics.FillRectangle(highlightBrush, HighlightRect)
+                End Using
                 myGraphics.Dispose()
             End If
         Else
             'no target item...remove the frame
             If HighlightRect <> Rectangle.Empty Then TargetList.Invalidate(HighlightRect)
+            HighlightRect = Rectangle.Empty
         End If
     End Sub
 
