@@ -31,8 +31,12 @@ Public Class ListViewNF
                 Case HorizontalAlignment.Center : sf.Alignment = StringAlignment.Center
                 Case HorizontalAlignment.Right : sf.Alignment = StringAlignment.Far
             End Select
-            e.Graphics.FillRectangle(New SolidBrush(DimOrBrighten(Me.BackColor, 5)), e.Bounds)
-            e.Graphics.DrawString(e.Header.Text, e.Font, New SolidBrush(DimOrBrighten(e.ForeColor, 5)), e.Bounds, sf)
+            Using bgBrush As New SolidBrush(DimOrBrighten(Me.BackColor, 5))
+                e.Graphics.FillRectangle(bgBrush, e.Bounds)
+            End Using
+            Using fgBrush As New SolidBrush(DimOrBrighten(e.ForeColor, 5))
+                e.Graphics.DrawString(e.Header.Text, e.Font, fgBrush, e.Bounds, sf)
+            End Using
         End Using
     End Sub
 
