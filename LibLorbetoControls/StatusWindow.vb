@@ -78,7 +78,11 @@ Public Class StatusWindow
             Dim CreateNewBG As Boolean = False
             If Me.Pic.BackgroundImage Is Nothing Then CreateNewBG = True Else If Pic.BackgroundImage.Width <> Pic.ClientSize.Width Then CreateNewBG = True Else If Pic.BackgroundImage.Height <> Pic.ClientSize.Height Then CreateNewBG = True
             ' A new bitmap discards any text already printed.
-            If CreateNewBG Then Me.Pic.BackgroundImage = New Bitmap(Pic.ClientSize.Width, Pic.ClientSize.Height)
+            If CreateNewBG Then
+                Dim OldBG As Image = Me.Pic.BackgroundImage
+                Me.Pic.BackgroundImage = New Bitmap(Pic.ClientSize.Width, Pic.ClientSize.Height)
+                If OldBG IsNot Nothing Then OldBG.Dispose()
+            End If
             RowsVisible = Pic.BackgroundImage.Height / RowHeight
         Catch ex As Exception ' no Problem if something fails
             ' A zero-size client area, for example, makes Bitmap throw; this keeps an image for
