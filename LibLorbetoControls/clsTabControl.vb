@@ -6,10 +6,12 @@ Public Class clsTabControl
     ''' </summary>
     Private Sub DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles MyBase.DrawItem
         Dim ThisTab As TabPage = TabPages(e.Index)
-        e.Graphics.FillRectangle(New SolidBrush(ThisTab.BackColor), e.Bounds)
+        Using TabBrush As New SolidBrush(ThisTab.BackColor)
+            e.Graphics.FillRectangle(TabBrush, e.Bounds)
+        End Using
         Dim Padding As Rectangle = e.Bounds
         ' Selected tab text is raised 2 pixels, others lowered 1.
-        Dim Offset As Integer = If(e.State = DrawItemState.Selected, -2, +1)
+        Dim Offset As Integer = If((e.State And DrawItemState.Selected) = DrawItemState.Selected, -2, +1)
         Padding.Offset(1, Offset)
         TextRenderer.DrawText(e.Graphics, ThisTab.Text, e.Font, Padding, ThisTab.ForeColor)
     End Sub
