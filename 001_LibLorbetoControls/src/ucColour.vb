@@ -149,7 +149,7 @@ Private Sub DisplaySample()
     Try
 
         Dim objBox As New CustomControls.clsDrawSample()
-        Dim NewFont As New Font(Font, FontStyle.Regular)
+        Using NewFont As New Font(Font, FontStyle.Regular)
 
         ' The texture is drawn unscaled from the top-left corner; passing Nothing removes a
         ' texture from an earlier call.
@@ -174,6 +174,7 @@ Private Sub DisplaySample()
 
         ' The reversed sample is never textured.
         objBox.DrawSample(picSample2, NewFont, mvarCurrentColour, mvarSampleFG, "Reversed Text")
+        End Using
 
     Catch ex As Exception
         colErrors.Add(ex.Message & " in " & System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -256,28 +257,28 @@ Private Sub ChangeCurrentColour(eSelection As eScrollbars, NewValue As Integer)
 End Sub
 
 ''' <summary>
-''' The designer leaves the bars at 0..32767; each channel is one byte, so the range is cut to
-''' 0..255 here.
+''' The designer leaves the bars at 0..32767; each channel is one byte, so the reachable range is
+''' cut to 0..255 here (Maximum includes LargeChange - 1, since a bar stops at Maximum - LargeChange + 1).
 ''' </summary>
 Private Sub ucColour_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
     HSRed.Minimum = 0
-    HSRed.Maximum = 255
+    HSRed.Maximum = 255 + 10 - 1
     HSRed.SmallChange = 1
     HSRed.LargeChange = 10
 
     HSGreen.Minimum = 0
-    HSGreen.Maximum = 255
+    HSGreen.Maximum = 255 + 10 - 1
     HSGreen.SmallChange = 1
     HSGreen.LargeChange = 10
 
     HSBlue.Minimum = 0
-    HSBlue.Maximum = 255
+    HSBlue.Maximum = 255 + 10 - 1
     HSBlue.SmallChange = 1
     HSBlue.LargeChange = 10
 
     HSAlpha.Minimum = 0
-    HSAlpha.Maximum = 255
+    HSAlpha.Maximum = 255 + 10 - 1
     HSAlpha.SmallChange = 1
     HSAlpha.LargeChange = 10
 
