@@ -45,6 +45,10 @@ Public Class clsXcopy
         T = New System.Windows.Forms.Timer
         T.Stop()
         T.Interval = 1000
+        AddHandler BGRead.DoWork, AddressOf BGRead_DoWork
+        AddHandler BGRead.RunWorkerCompleted, AddressOf BGRead_Done
+        AddHandler BGWriteBuffer.DoWork, AddressOf BGWrite_DoWork
+        AddHandler BGWriteBuffer.RunWorkerCompleted, AddressOf BGWrite_Done
     End Sub
 
     Public Sub StartCopy(ByVal JobClass As clsJob)
@@ -70,8 +74,6 @@ Public Class clsXcopy
 
         BGRead.WorkerSupportsCancellation = True
         BGRead.WorkerReportsProgress = True
-        AddHandler BGRead.DoWork, AddressOf BGRead_DoWork
-        AddHandler BGRead.RunWorkerCompleted, AddressOf BGRead_Done
         BGRead.RunWorkerAsync()
 
         ' Releases any WaitOne so the workers do not block until the timer first decides to pause
@@ -80,10 +82,8 @@ Public Class clsXcopy
 
         BGWriteBuffer.WorkerSupportsCancellation = True
         BGWriteBuffer.WorkerReportsProgress = True
-        AddHandler BGWriteBuffer.DoWork, AddressOf BGWrite_DoWork
         ' The write worker is not started here. T_Tick starts it whenever the cache holds files
         ' and it is idle.
-        AddHandler BGWriteBuffer.RunWorkerCompleted, AddressOf BGWrite_Done
 
         Exit Sub
 ErrorHandler:
@@ -105,6 +105,7 @@ ErrorHandler:
         If mvarPaused Then
             T.Start()
             Paused = False
+            ResetEvent.Set()
         Else
             Paused = True
         End If
@@ -130,8 +131,7 @@ ErrorHandler:
         Dim strSource As String
 
         For Each strSource In cJob.ParsedSources
-            CurrentCacheUse_MB = 0
-            RemainingCache_MB = CacheMem_MB
+            RemainingCache_MB = CacheMem_MB - CurrentCacheUse_MB
 
             CurrentSourceFolder = strSource
 
@@ -190,7 +190,6 @@ ErrorHandler:
 
         Dim Worker As BackgroundWorker = CType(sender, BackgroundWorker)
         WriteBuffer()
-        WritingBuffer = False
 
     End Sub
     Private Sub BGRead_Done()
@@ -205,6 +204,7 @@ ErrorHandler:
         ' The stop flag is only checked between files and folders. cFile.StopCopy is also called
         ' so a large copy already running can end early.
         cFile.StopCopy()
+        StopAll()
     End Sub
 
     Public Function ReadTotalFilesCopied() As Long
@@ -255,7 +255,7 @@ ErrorHandler:
             If cJob.ExcludeThisFolder(SourceFolder) Then
                 CopyFolderRecursed = True
                 RaiseEvent DoingFolder(SourceFolder & " - EXCLUDED")
-                Return False
+                Return True
             End If
 
             RaiseEvent DoingFolder(SourceFolder)
@@ -447,6 +447,7 @@ ErrorHandler:
 
                     ElseIf bolDontCopyToDest Then
                         ' remove file from diff
+                        iDoCopy += 1
                         iDontCopy += 1
                         cFile.EraseFile(strDestFilename)
                         colRecovery.Add(PrimaryDestFilename)
@@ -495,9 +496,9 @@ ErrorHandler:
                         If thisFile.LoadContent Then
 
 
-                            ' Only DestFolder is kept with the cached entry. WriteBuffer rebuilds
-                            ' the target from DestFolder and the bare file name.
-                            colCache.Add(New clsFileDetails(thisFile, DestFolder, CopyCB))
+                            ' Only the destination folder is kept with the cached entry. WriteBuffer
+                            ' rebuilds the target from that folder and the bare file name.
+                            colCache.Add(New clsFileDetails(thisFile, IO.Path.GetDirectoryName(strDestFilename), CopyCB))
 
                             CurrentCacheUse_MB += (thisFile.lFileSize / 1000000)
                             RemainingCache_MB = CacheMem_MB - CurrentCacheUse_MB
@@ -585,11 +586,13 @@ ErrorHandler:
 
         ' Both the write worker and the read worker call this. The flag makes a second caller
         ' return at once and leave the drain to the first.
-        If WritingBuffer Then
-            Exit Sub
-        Else
-            WritingBuffer = True
-        End If
+        SyncLock colCache
+            If WritingBuffer Then
+                Exit Sub
+            Else
+                WritingBuffer = True
+            End If
+        End SyncLock
 
         While colCache.Count > 0
 
