@@ -27,8 +27,9 @@ Public Class clsMain
     End Sub
 
     Public Function ShowMainForm() As DialogResult
-        Dim fMain As New frmMain
-        Return fMain.ShowDialog()
+        Using fMain As New frmMain
+            Return fMain.ShowDialog()
+        End Using
     End Function
 
     ''' <summary>
