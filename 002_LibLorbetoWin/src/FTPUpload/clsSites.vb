@@ -86,6 +86,7 @@ Public Class clsSites
                 colSites.Add(cSite, cSite.Name)
             End If
         Next
+        Return True
     End Function
 
     Public Function SaveSites(ByVal Filename As String) As Boolean
