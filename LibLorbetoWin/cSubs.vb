@@ -1,5 +1,6 @@
 Option Strict Off
 Option Explicit On
+Imports System.Configuration
 Imports System.IO
 Imports System.Reflection
 Imports LibLorbeto.SJFile
@@ -94,9 +95,11 @@ Public Module cSubs
         Dim sb As System.Text.StringBuilder
 
         Try
-            ' Upgrade carries user settings over from a previous version. A failure is logged, and
-            ' the report is still built.
-            My.Settings.Upgrade() 'Call settings update
+            ' Upgrade carries user settings over from a previous version, only while this version
+            ' has no user settings file yet. A failure is logged, and the report is still built.
+            If Not ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.PerUserRoamingAndLocal).HasFile Then
+                My.Settings.Upgrade() 'Call settings update
+            End If
         Catch ex As Exception
             cLog.AddAction(ex, MethodBase.GetCurrentMethod())
         End Try
