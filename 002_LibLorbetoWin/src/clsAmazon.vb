@@ -15,7 +15,7 @@ Public Class clsAmazon
             SearchString = Replace(SearchString, "-", " ")
             SearchString = Replace(SearchString, ",", " ")
             SearchString = Replace(SearchString, ConstPublic.ascii_DblQuote, " ")
-            SearchString = Replace(SearchString, "by", " ")
+            SearchString = System.Text.RegularExpressions.Regex.Replace(SearchString, "\bby\b", " ")
             ' Collapses runs of spaces left by the replacements.
             While InStr(SearchString, "  ") > 0
                 SearchString = Replace(SearchString, "  ", " ")
@@ -47,8 +47,8 @@ Public Class clsAmazon
             While InStr(SearchString, "  ") > 0
                 SearchString = Replace(SearchString, "  ", " ")
             End While
-            ' Only spaces are encoded; other characters go into the URL as they are.
-            SearchString = Replace(SearchString, " ", "%20")
+            ' The search terms are percent-encoded as a single query value.
+            SearchString = Uri.EscapeDataString(SearchString)
             cWWW.WebSiteVisit("http://www.amazon.com/gp/search?ie=UTF8&keywords=" & SearchString & "&tag=" & AssociatesID & "&index=books&linkCode=ur2&camp=1789&creative=9325")
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
