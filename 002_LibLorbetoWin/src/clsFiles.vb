@@ -64,7 +64,7 @@ Public Class clsFileSelect
         ' Multiselect stays on for any later dialog shown by this instance.
         OpenFileDlg.Multiselect = True
         OpenFileDlg.InitialDirectory = mvarDefaultPath
-        OpenFileDlg.Title = Prompt
+        WindowTitle = Prompt
         'Call the dialog display function
         DisplayOpenDialog()
         'If the user did not cancel then output the results
@@ -150,7 +150,7 @@ Public Class clsFileSelect
         'If the user was prevented from overwriting an existing file, then make them do it all again
         If Cancelled = False Then
             If ForbidExisting Then
-                If cFile.FileExists(OutputFile) Then
+                If cFile.FileExists(PathPlusFilename) Then
                     MsgBox("You cannot overwrite an existing file. Please try again.")
                     ' Shows the dialog again by recursion. This repeats until the user cancels or
                     ' picks a name that does not exist.
