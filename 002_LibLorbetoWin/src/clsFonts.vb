@@ -124,7 +124,7 @@ Public Class clsFormFont
             ' A RichTextBox keeps its own font, but its children are still visited.
             If TypeOf (Parent) Is RichTextBox Then
             Else
-                Parent.Font = FormFont
+                Parent.Font = NewFont
             End If
             For Each cntrl As Control In Parent.Controls
                 Try
