@@ -23,6 +23,9 @@ Public Class clsLang
             If aForm.MainMenuStrip IsNot Nothing Then
                 TranslateMenu(aForm.MainMenuStrip)
             End If
+            If aForm.ContextMenuStrip IsNot Nothing Then
+                TranslateMenu(aForm.ContextMenuStrip)
+            End If
 
         Catch ex As System.Exception
             cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
@@ -87,10 +90,12 @@ Public Class clsLang
     Private Sub TranslateMenu(Menu As MenuStrip)
 
         Try
-            Dim Item As ToolStripMenuItem
+            Dim Item As Object
 
             For Each Item In Menu.Items
-                TranslateToolStripItem(CType(Item, ToolStripMenuItem))
+                If TypeOf Item Is ToolStripMenuItem Then
+                    TranslateToolStripItem(CType(Item, ToolStripMenuItem))
+                End If
             Next
 
         Catch ex As Exception
@@ -338,10 +343,12 @@ Public Class clsLang
     Private Sub MenuToTemplate(Menu As MenuStrip, ByRef colStrings As Collection)
 
         Try
-            Dim Item As ToolStripMenuItem
+            Dim Item As Object
 
             For Each Item In Menu.Items
-                ToolStripItemToTemplate(CType(Item, ToolStripMenuItem), colStrings)
+                If TypeOf Item Is ToolStripMenuItem Then
+                    ToolStripItemToTemplate(CType(Item, ToolStripMenuItem), colStrings)
+                End If
             Next
 
         Catch ex As System.Exception
