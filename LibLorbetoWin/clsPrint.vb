@@ -12,8 +12,9 @@ Public Class clsPrint
 
     Public Sub PrintText(ByRef PrintDocument1 As PrintDocument, ByVal TextToPrint As String)
 
-        Dim DefaultFont As Font = New Font("Verdana", 12)
-        PrintText(PrintDocument1, TextToPrint, DefaultFont)
+        Using DefaultFont As Font = New Font("Verdana", 12)
+            PrintText(PrintDocument1, TextToPrint, DefaultFont)
+        End Using
 
     End Sub
 
