@@ -10,7 +10,7 @@ Public Class clsRTF
     ''' sure that there are no errors in the RTF. I adapted it from the stock handler. This should never be called though
     ''' </summary>
     Public Function PassThroughRichTextBox(strRTF As String) As String Implements LibLorbeto.IRTF.PassThroughRichTextBox
-        Dim Rtb As New RichTextBox
+        Using Rtb As New RichTextBox
         Try
 
             ' Setting Rtf makes the control parse the string and throws on malformed RTF, so the
@@ -21,6 +21,7 @@ Public Class clsRTF
             Rtb.Text = strRTF
         End Try
         Return Rtb.Rtf
+        End Using
     End Function
     'Below is the only things that needs to change in our code to use this
     ' the next block is so I can jump to the above easily
