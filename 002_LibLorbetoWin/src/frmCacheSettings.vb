@@ -10,9 +10,9 @@ Public Class frmCacheSettings
 
 	Private MAXCACHEFILE_MB As Double = 1
 	''' <summary>
-	''' One twentieth of TotalPhysicalMemory, rounded to two decimals.
+	''' One twentieth of TotalPhysicalMemory in megabytes, rounded to two decimals.
 	''' </summary>
-	Private MAXMEM_MB As Double = Math.Round((modMy.MyComputer.Info.TotalPhysicalMemory / 20), 2)
+	Private MAXMEM_MB As Double = Math.Round((modMy.MyComputer.Info.TotalPhysicalMemory / 1024 / 1024 / 20), 2)
 
 
 	Public ReadOnly Property FileSize() As Integer
@@ -67,7 +67,7 @@ Public Class frmCacheSettings
 			SavedOK = True
 
 			' CInt rounds half to even, so "0.5" gives 0 and fails the check below, while "0.7"
-			' gives 1. Text that is not a number throws, and the error is only logged.
+			' gives 1. Text that is not a number throws, and the error is logged and reported.
 			Dim txtFileSizeMB As Integer = CInt(Me.txtFileSizeMB.Text)
 			Dim txtCacheMemMB As Integer = CInt(Me.txtCacheMemMB.Text)
 
@@ -88,6 +88,7 @@ Public Class frmCacheSettings
 
 		Catch ex As Exception
 			cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod())
+			MsgBox("Please enter numeric values for the cache file size and max memory.")
 			Return False
 		End Try
 
