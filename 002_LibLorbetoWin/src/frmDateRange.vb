@@ -99,14 +99,14 @@ Public Class frmDateRange
             Case 8 ' This Financial Year(1 July-Today)
                 Dim dt As Date
                 ' January to June belong to the year that began the previous July. In March, the
-                ' range runs from 1 July last year to 30 June this year.
+                ' range runs from 1 July last year to today.
                 If Now.Month <= 6 Then
                     dt = DateSerial(Now.Year - 1, 7, 1).Date
                 Else
                     dt = DateSerial(Now.Year, 7, 1).Date
                 End If
                 lblFromDate.Text = dt.ToString
-                lblToDate.Text = DateSerial(dt.Year + 1, 6, 30).Date.ToString
+                lblToDate.Text = Now.Date.ToString
 
             Case 9 'Last Financial Year
                 If Now.Month >= 7 Then
