@@ -51,7 +51,7 @@ Public Class frmFileSelect
         ' allow several files.
         OpenFileDlg.Multiselect = True
         OpenFileDlg.InitialDirectory = mvarDefaultPath
-        OpenFileDlg.Title = Prompt
+        WindowTitle = Prompt
 
         DisplayOpenDialog()
 
