@@ -116,9 +116,9 @@ Public Class frmFind
 				' When whole-word is off, any count above zero from CountStringInString between
 				' the two strings rejects the request.
 				If Not findStruct.WholeWord Then
-					If findStruct.Sensitive And cText.CountStringInString(findStruct.EnteredSearchString, findStruct.ReplaceWith, LibLorbeto.Compat.CompatStd.CompareMethod.Text) > 0 Then
+					If findStruct.Sensitive And cText.CountStringInString(findStruct.EnteredSearchString, findStruct.ReplaceWith, LibLorbeto.Compat.CompatStd.CompareMethod.Binary) > 0 Then
 						replaceInFind = True
-					ElseIf Not findStruct.Sensitive And cText.CountStringInString(findStruct.EnteredSearchString, findStruct.ReplaceWith, LibLorbeto.Compat.CompatStd.CompareMethod.Binary) > 0 Then
+					ElseIf Not findStruct.Sensitive And cText.CountStringInString(findStruct.EnteredSearchString, findStruct.ReplaceWith, LibLorbeto.Compat.CompatStd.CompareMethod.Text) > 0 Then
 						replaceInFind = True
 					End If
 					If replaceInFind Then
