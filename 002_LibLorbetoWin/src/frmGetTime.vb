@@ -81,9 +81,9 @@ Friend Class frmGetTime
 
                 If CInt(txtMinutes.Text) >= 0 And CInt(txtMinutes.Text) <= 59 Then
 
-                    ' And does not short-circuit, so the seconds box is parsed even when
-                    ' GetSeconds is False; it still holds its last value while hidden.
-                    If GetSeconds And (CInt(txtSeconds.Text) >= 0 And CInt(txtSeconds.Text) <= 59) Then
+                    ' AndAlso short-circuits, so the seconds box is only parsed when
+                    ' GetSeconds is True; it still holds its last value while hidden.
+                    If GetSeconds AndAlso (CInt(txtSeconds.Text) >= 0 And CInt(txtSeconds.Text) <= 59) Then
 
                         EnteredTime = TimeSerial(txtHours.Text, txtMinutes.Text, txtSeconds.Text)
 
