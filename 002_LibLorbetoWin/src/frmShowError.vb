@@ -133,7 +133,7 @@ Public Class frmShowError
             If Log.Length > 250000 Then
                 Log = Log.Substring(Log.Length - 250000)
             End If
-            Message.Append("&Log=" & Log)
+            Message.Append("&Log=" & HttpUtility.UrlEncode(Log))
 
             Result = cHttp.SubmitPOST(RequestString, Message.ToString)
 
