@@ -103,6 +103,10 @@ Friend Class frmUpload
                 Else
                     MsgBox("Could not change directory to " & DestFolder & " (" & FTPErrorMessage & ")")
                 End If
+                Try
+                    cFTP.CloseConnection()
+                Catch ex1 As Exception
+                End Try
                 Me.Hide()
                 Exit Function
             End Try
@@ -122,6 +126,10 @@ Friend Class frmUpload
             Else
                 MsgBox("Could not set FTP mode")
             End If
+            Try
+                cFTP.CloseConnection()
+            Catch ex1 As Exception
+            End Try
             Me.Hide()
             Exit Function
         End Try
