@@ -661,6 +661,7 @@ Partial Public Class SJList
         UseHeaderRow = True
         Try
             mvarHeaderRow.Cells.Clear()
+            ColWidths.Clear()
             Dim C As clsCell
             For Each S As String In HeaderRow
                 C = New clsCell
@@ -935,6 +936,7 @@ Partial Public Class SJList
         Header.Cells.Clear()
         ColWidths.Clear()
         mvarFocusedIndex = -1
+        mvarPreviouslyFocused = -1
         FocusedRowIndexBackup = -1
         CanvasXLoc = 0
         If WithRedraw Then
@@ -964,6 +966,7 @@ Partial Public Class SJList
             If NewWidth < PicDisplay.ClientSize.Width Then
                 NewWidth = PicDisplay.ClientSize.Width
             End If
+            If HeaderBitmap IsNot Nothing Then HeaderBitmap.Dispose()
             HeaderBitmap = New Bitmap(NewWidth, NewHeight)
         Catch ex As Exception
             HeaderBitmap = New Bitmap(50, 50)
@@ -975,6 +978,7 @@ Partial Public Class SJList
             Dim NewWidth As Integer = GridWidthRequired
             VisibleRows = CalcVisibleRows()
             Try
+                If GridBitmap IsNot Nothing Then GridBitmap.Dispose()
                 ' Bitmap rejects zero or negative sizes, so a collapsed view gets a 1×1 body
                 ' bitmap.
                 If NewHeight < 1 Or NewWidth < 1 Then
@@ -1376,6 +1380,7 @@ Partial Public Class SJList
                             ' In transparent mode cell backgrounds are not filled, so the magenta
                             ' key colour stays behind the text.
                             If Not mvarTransparent Then
+                                CellBGBrush.Dispose()
                                 CellBGBrush = New SolidBrush(C.BG)
                                 G.FillRectangle(CellBGBrush, X, Y, CellWidth, RowHeight() - 1)
                             End If
@@ -1404,6 +1409,12 @@ Partial Public Class SJList
                             G.FillRectangle(Fade2, X + CellWidth + mvarWidthPadding - 6, Y, 3, RowHeight() - 1)
                             G.FillRectangle(Fade3, X + CellWidth + mvarWidthPadding - 3, Y, 3, RowHeight() - 1)
                         End If
+                        If TextBrush IsNot FGBrush Then TextBrush.Dispose()
+                        If Fade1 IsNot RowFade1 Then
+                            Fade1.Dispose()
+                            Fade2.Dispose()
+                            Fade3.Dispose()
+                        End If
                     End If
                     X = CInt(X + (CellWidth + mvarWidthPadding / 2))
                 End If
@@ -1419,7 +1430,7 @@ Partial Public Class SJList
                     G.DrawRectangle(FocusPen, 0, Y, GridBitmap.Width - 1, RowHeight() - 1)
                 Else
                     Try
-                        G.DrawRectangle(FocusPen, 0.0F, CSng(Y), ColWidths(ColNum).Width, CSng(RowHeight() - 1))
+                        G.DrawRectangle(FocusPen, 0.0F, CSng(Y), ColWidths(0).Width, CSng(RowHeight() - 1))
                     Catch ex As Exception
                         cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod())
                     End Try
@@ -1427,6 +1438,15 @@ Partial Public Class SJList
             End If
         Catch ex As Exception
             cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod())
+        Finally
+            If IconBitmap IsNot Nothing Then IconBitmap.Dispose()
+            If BGBrush IsNot Nothing Then BGBrush.Dispose()
+            If FGBrush IsNot Nothing Then FGBrush.Dispose()
+            If CellBGBrush IsNot Nothing Then CellBGBrush.Dispose()
+            If RowFade1 IsNot Nothing Then RowFade1.Dispose()
+            If RowFade2 IsNot Nothing Then RowFade2.Dispose()
+            If RowFade3 IsNot Nothing Then RowFade3.Dispose()
+            If FocusPen IsNot Nothing Then FocusPen.Dispose()
         End Try
     End Sub
     Private Function GetRequiredHeaderHeight() As Integer
@@ -1666,9 +1686,8 @@ Partial Public Class SJList
         GridRows.Clear()
         GridRows.SuppressUpdate()
         For Each R As clsRow In Rows
-            ' Re-adding goes through AddRow, which sets each row's DefaultAlignment to None and
-            ' its Index to its new position.
-            AddRow(R)
+            ' Re-adding keeps each row's DefaultAlignment and sets its Index to its new position.
+            Add(R, R.DefaultAlignment)
         Next
         GridRows.ClearSuppressCount()
         GridRows.RenumberRows()
@@ -1921,6 +1940,7 @@ Partial Public Class SJList
     End Function
     Public Sub MakeTop(RowIndex As Integer)
         CalcTopRowIndex(RowIndex)
+        ScrollV.Value = TopRowIndex
         RedrawBody()
     End Sub
     Public Sub RedrawBody()
@@ -1980,6 +2000,7 @@ Partial Public Class SJList
                     End If
                 Else
                     Dim ColNum As Integer = ColIndexAt(e.X)
+                    DoingWhat = MouseTask.Ignore
                     If ColNum >= 0 And AllowUserSorting Then
                         ' Clicking the sorted column again flips the order, and clicking another
                         ' column starts it ascending.
@@ -2067,6 +2088,8 @@ Partial Public Class SJList
                     If e.Y <= HeaderHeight() Then
                         If MouseOnSplitter(e.Location) >= 0 Then
                             Cursor = Cursors.SizeWE
+                        Else
+                            ResetMouseCursor()
                         End If
                     ElseIf e.Button = MouseButtons.Left AndAlso AllowDrop AndAlso SelectedRows.Count > 0 Then
                         ' Dragging starts only after the pointer moves more than 3 px on either
@@ -2074,6 +2097,8 @@ Partial Public Class SJList
                         If Math.Abs(e.Location.X - DragFromPoint.X) > 3 Or Math.Abs(e.Location.Y - DragFromPoint.Y) > 3 Then
                             DoingWhat = MouseTask.StartedDrag
                         End If
+                    Else
+                        ResetMouseCursor()
                     End If
                 Case MouseTask.HighlightRect
                     ResetMouseCursor()
@@ -2520,7 +2545,7 @@ Partial Public Class SJList
             Dim G As Graphics = Graphics.FromImage(GridBitmap)
             If SelectedRows.Count > 0 Then
                 For I As Integer = SelectedRows.FirstIndex To SelectedRows.LastIndex
-                    DrawRow(G, I, SelectedRows.Item(I))
+                    DrawRow(G, GridRows.IndexOfItem(SelectedRows.Item(I)) - TopRowIndex, SelectedRows.Item(I))
                 Next
             End If
         Catch ex As Exception
