@@ -33,16 +33,17 @@ Public Class clsDragHL
             End If
 
             ' Alpha 64 of 255 is about 25% opaque.
-            Dim HLPen As New Pen(Color.FromArgb(64, mvarHLFG), 2)
+            Using HLPen As New Pen(Color.FromArgb(64, mvarHLFG), 2)
             HLPen.DashStyle = Drawing2D.DashStyle.Dot
 
             ClearHighlight(C)
             Highlight = Bounds
-            Dim G As Graphics = C.CreateGraphics
-            G.FillRectangle(New SolidBrush(Color.FromArgb(64, mvarHLFG)), Highlight)
+            Using G As Graphics = C.CreateGraphics, HLBrush As New SolidBrush(Color.FromArgb(64, mvarHLFG))
+            G.FillRectangle(HLBrush, Highlight)
             G.DrawRectangle(HLPen, Highlight)
 
-            G.Dispose()
+            End Using
+            End Using
             ' Lets the pending repaint of the old rectangle run now.
             System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
