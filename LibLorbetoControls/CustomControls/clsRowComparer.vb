@@ -28,13 +28,13 @@ Public Class clsRowComparer
             ' Both cells must be numeric. Ascending, 9 and 10 compare as numbers to 9, 10, but as
             ' text "10" would come before "9".
             If IsNumeric(C1.Text) And IsNumeric(C2.Text) Then
-                If Val((C1.Text)) < Val((C2.Text)) Then
+                If CDbl(C1.Text) < CDbl(C2.Text) Then
                     If SortOrder = SortOrder.Descending Then
                         Return 1
                     Else
                         Return -1
                     End If
-                ElseIf C1.Text = C2.Text Then
+                ElseIf CDbl(C1.Text) = CDbl(C2.Text) Then
                     Return 0
                 Else
                     If SortOrder = SortOrder.Descending Then
