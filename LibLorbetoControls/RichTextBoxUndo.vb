@@ -256,8 +256,9 @@ Public Class RichTextBoxUndo
         ''' </summary>
         Public Sub ReplaceTextWithUndo(ByVal NewText As String)
             If Me.SelectedText.Length > 0 Then AddDeletedItem(Me.SelectionStart, Me.SelectedText)
+            Dim InsertPos As Integer = Me.SelectionStart
             Me.SelectedText = NewText
-            If NewText.Length > 0 Then AddInsertedItem(Me.SelectionStart, NewText)
+            If NewText.Length > 0 Then AddInsertedItem(InsertPos, NewText)
         End Sub
         Public Sub DebugList()
             For Each UndoItem As RestorableItem In UndoRedoHandler.UndoItems
@@ -346,6 +347,7 @@ Public Class RichTextBoxUndo
             Try
                 'Set the current selection position to where we need the text box cursor
                 Me.SelectionStart = RestorableItem.Position
+                Me.SelectionLength = 0
                 Select Case RestorableItem.EditType
                     Case EditType.Inserted
                         ' so we undo the insert
