@@ -61,6 +61,12 @@ Public Class SJTabControl
             ' becomes 1.
             If NewCount < mvarTabCount Then
                 'Removing a control
+                For Each cB As Button In colButtons
+                    If CInt(cB.Tag) >= NewCount Then cB.Dispose()
+                Next
+                For Each cP As Panel In colPanels
+                    If CInt(cP.Tag) >= NewCount Then cP.Dispose()
+                Next
                 Do While colButtons.Count > NewCount
                     colButtons.Remove(colButtons.Count)
                 Loop
@@ -91,6 +97,7 @@ Public Class SJTabControl
         Try
             ' The designer's button and panel are tab 0. Tag holds the index that ties a button to
             ' its panel.
+            If colPanels.Count > 0 Then Exit Sub
             cmdTab.Tag = "0"
             PanelTab.Tag = "0"
             colPanels.Add(PanelTab, "", Nothing, Nothing)
@@ -104,6 +111,7 @@ Public Class SJTabControl
     ''' <remarks></remarks>
     Public Sub AddPanel(ByVal Title As String)
         Try
+            If colPanels.Count = 0 Then SJTabControl_Load(Me, EventArgs.Empty)
             'Create a new panel
             Dim NewPanel As New Panel
             NewPanel.Parent = PanelTabControl
@@ -134,6 +142,7 @@ Public Class SJTabControl
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         ' Visibility is reapplied on every paint, so only the selected tab's panel stays shown.
         ShowCurrentPanel()
+        MyBase.OnPaint(e)
     End Sub
 
     ''' <summary>What happens when a tab is clicked</summary>
