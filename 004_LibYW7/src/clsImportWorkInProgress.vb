@@ -134,6 +134,7 @@ Public Class clsImportWorkInProgress
                             End If
                             'Markup could end (but not begin) on one line and extend back to previous lines
                             If TruncLength > 10 Then TruncLength = 10
+                            If TruncLength > strScene.Length Then TruncLength = strScene.Length
                             ' Looks at the last 10 characters for opening tags such as [i] or [h2]
                             ' whose closing tag fell into the next scene.
                             trunc = strScene.Substring(strScene.Length - TruncLength)
@@ -221,7 +222,7 @@ Public Class clsImportWorkInProgress
                         ' For "Book " headings, the chapter title becomes the heading plus the
                         ' first line of the first scene, stripped of markup and line breaks.
                         If ChapterHeading = "Book " And j = 0 Then
-                            Dim BookTitle As String = ChapterHeading & Left(SceneContent(j), InStr(SceneContent(j), vbLf, CompareMethod.Text) - 1)
+                            Dim BookTitle As String = ChapterHeading & Left(SceneContent(j), If(InStr(SceneContent(j), vbLf, CompareMethod.Text) > 0, InStr(SceneContent(j), vbLf, CompareMethod.Text) - 1, Len(SceneContent(j))))
                             BookTitle = cRTF.StripMarkupFormatting(BookTitle)
                             BookTitle = cText.StripCRLF(BookTitle)
                             NewChapter.Title = BookTitle
