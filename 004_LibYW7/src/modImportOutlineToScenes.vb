@@ -71,7 +71,7 @@ Public Module modImportOutlineToScenes
                         .Goal = ""
                         .Conflict = ""
                         .Outcome = ""
-                        .SetViewpointByID(1)
+                        .SetViewpointByID(cCharacter.ID)
                     End With
                     cProject.AddSceneToProjectAndChapter(cScene, NewChapterID)
                     SceneCounter = SceneCounter + 1
