@@ -111,9 +111,9 @@ Public Module EditorBackups
                 End If
             End If
 
-            ' This is updated even when the counter skipped writing, so unchanged content is still
-            ' skipped on the next call.
-            strPreviousContent = strRTF
+            ' This is updated only when something was written, so content the counter skipped is
+            ' still written on a later call.
+            If SceneBackedUp Then strPreviousContent = strRTF
             Return True
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
