@@ -280,6 +280,7 @@ Public Class clsChapter : Inherits clsBase
          End If
 
       Catch ex As Exception
+         cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
       End Try
 
    End Function
