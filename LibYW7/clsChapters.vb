@@ -22,7 +22,7 @@ Public Class clsChapters : Inherits clsGenericBase(Of clsChapter)
    ''' </summary>
    Public Sub RemoveChapterByIndex(Index As Integer)
       Try
-         If (Index > 0) And (Index < colObjects.Count) Then
+         If (Index > 0) And (Index <= colObjects.Count) Then
             With ChapterByIndex(Index)
                RemoveHandler .DidSomething, AddressOf Handle_DidSomething
                RemoveHandler .Saved, AddressOf Handle_Saved
