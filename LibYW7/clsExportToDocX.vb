@@ -104,8 +104,6 @@ Partial Public Class clsExportToDocX
 									sb.AppendLine("[l]")
 									sb.AppendLine("[i]" & CurScene.Title & "[/i]")
 									sb.AppendLine("")
-									sb.AppendLine("[b]Desc:[/b] " & CurScene.DescText.TrimEnd(vbCrLf.ToCharArray()) & vbCrLf)
-									sb.AppendLine("")
 									If CurScene.Notes.Trim.Length > 0 Then
 										sb.AppendLine("[b]Notes:[/b] [i]" & CurScene.Notes.TrimEnd(vbCrLf.ToCharArray()) & "[/i]")
 										sb.AppendLine("")
@@ -137,12 +135,12 @@ Partial Public Class clsExportToDocX
 								End If
 							End If
 
-							' A divider goes in only when the next scene is marked used, passes
-							' the filters and does not continue the previous one. The last scene
-							' of a chapter never gets one.
+							' A divider goes in only when the next scene is exported (used, or
+							' unused scenes are included), passes the filters and does not
+							' continue the previous one. The last scene of a chapter never gets one.
 							If i < .SceneCount Then
 								CompScene = cProject.SceneByChIDAndIndex(Chapter.ID, i + 1)
-								If CompScene.Unused = False And PassesExportFilters(CompScene, cOpt.ByChapter) = True Then
+								If (SaveUnused = True Or CompScene.Unused = False) And PassesExportFilters(CompScene, cOpt.ByChapter) = True Then
 									If Not (CompScene.AppendToPrevious = True) Then
 										sb.AppendLine()
 										sb.AppendLine(strStoryPage)
