@@ -256,10 +256,14 @@ Partial Public Class clsExportToEPUBIntegrated
                             AllContent = Replace(AllContent, "<p class=""chapter""", find, 1, -1, CompatStd.CompareMethod.Text)
 
                             ' Several chapter paragraphs split the content into one part each, and
-                            ' each part gets the placeholder and marker back. The loop starts at
-                            ' 1, so the first element is never added.
+                            ' each part gets the placeholder and marker back. Text before the
+                            ' first chapter paragraph is added as its own part when present.
                             If cText.CountStringInString(AllContent, find, CompatStd.CompareMethod.Text) > 1 Then
                                 Dim strArray = SplitSJ(AllContent, find, False, True)
+                                If strArray.Length > 0 AndAlso Replace(strArray(0), "@ChapterContentTitle@", "").Trim().Length > 0 Then
+                                    idNumber += 1
+                                    cEpub.AddPart("ID" & idNumber, chapt.Title, strArray(0), bSuppressChapterTitle)
+                                End If
                                 For a As Integer = 1 To strArray.Length - 1
                                     Dim split As String = "@ChapterContentTitle@" & vbCrLf & find & strArray(a)
                                     idNumber += 1
