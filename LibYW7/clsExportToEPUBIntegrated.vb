@@ -139,6 +139,7 @@ Partial Public Class clsExportToEPUBIntegrated
 
             colErrors.Clear()
             colErrorIDs.Clear()
+            mvarHasErrors = False
 
             ' ErrorCond is raised before throwing, so listeners see the message even though the
             ' exception propagates to the caller.
@@ -514,11 +515,19 @@ Partial Public Class clsExportToEPUBIntegrated
                                 ' More than one chapter heading in the chapter, as with group
                                 ' chapters, splits it into one EPUB part per element after the
                                 ' first. Each part gets the placeholder and the heading prefix
-                                ' back, since splitting removed them. Element 0 is never exported.
+                                ' back, since splitting removed them. Text before the first
+                                ' heading is its own part when present.
                                 If chapterBreakLocations > 1 Then
                                     Dim parts As String() = Compat.SplitSJ(ThisChapterContent, pattern, False, True)
                                     Dim numberOfParts As Integer = parts.Length
                                     Dim str As String
+
+                                    If Compat.Replace(parts(0), SceneBreak, "").Trim().Length > 0 Then
+                                        strFileExportContent.Append(parts(0))
+                                        FileID += 1
+                                        Dim firstChapter As clsEpubChapter = cEpub.AddPart("ID" & FileID, strConverted, ThisTitle, parts(0), isUnSectioned, cProject.BookShortCode, True)
+                                        AddAdditionalFields(cProject, cChapter, firstChapter)
+                                    End If
 
                                     For px As Integer = 1 To numberOfParts - 1
                                         Dim ch As Integer = 1
@@ -653,7 +662,7 @@ Partial Public Class clsExportToEPUBIntegrated
                         Dim locEndItem As Integer = strHTM.IndexOf("</h1>", locItem)
                         If locEndItem > locItem Then
 
-                            strHTM = Compat.Replace(strHTM, "</h1>", "</p>", locEndItem - 1, 1, CompatStd.CompareMethod.Text)
+                            strHTM = strHTM.Remove(locEndItem, "</h1>".Length).Insert(locEndItem, "</p>")
 
                             locItem = strHTM.IndexOf("<h1 id=", locEndItem)
 
