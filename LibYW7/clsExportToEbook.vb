@@ -49,8 +49,6 @@ Public Class clsExportToEbook
             If cOpt.UseAllPresets Then
                 For Each cPreset As clsPreset In cProject.cPresets
                     OutputFile = cPreset.RecipeFilename
-                    Me.DoMobi = cPreset.ExportMobiOverride
-                    Me.DoEpub = cPreset.ExportEpubOverride
 
                     If cPreset.EbookRecipeKey <> "" Then
                         RunCalibre = True
@@ -58,6 +56,8 @@ Public Class clsExportToEbook
                     Else
                         RunCalibre = False
                     End If
+                    Me.DoMobi = cPreset.ExportMobiOverride
+                    Me.DoEpub = cPreset.ExportEpubOverride
 
                     If OutputFile = "" Then
                         OutputFile = cFile.FileOnly(cFile.FileWithoutExt(cProject.FileWithPath)) & ".html"
@@ -508,7 +508,7 @@ Public Class clsExportToEbook
                 MobiCommand &= os.ToString
 
                 If Pause Then
-                    MobiCommand &= "pause" & vbCrLf
+                    MobiCommand &= PauseLine()
                 End If
 
                 'Create the batch file
@@ -541,12 +541,12 @@ Public Class clsExportToEbook
                 'Create the batch file
                 FilePathName = Path.Combine(cProject.TempFolder, "ConvertToEpub" & BatExt)
                 If Pause And Not DoEpubCheck Then
-                    EpubCommand &= "pause" & vbCrLf
+                    EpubCommand &= PauseLine()
                 End If
                 If DoEpubCheck Then
-                    EpubCommand &= "java.exe -Xss1024k -jar " & cText.AddDoubleQuotes(EpubCheckFile) _
-                        & " " & cText.AddDoubleQuotes(EpubFile) & vbCrLf
-                    EpubCommand &= "pause" & vbCrLf
+                    EpubCommand &= If(IsWindows(), "java.exe", "java") & " -Xss1024k -jar " & cText.AddDoubleQuotes(EpubCheckFile) _
+                        & " " & cText.AddDoubleQuotes(EpubFile) & If(IsWindows(), vbCrLf, vbLf)
+                    EpubCommand &= PauseLine()
                 End If
 
                 cLog.AddAction("Creating " & FilePathName, System.Reflection.MethodBase.GetCurrentMethod)
@@ -561,6 +561,11 @@ Public Class clsExportToEbook
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
             Throw ex
         End Try
+    End Function
+
+    Private Function PauseLine() As String
+        If IsWindows() Then Return "pause" & vbCrLf
+        Return "echo ""Press Enter to continue...""; read dummy" & vbLf
     End Function
 #End Region
 
