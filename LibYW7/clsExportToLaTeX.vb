@@ -99,9 +99,9 @@ Public Class clsExportToLaTeX
                 Dim ch As clsChapter = cProject.Chapters.ByIndex(chIndex)
                 If ChIDs.Contains(ch.ID) Then
                     ' Without a valid front-matter end chapter there is no front matter.
-                    ' \mainmatter is then written before every picked chapter, so all of them get
+                    ' \mainmatter is then written before the first picked chapter, so all of them get
                     ' headings and scene separators.
-                    If cProject.EndFrontMatterChID = 0 Or cProject.Chapters.IDUsed(CStr(cProject.EndFrontMatterChID)) = False Then
+                    If HasMainmatter = False And (cProject.EndFrontMatterChID = 0 Or cProject.Chapters.IDUsed(CStr(cProject.EndFrontMatterChID)) = False) Then
                         Latex.AppendLine("\mainmatter")
                         Latex.AppendLine("\pagestyle{plain}")
                         HasMainmatter = True
@@ -162,7 +162,7 @@ Public Class clsExportToLaTeX
                                 If s.Unused = False Then
                                     If HasMainmatter Then
                                         If WrotePreviousScene Then
-                                            If s.AppendToPrevious = False Then NeedsSceneSep = True
+                                            NeedsSceneSep = (s.AppendToPrevious = False)
                                         End If
                                     End If
                                     Markup = MarkupWithParsedVars(cProject, s, New clsCollection(Of String), eFinalExportType.Latex, SceneSep, colVars)
@@ -597,6 +597,9 @@ Public Class clsExportToLaTeX
                     TexCounter += 1
                     OutTex = Mid(OutTex, Len(TexInlineStart) + 1)
                     OutTex = Left(OutTex, Len(OutTex) - Len(TexInlineEnd))
+                    ' The tag form, <tex version="3">...</tex>, also leaves the rest of its opening
+                    ' tag and the "<" of its closing tag. The "<TEX ... /TEX>" form leaves neither.
+                    If OutTex.EndsWith("<") Then OutTex = Mid(Left(OutTex, Len(OutTex) - 1), Instr(OutTex, ">") + 1)
                     OutTex = OutTex.Trim
                     ' Inner line feeds get EOLMarker so that Export writes these lines without
                     ' \par. The last line of the block is not followed by a line feed and so
