@@ -186,13 +186,13 @@ Public Class clsExportToRTFNew
 
                         End If
 
-                        ' A divider is written only when the next scene is used, passes the
-                        ' filters and is not appended to this one. No divider follows the last
-                        ' scene.
+                        ' A divider is written only when the next scene is exported (used, or
+                        ' unused scenes are included), passes the filters and is not appended to
+                        ' this one. No divider follows the last scene.
                         If intCount < cCh.SceneCount Then
                             cNextSc = cProject.SceneByChIDAndIndex(cCh.ID, intCount + 1)
 
-                            If Not cNextSc.Unused And PassesExportFilters(cNextSc, cOpt.ByChapter) AndAlso cNextSc.AppendToPrevious = False Then
+                            If (SaveUnused Or Not cNextSc.Unused) And PassesExportFilters(cNextSc, cOpt.ByChapter) AndAlso cNextSc.AppendToPrevious = False Then
                                 sb.AppendLine()
                                 sb.AppendLine(strSceneDivider)
                                 sb.AppendLine()
