@@ -11,7 +11,7 @@ Public Class clsMetadata
 	Private Cached As Boolean = False
 	Private mvarMetadata As String = ""
 
-	Private DateFormat As String = "yyyyMMdd.hhmm"
+	Private DateFormat As String = "yyyyMMdd.HHmm"
 
 	Private mvarTitle As String
 	Private mvarID As String
