@@ -84,6 +84,7 @@ Public Class clsPreset
         Get
             Dim Ar() As String, I As Integer, S As String
             LEGACY_colPickedChIDs = New clsCollection(Of Integer)
+            If mvarAKA_Legacy Is Nothing Then Exit Property
             ' Empty entries are dropped, so "3;;7;" gives "3" and "7".
             Ar = mvarAKA_Legacy.Split(New String() {";"}, StringSplitOptions.RemoveEmptyEntries)
 
@@ -179,6 +180,7 @@ Public Class clsPreset
     End Property
     Public ReadOnly Property AKAArray_Legacy As String()
         Get
+            If mvarAKA_Legacy Is Nothing Then Return New String() {}
             Return mvarAKA_Legacy.Split(New String() {";"}, StringSplitOptions.RemoveEmptyEntries)
         End Get
     End Property
