@@ -25,6 +25,7 @@ Public Class clsPrintBriefSynopsis
         Dim intChapter As Integer
         Dim cReport As clsReport
         Dim strOldChapter As String
+        Dim blnChapterShown As Boolean
         Dim cChapter As clsChapter
         Dim cScene As clsScene
         Dim strDesc As String
@@ -68,6 +69,7 @@ Public Class clsPrintBriefSynopsis
             ' placeholder row.
             For Each intChapter In colIDs
                 cChapter = cProject.Chapters.ChapterByID(intChapter)
+                blnChapterShown = False
                 If cChapter.SceneCount = 0 Then
                     cReport.OpenRow("")
                     cReport.AddGreyCell(cChapter.Title, "")
@@ -85,12 +87,13 @@ Public Class clsPrintBriefSynopsis
                             AndAlso (cOpts.colTags.Count = 0 Or cScene.PassesTagFilter(cOpts.Tags)) Then
                         cReport.OpenRow("")
                         ' Only the first printed row of a chapter shows its title. The check
-                        ' compares titles, not IDs.
-                        If strOldChapter = cChapter.Title Then
+                        ' is tracked per chapter, not by title.
+                        If blnChapterShown Then
                             cReport.AddCell("&nbsp;", "")
                         Else
                             cReport.AddGreyCell(cChapter.Title, "")
                             strOldChapter = cChapter.Title
+                            blnChapterShown = True
                         End If
                         ' intScene is the scene's position in the chapter, counted before
                         ' filtering. Printed numbers can skip, e.g. 1 then 3.
@@ -130,6 +133,7 @@ Public Class clsPrintBriefSynopsis
             NormalMouse()
 
         Catch ex As Exception
+            NormalMouse()
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
             Throw ex
         End Try
