@@ -71,6 +71,7 @@ Public Class clsPrintChapterNotes
                 cReport.CreateAndShow(strFile)
                 RaiseEvent PrintProgress("Printing Complete")
             Else
+                NormalMouse()
                 Throw New Exception("There are no chapter notes to print")
             End If
 
