@@ -54,6 +54,7 @@ Public Class clsPrintFullSynopsis
 
             Dim cReport As New clsReport(ReportName)
             Dim ChapTitle As String = ""
+            Dim ChapHeaderDone As Boolean
             Dim sceneIndex As Integer
             Dim cChapter As clsChapter
             Dim cScene As clsScene
@@ -76,6 +77,7 @@ Public Class clsPrintFullSynopsis
             For Each chapterID In PickedChap
 
                 cChapter = cProject.Chapters.ChapterByID(chapterID)
+                ChapHeaderDone = False
                 ' An empty chapter always gets a placeholder row, whatever filters are set.
                 If cChapter.SceneCount = 0 Then
                     cReport.OpenRow()
@@ -102,14 +104,15 @@ Public Class clsPrintFullSynopsis
 
                     cCharacter = cProject.CharByID(cScene.ViewPointID)
                     ' The chapter heading is written only when its first scene passes the filters,
-                    ' so chapters whose scenes are all filtered out get no row. Tracking is by
-                    ' title.
-                    If ChapTitle <> cChapter.Title Then
+                    ' so chapters whose scenes are all filtered out get no row. Tracking is per
+                    ' picked chapter.
+                    If Not ChapHeaderDone Then
                         cReport.OpenRow()
                         cReport.AddCell(cChapter.ShortTitle)
                         cReport.AddCell(ChapterWordcount(cProject, cChapter.ID, cOpts.WithUnused) & " words<br />" & cChapter.Notes)
                         cReport.AddCell("")
                         ChapTitle = cChapter.Title
+                        ChapHeaderDone = True
                         cReport.CloseRow()
                     End If
 
