@@ -76,9 +76,9 @@ Public Class clsPrintSceneIndexCards
                             drtext.Length = 0
 
                             ' The card heading is the chapter title, the scene's position within
-                            ' that chapter, the app title and the word count.
+                            ' that chapter, the scene title and the word count.
                             drtext.Append(ThisChapter.Title & "." & ThisChapter.SceneIndex(ThisScene.ID) & ") ")
-                            drtext.Append(Compat.App.Title.Trim & " ")
+                            drtext.Append(ThisScene.Title.Trim & " ")
                             drtext.Append("(" & ThisScene.Wordcount & " words)<br>---<br>")
                             drtext.Append(ThisScene.DescText.Trim())
                             ' Each card is a half-width, 150-high cell holding a bordered table,
