@@ -110,9 +110,10 @@ Public Class clsPrintSceneList
                 Throw New System.Exception("There are no scenes to print")
             End If
 
-            Compat.NormalMouse()
         Catch ex As Exception
             Throw ex
+        Finally
+            Compat.NormalMouse()
         End Try
     End Sub
 
