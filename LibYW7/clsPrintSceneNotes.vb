@@ -108,6 +108,7 @@ Public Class clsPrintSceneNotes
       Call cSubs.NormalMouse()
 
     Catch ex As Exception
+      Call cSubs.NormalMouse()
       Throw ex
     End Try
   End Sub
