@@ -1860,19 +1860,25 @@ Partial Public Class clsProject
       ' 30-second timer later sees the token and performs one real save for all requests queued
       ' since the last write.
       If CriticalSave = False Then
-        SaveTokens.Push(True)
+        SyncLock SaveTokens
+          SaveTokens.Push(True)
+        End SyncLock
         Return True
       End If
 
       ' A second critical save that starts while one is running returns False at once without
       ' writing. It does not wait for the first save to finish.
-      If mvarSaving Then
-        cLog.AddAction("Project save cancelled - another save is already in progress", Reflection.MethodBase.GetCurrentMethod)
-        Return False
-      End If
+      Dim intTokensTaken As Integer
+      SyncLock SaveTokens
+        If mvarSaving Then
+          cLog.AddAction("Project save cancelled - another save is already in progress", Reflection.MethodBase.GetCurrentMethod)
+          Return False
+        End If
 
 
-      mvarSaving = True
+        mvarSaving = True
+        intTokensTaken = SaveTokens.Count
+      End SyncLock
       ' The timer is paused so that an autosave tick cannot start another save in the middle of
       ' this one. It is restarted after the write attempt.
       SaveTimer.Stop()
@@ -1959,9 +1965,13 @@ Partial Public Class clsProject
         mvarSaving = False
       End Try
 
-      ' Queued autosave requests are dropped after every write attempt that got past the
-      ' in-progress check.
-      SaveTokens.Clear()
+      ' Queued autosave requests present when the save started are dropped after every write
+      ' attempt that got past the in-progress check.
+      SyncLock SaveTokens
+        For intTok As Integer = 1 To Math.Min(intTokensTaken, SaveTokens.Count)
+          SaveTokens.Pop()
+        Next
+      End SyncLock
 
       SaveTimer.Start()
       Try
@@ -2104,8 +2114,11 @@ Partial Public Class clsProject
     Try
       Dim newScene As New clsScene
       newScene.Title = "New Scene"
-      AddSceneToProjectAndChapter(newScene, BelongsToChID)
-      Return newScene.ID
+      If AddSceneToProjectAndChapter(newScene, BelongsToChID) Then
+        Return newScene.ID
+      Else
+        Return -1
+      End If
     Catch ex As Exception
       Return -1
     End Try
@@ -3056,6 +3069,7 @@ Partial Public Class clsProject
 
     LoadProjV7 = False
     Dim strData As String = ""
+    Dim blnLocked As Boolean = False
 
     Try
       Console.WriteLine((Reflection.MethodBase.GetCurrentMethod.Name))
@@ -3066,6 +3080,7 @@ Partial Public Class clsProject
       End If
 
       If LockProject(Me, FileWithPath) Then
+        blnLocked = True
         Dim blnReadOK As Boolean
 
         ' Files with the yw5 extension are read by a different reader than later formats.
@@ -3100,6 +3115,7 @@ Partial Public Class clsProject
       End If
 
     Catch ex As Exception
+      If blnLocked Then UnlockProject(Me, FileWithPath)
       Throw
     End Try
 
@@ -3301,7 +3317,7 @@ Partial Public Class clsProject
   Public Function NextSceneWithSameViewpoint(ScID As Integer) As Integer
     'Returns ID of next scene in the manuscript with same viewpoint (or -1)
     Dim intStartCh As Integer = ChapterIndex(SceneByID(ScID).BelongsToChID)
-    Dim intStartSc As Integer = ChapterByIndex(intStartCh).SceneIndex(ScID) + 1
+    Dim intStartSc As Integer = FilteredSceneCountUpTo(ChapterByIndex(intStartCh), ChapterByIndex(intStartCh).SceneIndex(ScID)) + 1
     Dim cCurrentChapter As clsChapter
     Dim cMovingScene As clsScene = SceneByID(ScID)
     Dim intVp As Integer = cMovingScene.ViewPointID
@@ -3329,9 +3345,8 @@ Partial Public Class clsProject
     Dim cCurrentChapter As clsChapter
     Dim cMovingScene As clsScene = SceneByID(ScID)
     Dim intVp As Integer = cMovingScene.ViewPointID
-    Dim intStartSc As Integer = ChapterByIndex(intStartCh).SceneIndex(ScID) - 1
-    ' -1 means "start from the last listed scene of the chapter".
-    If intStartSc = 0 Then intStartSc = -1
+    Dim intStartSc As Integer = FilteredSceneCountUpTo(ChapterByIndex(intStartCh), ChapterByIndex(intStartCh).SceneIndex(ScID) - 1)
+    ' 0 skips the current chapter. -1 means "start from the last listed scene of the chapter".
     Dim intScID As Integer = -1
 
     For I As Integer = intStartCh To 1 Step -1
@@ -3348,6 +3363,14 @@ Partial Public Class clsProject
       intStartSc = -1
     Next
     Return intScID
+  End Function
+
+  Private Function FilteredSceneCountUpTo(cCh As clsChapter, FullIndex As Integer) As Integer
+    Dim intCount As Integer = 0
+    For Each cSc As clsScene In ScenesInChapter(cCh.ID, False)
+      If cCh.SceneIndex(cSc.ID) <= FullIndex Then intCount += 1
+    Next
+    Return intCount
   End Function
 
 End Class
