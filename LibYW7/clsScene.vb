@@ -70,7 +70,7 @@ Public Class clsScene
     End Property
 
     Private Sub SetMarkupUpdated()
-        cFields.Str("MarkupLastUpdated", "") = Format(Date.Now.ToUniversalTime, "yyyyMMdd.hhmm")
+        cFields.Str("MarkupLastUpdated", "") = Format(Date.Now.ToUniversalTime, "yyyyMMdd.HHmm")
     End Sub
 
     Public Property Metadata As String
@@ -156,6 +156,7 @@ Public Class clsScene
             End If
             strMarkup = value
             LastChangedContent = Date.Now
+            LastConvertedToPlain = Date.MinValue
             RTFNeedsSaving = True
             UpdateCount = True
         End Set
@@ -331,7 +332,7 @@ Public Class clsScene
 
     Public ReadOnly Property StartDate() As Date
         Get
-            StartDate = New Date(0, 0, Day_Renamed, Hour_Renamed, Minute_Renamed, 0)
+            StartDate = Date.MinValue.AddDays(Day_Renamed).AddHours(Hour_Renamed).AddMinutes(Minute_Renamed)
         End Get
     End Property
 
@@ -1250,7 +1251,8 @@ Public Class clsScene
 
         Try
             Dim NewXMLData As String = DataAsXML(ProjectVer, ProjectPath)
-            NewScene.CreateFromXML(NewXMLData, ProjectVer)
+            If Not NewScene.CreateFromXML(NewXMLData, ProjectVer) Then Return False
+            NewScene.Markup = strMarkup
             NewScene.ID = 0
 
             NewScene.ClearRTFFilename()
