@@ -128,8 +128,9 @@ Public Class clsVar
         Get
             'use previously set value if any
             If (TransientSet) Then Return mvarTransientValue
-            ' Until set, the stored string Value is returned as the Integer.
-            Return mvarValue
+            ' Until set, the stored string Value is returned as the Integer; non-numeric text reads as 0.
+            If IsNumeric(mvarValue) Then Return CInt(mvarValue)
+            Return 0
         End Get
         Set(value As Integer)
             mvarTransientValue = value
@@ -226,7 +227,7 @@ Public Class clsVar
             'clear in case it was constructed already from a previous data read
             Me.colReplacements.Clear()
             ' Pairs are rebuilt by index and keyed by their tag.
-            For index As Integer = 0 To listTags.Count - 1
+            For index As Integer = 0 To Math.Min(listTags.Count, listVarnames.Count) - 1
                 Dim replace = New clsVarReplacement()
                 replace.Tag = listTags.Item(index)
                 replace.VarName = (listVarnames.Item(index))
