@@ -151,8 +151,8 @@ Public Module modChapterScenes
                 Else
                     InsertSceneIDBeforeIndex = cCh.SceneIDs.Add(ScID, Index, Nothing, Nothing)
                 End If
-                SetBelongsTo(P, cCh.ID, ScID)
             End If
+            SetBelongsTo(P, cCh.ID, ScID)
             ' Change events fire only when the list actually grew.
             If InsertSceneIDBeforeIndex Then
                 P.RaiseChanged(eRecord.eScene, ScID)
