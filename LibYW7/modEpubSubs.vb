@@ -112,9 +112,13 @@ Public Module modEpubSubs
             cFile.FillFiles(P.ProjectPath, "*.ybebk", colFiles)
             If colFiles.Count() > 0 Then
                 For Each strFile In colFiles
-                    ' Any error stops the loop silently, and the remaining files stay in the
-                    ' project folder.
-                    cFile.MoveFile(IO.Path.Combine(P.ProjectPath, strFile), IO.Path.Combine(P.EBKFolder, strFile))
+                    ' An error skips this file silently, and the remaining files are still
+                    ' moved.
+                    Try
+                        cFile.MoveFile(IO.Path.Combine(P.ProjectPath, strFile), IO.Path.Combine(P.EBKFolder, strFile))
+                    Catch ex As Exception
+                        'Do nothing
+                    End Try
                 Next
             End If
         Catch ex As Exception
