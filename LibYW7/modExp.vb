@@ -55,12 +55,13 @@ Public Module modExp
         '------------------------------------------
         Try
             ' Deleting first lets a save under an existing name replace it. Any error here is
-            ' swallowed, so a failed save is silent.
+            ' passed on to the caller.
             DeleteCustomExport(P, cExp.Name)
 
             P.cPresets.Add(cExp, cExp.Name)
             P.QuickSave()
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
