@@ -37,7 +37,9 @@ Public Module modExportOutline
             ' A failure to write or open the file is logged. The caller receives only a generic
             ' message.
             Try
-                cFile.WriteUnicodeForced(strFullPathSaveAs, sbHelp.ToString)
+                If Not cFile.WriteUnicodeForced(strFullPathSaveAs, sbHelp.ToString) Then
+                    Throw New Exception("Unable to save output file")
+                End If
                 cFile.RunFile(strFullPathSaveAs)
             Catch ex As Exception
                 cLog.AddAction(ex, MethodBase.GetCurrentMethod)
