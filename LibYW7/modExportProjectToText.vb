@@ -67,9 +67,9 @@ Public Module modExportProjectToText
 
 
                                 sb.AppendLine("")
-                                'Do not insert a divider if unused sscese follow
+                                'Do not insert a divider if unused sscese follow and are not exported
                                 If y < (ch.SceneCount) Then
-                                    If Not P.SceneByChIDAndIndex(ch.ID, y + 1).Unused Then
+                                    If cOpt.WithUnused Or Not P.SceneByChIDAndIndex(ch.ID, y + 1).Unused Then
                                         sb.AppendLine("[c]* * *")
                                         sb.AppendLine("")
                                     End If
