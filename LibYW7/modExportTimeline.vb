@@ -21,7 +21,7 @@ Public Module modExportTimeline
             Dim intCount As Integer
 
             Dim intColcount As Integer
-            Dim intMaxColCount As Integer
+            Dim intMaxColCount As Integer = colCharIDs.Count
 
             sb.AppendLine("<HTML><HEAD>")
             sb.AppendLine("<Title>" & cProject.Title & " by " & cProject.AuthorName & " (Exported " & Date.Now & ")</title>")
