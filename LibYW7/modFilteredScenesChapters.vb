@@ -59,7 +59,7 @@ Public Module modFilteredScenesChapters
         End Try
     End Function
     ''' <summary>
-    ''' Walks P.Chapters in index order, so the scene IDs come out in story order.
+    ''' Walks colChapters in its own order, so the scene IDs come out in story order.
     ''' </summary>
     Public Function SceneIDsInOrder(ByVal P As clsProject, ByVal colChapters As clsCollection(Of clsChapter), ByVal WithUnused As Boolean) As clsCollection(Of Int32)
         '-------------------------------
@@ -72,8 +72,7 @@ Public Module modFilteredScenesChapters
             Dim colSceneIDs As New clsCollection(Of Int32)
             Dim SceneID As Int32
             Dim ch As clsChapter
-            For x As Int32 = P.Chapters.FirstIndex To P.Chapters.LastIndex()
-                ch = P.Chapters.ByIndex(x)
+            For Each ch In colChapters
                 ' With WithUnused, every scene of every chapter is added, including unused
                 ' chapters, and no scene is looked up.
                 If WithUnused Then
