@@ -128,7 +128,7 @@ Public Module modGlobals
             MetadataInstructions = cXML.ExtractCData(strInstructions, "MetadataInstructions")
         End Get
         Set(value As String)
-            cXML.EncloseCData(value, "MetadataInstructions")
+            cSettings.sSet("MetadataInstructions", cXML.EncloseCData(value, "MetadataInstructions"))
         End Set
     End Property
 
