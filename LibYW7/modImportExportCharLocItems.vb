@@ -187,6 +187,8 @@ Public Module modImportExportCharLocItems
                 P.RaiseAdded(eRecord.eCharacter, P.cChars.IDFromIndex(I))
             Next
 
+            bReturn = True
+
         Catch
             bReturn = False
         End Try
@@ -213,6 +215,8 @@ Public Module modImportExportCharLocItems
                 P.RaiseAdded(eRecord.eLocation, P.cLocations.IDFromIndex(I))
             Next
 
+            bReturn = True
+
         Catch ex As Exception
             Throw ex
         End Try
@@ -238,6 +242,8 @@ Public Module modImportExportCharLocItems
             For I = listCountPre + 1 To P.cItems.Count
                 P.RaiseAdded(eRecord.eItem, P.cItems.IDFromIndex(I))
             Next
+
+            bReturn = True
 
         Catch ex As Exception
             Throw ex
