@@ -19,6 +19,7 @@ Public Module modImportOutlineToScenes
         Dim ShortDesc As String
         Dim DotPos As Integer
         Dim CHID As Integer
+        Dim SceneCount As Integer = 0
         Dim cScene As clsScene
         Dim cChapter As clsChapter
         Dim [cChar] As clsCharacter
@@ -53,7 +54,7 @@ Public Module modImportOutlineToScenes
                     DotPos = Instr(paragraphs(iCHLoop), ".", CompatStd.CompareMethod.Text)
                     ' If "!" comes before the first ".", the sentence ends there, e.g. "Run! Now."
                     ' gives "Run!".
-                    If Instr(paragraphs(iCHLoop), "!", CompatStd.CompareMethod.Text) < DotPos And Instr(paragraphs(iCHLoop), "!", CompatStd.CompareMethod.Text) <> 0 Then
+                    If Instr(paragraphs(iCHLoop), "!", CompatStd.CompareMethod.Text) <> 0 And (DotPos = 0 Or Instr(paragraphs(iCHLoop), "!", CompatStd.CompareMethod.Text) < DotPos) Then
                         'And if there's an explamation mark BEFORE the full stop, shorten 
                         'short desc to end at that:
                         DotPos = Instr(paragraphs(iCHLoop), "!", CompatStd.CompareMethod.Text)
@@ -65,9 +66,9 @@ Public Module modImportOutlineToScenes
                     Else
                         ShortDesc = "No short description"
                     End If
-                    ' The test uses the paragraph index with blank lines included, so a chapter
-                    ' starts at paragraphs 0, 3, 6 and so on.
-                    If (iCHLoop Mod 3) = 0 Then
+                    ' The test uses the count of scenes added so far, so a chapter
+                    ' starts at scenes 0, 3, 6 and so on.
+                    If (SceneCount Mod 3) = 0 Then
                         'Every three scenes, add a chapter
                         i = i + 1 'chapter counter
                         cChapter = New clsChapter
@@ -85,8 +86,9 @@ Public Module modImportOutlineToScenes
                     cScene.Goal = ""
                     cScene.Conflict = ""
                     cScene.Outcome = ""
-                    cScene.SetViewpointByID(1)
+                    cScene.SetViewpointByID([cChar].ID)
                     cProject.AddSceneToProjectAndChapter(cScene, CHID)
+                    SceneCount = SceneCount + 1
                 End If 'Not empty para
             Next iCHLoop
 
