@@ -79,7 +79,7 @@ Public Module modMetadata
             If narrativeSceneIndex > 0 Then
                 s.AppendLine($"PREV={narrativeScenes(narrativeSceneIndex - 1)}")
             End If
-            If narrativeSceneIndex < narrativeScenes.Count - 1 Then
+            If narrativeSceneIndex >= 0 AndAlso narrativeSceneIndex < narrativeScenes.Count - 1 Then
                 s.AppendLine($"NEXT={narrativeScenes(narrativeSceneIndex + 1)}")
             End If
             ' The length passed in is that of the cleaned metadata, so this row appears whenever
@@ -408,23 +408,23 @@ Public Module modMetadata
             ' case-sensitive.
             For Each c As clsCharacter In P.Chars
                 If c.FullName.Trim.Length > 0 Then
-                    strMetadata = Replace(strMetadata, c.FullName, $"C{c.ID}", 1, -1, CompatStd.CompareMethod.Binary)
+                    strMetadata = ReplaceWholeName(strMetadata, c.FullName, $"C{c.ID}")
                     ' CleanName drops spaces, apostrophes and hyphens, so a run-together spelling
                     ' such as "MaryJaneONeil" for "Mary-Jane O'Neil" is tagged as well.
-                    strMetadata = Replace(strMetadata, CleanName(c.FullName), $"C{c.ID}", 1, -1, CompatStd.CompareMethod.Binary)
+                    strMetadata = ReplaceWholeName(strMetadata, CleanName(c.FullName), $"C{c.ID}")
                 End If
             Next
             For Each c As clsCharacter In P.Chars
                 If c.Name.Trim.Length > 0 Then
-                    strMetadata = Replace(strMetadata, c.Name, $"C{c.ID}", 1, -1, CompatStd.CompareMethod.Binary)
-                    strMetadata = Replace(strMetadata, CleanName(c.Name), $"C{c.ID}", 1, -1, CompatStd.CompareMethod.Binary)
+                    strMetadata = ReplaceWholeName(strMetadata, c.Name, $"C{c.ID}")
+                    strMetadata = ReplaceWholeName(strMetadata, CleanName(c.Name), $"C{c.ID}")
                 End If
             Next
             For Each c As clsCharacter In P.Chars
                 For Each aka As String In c.AKAArray
                     If aka.Trim.Length > 0 Then
-                        strMetadata = Replace(strMetadata, aka, $"C{c.ID}", 1, -1, CompatStd.CompareMethod.Binary)
-                        strMetadata = Replace(strMetadata, CleanName(aka), $"C{c.ID}", 1, -1, CompatStd.CompareMethod.Binary)
+                        strMetadata = ReplaceWholeName(strMetadata, aka, $"C{c.ID}")
+                        strMetadata = ReplaceWholeName(strMetadata, CleanName(aka), $"C{c.ID}")
                     End If
                 Next
             Next
@@ -439,6 +439,12 @@ Public Module modMetadata
         End If
 
     End Sub
+
+    Private Function ReplaceWholeName(Metadata As String, Name As String, Tag As String) As String
+        If Name.Length = 0 Then Return Metadata
+        Dim pattern As String = $"(?<![A-Za-z0-9]){Text.RegularExpressions.Regex.Escape(Name)}(?![A-Za-z0-9])"
+        Return Text.RegularExpressions.Regex.Replace(Metadata, pattern, Tag.Replace("$", "$$"))
+    End Function
 
     Private Function RemoveDuplicatedNameParts(P As clsProject, name As String, strippedMetadata As String) As String
 
