@@ -365,7 +365,7 @@ Namespace CaldaLor
                     Next
 
                     '2018-03-21: added if-then to fix "conversion to DWord failed" error frim a new user
-                    If NumSource = 0 Then
+                    If NumSource = 0 AndAlso cXML.ExtractString(XMLData, "<SourceFolder>", "</SourceFolder>").Trim.Length > 0 Then
                         colSource.Add(cXML.ExtractString(XMLData, "<SourceFolder>", "</SourceFolder>"))
                     End If
 
@@ -573,7 +573,7 @@ Namespace CaldaLor
         End Function
 
         Public Function IncludeThisExtension(ByVal FullFilename As String) As Boolean
-            If FilterExcludeExt = False Then Return True 'exclude filter not being used
+            If FilterIncludeExt = False Then Return True 'include filter not being used
 
             'use the filter
             If cFile.ExtOnly(FullFilename).Trim = "" Then Return False 'no extension, exclude
