@@ -55,6 +55,7 @@ Public Class clsXcopy
     ''' FIFO of clsFileDetails, filled by the reader and emptied by the writer.
     ''' </summary>
     Private colCache As New Collection  'In Memory
+    Private CacheLock As New Object     'Guards colCache, the cache counters and the WritingBuffer check
     Private CurrentCacheUse_MB As Double = 0   'How much memory we are currently using
 
     Private Class clsFileDetails
@@ -120,6 +121,16 @@ Public Class clsXcopy
         ' it, so create this class on the UI thread.
         T.Interval = 1000
         AddHandler cFile.Warning, AddressOf FileWarning
+        AddHandler BGRead.DoWork, AddressOf BGRead_DoWork
+        AddHandler BGRead.RunWorkerCompleted,
+            Sub()
+                BGRead_Done()
+            End Sub
+        AddHandler BGWriteBuffer.DoWork, AddressOf BGWrite_DoWork
+        AddHandler BGWriteBuffer.RunWorkerCompleted,
+            Sub()
+                BGWrite_Done()
+            End Sub
     End Sub
 
     Sub StartCopy(JobClass As clsJob)
@@ -147,11 +158,6 @@ Public Class clsXcopy
         'Run a thread to go through the source drive, reading in files from the primary drive and cacheing them
         BGRead.WorkerSupportsCancellation = True
         BGRead.WorkerReportsProgress = True
-        AddHandler BGRead.DoWork, AddressOf BGRead_DoWork
-        AddHandler BGRead.RunWorkerCompleted,
-            Sub()
-                BGRead_Done()
-            End Sub
         BGRead.RunWorkerAsync()
         'Make sure we're not blocked  'SJC_S1_V273
         ResetEvent.Set()
@@ -159,11 +165,6 @@ Public Class clsXcopy
         'Write to the destination drive. NOTE: Don't include progress reporting yet, don't want this going into the queue as well
         BGWriteBuffer.WorkerSupportsCancellation = True
         BGWriteBuffer.WorkerReportsProgress = True
-        AddHandler BGWriteBuffer.DoWork, AddressOf BGWrite_DoWork
-        AddHandler BGWriteBuffer.RunWorkerCompleted,
-            Sub()
-                BGWrite_Done()
-            End Sub
 
         Exit Sub
         On Error GoTo tryagain
@@ -191,6 +192,7 @@ tryagain:
             'Allow timer to unpause
             T.Start()
             Paused = False
+            ResetEvent.Set()
         Else
             Paused = True
         End If
@@ -210,7 +212,12 @@ tryagain:
         Else
             ' After the last folder, the reading thread drains what is left in the cache itself
             ' instead of waiting for a tick. FinishedCopy is raised only after this returns.
-            WriteBuffer()
+            ' A writer started by a tick is waited for first.
+            Do
+                WriteBuffer()
+                If Not WritingBuffer Then Exit Do
+                Thread.Sleep(100)
+            Loop
         End If
     End Sub
 
@@ -220,8 +227,7 @@ tryagain:
             'Clear existing recovery collection
             colRecovery.Clear()
 
-            CurrentCacheUse_MB = 0
-            RemainingCache_MB = CacheMem_MB
+            RemainingCache_MB = CacheMem_MB - CurrentCacheUse_MB
 
             CurrentSourceFolder = srcDir
 
@@ -277,7 +283,6 @@ tryagain:
         Else
             Dim Worker As BackgroundWorker = CType(sender, BackgroundWorker)
             WriteBuffer()
-            WritingBuffer = False
         End If
     End Sub
 
@@ -293,6 +298,7 @@ tryagain:
     Sub StopCopy()
         mvarStopCopy = True
         cFile.StopCopy()
+        StopAll()
     End Sub
 
     Function ReadTotalFilesCopied() As Long
@@ -341,12 +347,12 @@ tryagain:
             If cJob.ExcludeThisFolder(SourceFolder) Then
                 CopyFolderRecursed = True
                 RaiseEvent DoingFolder(SourceFolder & " - EXCLUDED")
-                Return False
+                Return True
             End If
             If FailsFolderExcludePatterns(SourceFolder, cJob.ExcludeFoldersStartingWith) Then
                 CopyFolderRecursed = True
                 RaiseEvent DoingFolder(SourceFolder & " - EXCLUDED by PATTERN")
-                Return False
+                Return True
             End If
             RaiseEvent DoingFolder(SourceFolder)
 
@@ -400,6 +406,7 @@ tryagain:
                 Return False
             End If
 
+            CopyFolderRecursed = True
             Dim FoldersInFolder As New clsCollection(Of String)
             cFile.FillFolders(SourceFolder, FoldersInFolder)
             If FoldersInFolder.Count() > 0 Then
@@ -428,7 +435,7 @@ tryagain:
                 Next
                 FoldersInFolder.Clear()
             End If
-            Return True
+            Return CopyFolderRecursed
         Catch ex As Exception
             RaiseEvent ErrorRpt("Error copying one or more files in " & SourceFolder, ex)
             cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
@@ -472,7 +479,7 @@ tryagain:
                     End If
                 Else
                     'May be multiple filters
-                    If Folder.ToLower.StartsWith(strFilter) Then
+                    If Folder.ToLower.StartsWith(strFilter.ToLower) Then
                         Failed = True
                         Exit For
                     End If
@@ -574,6 +581,7 @@ tryagain:
                         'File is the same as on primary
                         If PrimaryFileSystemBad Then
                             'Need to erase from secondary drive
+                            UpToDate = UpToDate + 1
                             FilesDeleted = FilesDeleted + 1
                             cFile.EraseFile(DestFilename)
                             colRecovery.Add(DiffSourceFile)
@@ -592,7 +600,7 @@ tryagain:
 
             If CopyReason.DoCopy = False Then
                 'NOP
-                mvarFilesProcessed = mvarFilesProcessed + 1
+                Interlocked.Increment(mvarFilesProcessed)
             Else        'Copy file
                 ' Sizes are in decimal megabytes. With the default 0.5 MB limit, a 500,000-byte
                 ' file is copied straight to disk and a 499,999-byte file is buffered for the
@@ -609,8 +617,8 @@ tryagain:
                             End If
                         End If
                         ' Counted even when CopyFile reported failure.
-                        mvarFilesProcessed = mvarFilesProcessed + 1
-                        mVarCopyCount = mVarCopyCount + 1
+                        Interlocked.Increment(mvarFilesProcessed)
+                        Interlocked.Increment(mVarCopyCount)
 
                     Catch ex As Exception   'SJC_S1_V281
                         RaiseEvent Progress("COPY FAILED")
@@ -621,13 +629,15 @@ tryagain:
                     'Load into memory
                     Try
                         If F.LoadContent = True Then
-                            cDetails = New clsFileDetails(F, DestFolder, CopyReason)
-                            colCache.Add(cDetails)
+                            cDetails = New clsFileDetails(F, cFile.PathOnly(DestFilename), CopyReason)
+                            SyncLock CacheLock
+                                colCache.Add(cDetails)
 
-                            ' The writer subtracts the same amount when it takes the entry, so
-                            ' both sides must divide by 1,000,000.
-                            CurrentCacheUse_MB += F.lFileSize / 1000000
-                            RemainingCache_MB = CacheMem_MB - CurrentCacheUse_MB
+                                ' The writer subtracts the same amount when it takes the entry, so
+                                ' both sides must divide by 1,000,000.
+                                CurrentCacheUse_MB += F.lFileSize / 1000000
+                                RemainingCache_MB = CacheMem_MB - CurrentCacheUse_MB
+                            End SyncLock
                             RaiseEvent Progress("Read " & F.strFilenameOnly)
                         Else
                             XCopy = False
@@ -683,7 +693,12 @@ tryagain:
 
     Private Sub WriteBuffer()
         'Only work on this if not already writing the buffer (since timer could have triggered a copy during a slow write
-        If WritingBuffer Then
+        Dim AlreadyWriting As Boolean
+        SyncLock CacheLock
+            AlreadyWriting = WritingBuffer
+            WritingBuffer = True
+        End SyncLock
+        If AlreadyWriting Then
 
         Else
             ' Set on entry so that a drain started by a tick while the reading thread drains (or
@@ -700,17 +715,19 @@ tryagain:
                     Dim strData As clsFileDetails
                     Dim strSourceFile As clsFileType
                     Dim strDestfolder As String
-                    strData = colCache(1)
-                    strSourceFile = strData.SourceFile
-                    strDestfolder = strData.Destfolder
+                    SyncLock CacheLock
+                        strData = colCache(1)
+                        strSourceFile = strData.SourceFile
+                        strDestfolder = strData.Destfolder
 
-                    CurrentCacheUse_MB -= strSourceFile.lFileSize / 1000000
-                    RemainingCache_MB = CacheMem_MB - CurrentCacheUse_MB
+                        CurrentCacheUse_MB -= strSourceFile.lFileSize / 1000000
+                        RemainingCache_MB = CacheMem_MB - CurrentCacheUse_MB
 
 
-                    ' The entry is removed before writing. A failed write is reported and dropped,
-                    ' not retried, and still counts as processed and copied.
-                    colCache.Remove(1)
+                        ' The entry is removed before writing. A failed write is reported and dropped,
+                        ' not retried, and still counts as processed and copied.
+                        colCache.Remove(1)
+                    End SyncLock
                     Dim strDestFile As String = Path.Combine(strDestfolder, strSourceFile.strFilenameOnly)
                     Try
                         File.WriteAllBytes(cFile.FixLongPath(strDestFile), strSourceFile.strContent)
@@ -723,9 +740,9 @@ tryagain:
                     End Try
 
 
-                    mvarFilesProcessed = mvarFilesProcessed + 1
+                    Interlocked.Increment(mvarFilesProcessed)
 
-                    mVarCopyCount = mVarCopyCount + 1
+                    Interlocked.Increment(mVarCopyCount)
 
                 Catch ex As Exception
                     'Probably a memory error.
