@@ -40,8 +40,9 @@ Public Class clsMain
     Public Function ShowMainForm() As DialogResult
         Dim res As DialogResult
 
-        Dim mv As New frmMain
-        res = mv.ShowDialog()
+        Using mv As New frmMain
+            res = mv.ShowDialog()
+        End Using
         Return res
     End Function
     ' Downloads files from a remote site to a local folder.
