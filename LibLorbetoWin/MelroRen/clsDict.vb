@@ -16,6 +16,7 @@ Public Class clsDict
 
     Public ReadOnly Property WordCount As Integer
         Get
+            If Words Is Nothing Then Return 0
             Return Words.Count()
         End Get
     End Property
@@ -51,6 +52,8 @@ Public Class clsDict
     ''' On any error the sentence is returned as it stands at that point.
     ''' </summary>
     Public Function SetPronunciation(Sentence As String) As String
+
+        If Words Is Nothing Then Return Sentence
 
         Try
             Dim options As RegexOptions = RegexOptions.IgnoreCase
@@ -130,7 +133,7 @@ L0:
         FileOpen(fileNum, fullpath, OpenMode.Output)
 
         With Words
-            For i = 1 To .Count
+            For i = 1 To WordCount
                 PrintLine(fileNum, LTrim(RTrim(Words(i).OriginalWord)) & "," & LTrim(RTrim(Words(i).NewWord)))
             Next
         End With
