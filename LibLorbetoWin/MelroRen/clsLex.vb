@@ -96,9 +96,7 @@ Public Class clsLex
 
         Clear()
 
-        SplitToWords(strText)
-
-        Return True
+        Return SplitToWords(strText)
     End Function
 
     ''' <summary>
@@ -362,7 +360,7 @@ Public Class clsLex
             ' Line height is 1.9 times the font size, plus the spacing percent. Example: 12 pt at
             ' 10% gives 22.8 + 2.28 = 25.08.
             mvarLineHeight = PageFont.SizeInPoints * 1.9
-            extraSpacePerLine = mvarLineHeight / 100 * SentenceSpacingPercent
+            extraSpacePerLine = mvarLineHeight / 100 * mvarSentenceSpacingPercent
             mvarLineHeight += extraSpacePerLine
 
             If mvarLineHeight = 0 Then Return False
@@ -441,7 +439,7 @@ Public Class clsLex
 
                         'Move previous page sentence to next page
                         cPage.RemoveLastSentence()
-                        cPage = AddPage()
+                        If cPage.SentenceCount > 0 Then cPage = AddPage()
 
                         'Insert space before chapter title
                         AddBlankLine(cPage)
@@ -539,16 +537,20 @@ Public Class clsLex
             For Each cWord As clsWord In colWords
                 If cWord.Style <> testFontStyle Then
                     testFontStyle = cWord.Style
+                    If testFont IsNot mvarRFont Then testFont.Dispose()
                     testFont = New Font(mvarRFont, testFontStyle)
                 End If
 
                 cWord.Width = TextRenderer.MeasureText(cWord.Word.TrimEnd, testFont).Width
             Next
 
+            If testFont IsNot mvarRFont Then testFont.Dispose()
+
             Return True
 
         Catch ex As Exception
             ' Reflow turns False into an exception and logs it.
+            cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
             Return False
         End Try
     End Function
@@ -565,6 +567,8 @@ Public Class clsLex
             mvarSentenceSpacingPercent = -50
         ElseIf SentenceSpacingPercent > 250 Then
             mvarSentenceSpacingPercent = 250
+        Else
+            mvarSentenceSpacingPercent = SentenceSpacingPercent
         End If
 
     End Sub
