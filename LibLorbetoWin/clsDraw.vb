@@ -44,11 +44,13 @@ Public Class clsDraw
         Dim X As Single
         Dim Y As Single
 
-        Dim g As Graphics
+        Dim g As Graphics = Nothing
         Dim TextSize As SizeF
         Dim TextBrush As New SolidBrush(TextColour)
+        Dim TextFont As Font = Nothing
 
         Try
+            TextFont = New Font(vbFont.FontFamily, FontSize, vbFont.Style, vbFont.Unit)
 
             ' Drawing goes into a backing bitmap so the text survives repaints. A bitmap sized
             ' to the client area is made only if no image exists.
@@ -59,7 +61,7 @@ Public Class clsDraw
             End If
             g = Graphics.FromImage(Pic1.Image)
 
-            TextSize = g.MeasureString(TextString, vbFont)
+            TextSize = g.MeasureString(TextString, TextFont)
 
             g.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
 
@@ -75,9 +77,15 @@ Public Class clsDraw
             Else
                 Y = YPos
             End If
-            g.DrawString(TextString, vbFont, TextBrush, X, Y)
+            g.DrawString(TextString, TextFont, TextBrush, X, Y)
             g.Dispose()
+            g = Nothing
+            Pic1.Invalidate()
         Catch ex As Exception
+        Finally
+            If g IsNot Nothing Then g.Dispose()
+            If TextFont IsNot Nothing Then TextFont.Dispose()
+            TextBrush.Dispose()
         End Try
     End Sub
 
@@ -87,7 +95,6 @@ Public Class clsDraw
 
         Dim g As Graphics
         Dim TextSize As Size
-        Dim TextBrush As New SolidBrush(TextColour)
 
         Try
 
@@ -121,7 +128,7 @@ Public Class clsDraw
         Dim g As Graphics
 
         g = DestPic.CreateGraphics
-        g.DrawImage(SourcePic.Image, DestX, DestY, DestWidth, DestHeight)
+        g.DrawImage(SourcePic.Image, New Rectangle(DestX, DestY, DestWidth, DestHeight), New Rectangle(SourceX, SourceY, SourceWidth, SourceHeight), GraphicsUnit.Pixel)
         g.Dispose()
     End Sub
 End Class
