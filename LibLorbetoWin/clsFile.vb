@@ -87,7 +87,7 @@ Public Class clsFile
         ' Unlike the overload above, this one logs errors instead of rethrowing, and a
         ' FileNotFoundException is dropped without logging.
         Try
-            If FilePath IsNot Nothing Then
+            If Not String.IsNullOrEmpty(FilePath) Then
                 Dim NewDrive As String = Path.GetPathRoot(FilePath)
                 ChDir(FilePath)
                 ChDrive(NewDrive)
@@ -123,6 +123,8 @@ Public Class clsFile
             If CopyFileWithProgress(Sourcefilename, DestFilename) = True Then
                 SetFileDates(Sourcefilename, DestFilename)
                 CopyFileWithRetCode = 0
+            Else
+                CopyFileWithRetCode = 50 'Error
             End If
         Catch ex1 As UnauthorizedAccessException
             ' Access denied and every other error both return 50, and only the log text differs.
@@ -221,6 +223,9 @@ Public Class clsFile
         Catch ex As System.Exception
             CopyFileWithProgress = False
             Throw ex
+        Finally
+            If lintSourceData IsNot Nothing Then lintSourceData.Close()
+            If lintDestdata IsNot Nothing Then lintDestdata.Close()
         End Try
     End Function
 
