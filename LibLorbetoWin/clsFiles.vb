@@ -241,12 +241,12 @@ Public Class clsFileSel
             clsF.GetOutputFile(Prompt, DefaultFile)
             If clsF.Cancelled = False Then
                 ' OutputFile holds only the file name, and SelectedPath holds the folder.
-                ReturnString = IO.Path.Combine(clsF.SelectedPath, clsF.OutputFile)
+                ReturnString = IO.Path.Combine(cFile.AddSlashIfMissing(clsF.SelectedPath), clsF.OutputFile)
                 'if they selected an explicit extension add it in
                 If cFile.ExtOnly(Filepattern) <> "*" Then
-                    ' An extension is added only when the result has no dot at all and the
+                    ' An extension is added only when the file name has no dot at all and the
                     ' pattern's extension is not "*".
-                    If InStr(1, ReturnString, ".") = 0 Then
+                    If InStr(1, clsF.OutputFile, ".") = 0 Then
                         ReturnString &= "." & cFile.ExtOnly(Filepattern)
                     End If
                 End If
@@ -371,7 +371,7 @@ Public Class clsFileSelect
         ' several files.
         OpenFileDlg.Multiselect = True
         OpenFileDlg.InitialDirectory = mvarDefaultPath
-        OpenFileDlg.Title = Prompt
+        WindowTitle = Prompt
         DisplayOpenDialog()
         If Not Cancelled Then
             For Each fName In OpenFileDlg.FileNames
@@ -452,7 +452,7 @@ Public Class clsFileSelect
         DisplaySaveDialog()
         If Not Cancelled Then
             If ForbidExisting Then
-                If cFile.FileExists(OutputFile) Then
+                If cFile.FileExists(PathPlusFilename) Then
                     MsgBox("You cannot overwrite an existing file. Please try again.")
                     ' Repeats until the user cancels or picks a name that passes the check. Each
                     ' rejection adds one more call to the stack.
