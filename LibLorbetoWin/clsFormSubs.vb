@@ -55,13 +55,13 @@ Public Class clsFormSubs
     ' Replace generic location crash protection with application specific.
     Public Sub EnsureVisible(ByVal F As Form)
         Try
-            If F.Top < -3 Then F.Top = -3
+            If F.Top < Screen.FromControl(F).Bounds.Top - 3 Then F.Top = Screen.FromControl(F).Bounds.Top - 3
 
             If Screen.AllScreens.Length > 1 Then
                 Dim leftEdge As Integer = LeftMost(F)
-                ' The right limit is leftEdge plus the summed widths, so -1920 + 3840 = 1920 for
+                ' The right limit is the right edge of the rightmost monitor, so 1920 for
                 ' the two monitors above.
-                Dim totalWidth As Integer = MaxWidth(F)
+                Dim totalWidth As Integer = RightMost(F) - leftEdge
                 If F.Left < leftEdge Then
                     F.Left = leftEdge
                 ElseIf F.Left + F.Width > leftEdge + totalWidth Then
@@ -74,8 +74,8 @@ Public Class clsFormSubs
                     F.Left = 0
                 End If
             End If
-            If F.Top > Screen.FromControl(F).Bounds.Height - F.Height Then
-                F.Top = Screen.FromControl(F).Bounds.Height - F.Height
+            If F.Top > Screen.FromControl(F).Bounds.Bottom - F.Height Then
+                F.Top = Screen.FromControl(F).Bounds.Bottom - F.Height
             End If
         Catch ex As Exception
             ' intentionally ignore errors
