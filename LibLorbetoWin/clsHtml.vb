@@ -290,11 +290,9 @@ Public Class clsHtml
                 iSndPos = InStr(iFstPos, TextString, CloseTag, vbTextCompare)
                 If iSndPos > 0 Then
                     If iFstPos = 1 Then
-                        TextString = Mid$(TextString, iSndPos + (CloseLen + 1))
-                    ElseIf iSndPos = Len(TextString) Then
-                        TextString = Left$(TextString, iFstPos - 1)
+                        TextString = Left$(TextString, OpenLen) & Mid$(TextString, iSndPos + Len(CloseTag) - CloseLen)
                     Else
-                        TextString = Left$(TextString, iFstPos + OpenLen - 1) & Mid$(TextString, iSndPos + (CloseLen + 1))
+                        TextString = Left$(TextString, iFstPos + OpenLen - 1) & Mid$(TextString, iSndPos + Len(CloseTag) - CloseLen)
                     End If
                 End If
             End If
@@ -336,12 +334,10 @@ Public Class clsHtml
                 iSndPos = InStr(iFstPos, TextString, CloseTag, vbTextCompare)
                 If iSndPos > 0 Then
                     If iFstPos = 1 Then
-                        TextString = ReplaceWith & Mid$(TextString, iSndPos + (CloseLen + 1))
-                    ElseIf iSndPos = Len(TextString) Then
-                        TextString = Left$(TextString, iFstPos - 1) + ReplaceWith
+                        TextString = Left$(TextString, OpenLen) & ReplaceWith & Mid$(TextString, iSndPos + Len(CloseTag) - CloseLen)
                     Else
                         TextString = Left$(TextString, iFstPos + OpenLen - 1) +
-                            ReplaceWith + Mid$(TextString, iSndPos + (CloseLen + 1))
+                            ReplaceWith + Mid$(TextString, iSndPos + Len(CloseTag) - CloseLen)
                     End If
                 End If
             End If
