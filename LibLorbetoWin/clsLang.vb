@@ -29,6 +29,7 @@ Public Class clsLang
 
             'Now find the menu
             If aForm.MainMenuStrip IsNot Nothing Then TranslateMenu(aForm.MainMenuStrip)
+            If aForm.ContextMenuStrip IsNot Nothing Then TranslateMenu(aForm.ContextMenuStrip)
 
             Return True
 
@@ -94,8 +95,8 @@ Public Class clsLang
 
         Try
 
-            For Each aMenuItem As ToolStripMenuItem In Menu.Items
-                TranslateToolStripItem(aMenuItem)
+            For Each aMenuItem As ToolStripItem In Menu.Items
+                If TypeOf aMenuItem Is ToolStripMenuItem Then TranslateToolStripItem(CType(aMenuItem, ToolStripMenuItem))
             Next
 
         Catch ex As Exception
@@ -354,8 +355,8 @@ Public Class clsLang
     Private Sub MenuToTemplate(ByVal Menu As MenuStrip, colStrings As Collection)
         Try
 
-            For Each aMenuItem As ToolStripMenuItem In Menu.Items
-                Call ToolStripItemToTemplate(aMenuItem, colStrings)
+            For Each aMenuItem As ToolStripItem In Menu.Items
+                If TypeOf aMenuItem Is ToolStripMenuItem Then Call ToolStripItemToTemplate(CType(aMenuItem, ToolStripMenuItem), colStrings)
             Next
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
