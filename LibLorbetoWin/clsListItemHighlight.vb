@@ -14,7 +14,7 @@ Public Class clsListItemHighlight
     ''' HighlightRect is the row currently highlighted; an empty Rectangle means no row is
     ''' highlighted.
     ''' </summary>
-    Public Sub HighlightTarget(ByVal e As System.Windows.Forms.DragEventArgs, ByVal TargetList As ListView, ByVal HighlightRect As Rectangle)
+    Public Sub HighlightTarget(ByVal e As System.Windows.Forms.DragEventArgs, ByVal TargetList As ListView, ByRef HighlightRect As Rectangle)
         Dim clientPos As Point
         Dim OverItem As ListViewItem
         Dim g As Drawing.Graphics
@@ -44,7 +44,9 @@ Public Class clsListItemHighlight
                 ' erases the overlay.
                 g = TargetList.CreateGraphics
                 ' Alpha 64 of 255 keeps the row text readable under the tint.
-                g.FillRectangle(New SolidBrush(Color.FromArgb(64, Color.FromKnownColor(KnownColor.Highlight))), HighlightRect)
+                Using tintBrush As New SolidBrush(Color.FromArgb(64, Color.FromKnownColor(KnownColor.Highlight)))
+                    g.FillRectangle(tintBrush, HighlightRect)
+                End Using
 
                 ' Dispose of the Graphics object to avoid leaks.
                 g.Dispose()
@@ -57,6 +59,7 @@ Public Class clsListItemHighlight
                 ' Repainting only that rectangle removes the overlay without redrawing the whole
                 ' list.
                 TargetList.Invalidate(HighlightRect)
+                HighlightRect = Rectangle.Empty
             End If
 
         End If
