@@ -5,6 +5,8 @@ Imports System.Windows.Forms
 
 Public Class clsListViewHeight
 
+    Private Shared ReadOnly HeightListTag As New Object()
+
     Public Sub New()
         MyBase.New()
 
@@ -24,8 +26,12 @@ Public Class clsListViewHeight
         ' set the image size (will be the height of the ListView rows)
         ilist.ImageSize = New System.Drawing.Size(1, Height)
 
+        ilist.Tag = HeightListTag
+
         ' assign to small image list of ListView
+        Dim oldList As ImageList = LV.SmallImageList
         LV.SmallImageList = ilist
+        If oldList IsNot Nothing AndAlso oldList.Tag Is HeightListTag Then oldList.Dispose()
 
     End Sub
 
