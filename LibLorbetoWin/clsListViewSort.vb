@@ -66,12 +66,8 @@ Public Class clsListViewSort
 
             ' compare numerically
             Try
-                ' Equal values give -1, never 0.
-                If Val(ItemX) <= Val(ItemY) Then
-                    CompareResult = -1
-                Else
-                    CompareResult = 1
-                End If
+                ' Equal values give 0.
+                CompareResult = CDbl(ItemX).CompareTo(CDbl(ItemY))
             Catch ex As Exception
 
             End Try
@@ -80,11 +76,7 @@ Public Class clsListViewSort
         ElseIf ItemX.EndsWith("%") And ItemY.EndsWith("%") Then
 
             Try
-                If Val(ItemX.Replace("%", "")) <= Val(ItemY.Replace("%", "")) Then
-                    CompareResult = -1
-                Else
-                    CompareResult = 1
-                End If
+                CompareResult = Val(ItemX.Replace("%", "")).CompareTo(Val(ItemY.Replace("%", "")))
             Catch ex As Exception
                 CompareResult = ObjectCompare.Compare(ItemX, ItemY)
             End Try
@@ -94,11 +86,7 @@ Public Class clsListViewSort
             ' compare as dates
             Try
                 ' IsDate and CDate both follow the current culture's date format.
-                If CDate(ItemX) <= CDate(ItemY) Then
-                    CompareResult = -1
-                Else
-                    CompareResult = 1
-                End If
+                CompareResult = CDate(ItemX).CompareTo(CDate(ItemY))
             Catch ex As Exception
 
             End Try
@@ -124,11 +112,7 @@ Public Class clsListViewSort
                 Else
                     ' Text that starts with a digit is compared character by character here, so
                     ' "10 kg" sorts before "9 kg".
-                    If ItemX <= ItemY Then
-                        CompareResult = -1
-                    Else
-                        CompareResult = 1
-                    End If
+                    CompareResult = String.CompareOrdinal(ItemX, ItemY)
                 End If
 
             Catch ex As Exception
