@@ -156,6 +156,7 @@ Public Class clsPicBox
             mvarForeColor = value
             ' Print and PrintCentered draw with mvarBrush, so this colour affects text only, not
             ' Line.
+            If mvarBrush IsNot Nothing Then mvarBrush.Dispose()
             mvarBrush = New SolidBrush(mvarForeColor)
         End Set
     End Property
@@ -229,6 +230,9 @@ Public Class clsPicBox
     ''' </summary>
     Public Sub Cls()
         CreateB()
+        G.Dispose()
+        G = Graphics.FromImage(B)
+        G.CompositingQuality = CompositingQuality.HighQuality
         PictureBox1.Image = B
     End Sub
 
@@ -347,12 +351,18 @@ Public Class clsPicBox
     Public Sub Line(X1 As Integer, Y1 As Integer, X2 As Integer, Y2 As Integer, LineColour As Color, Optional Box As Boolean = False, Optional Filled As Boolean = False)
         Try
             If Box Then
-                G.DrawRectangle(New Pen(LineColour), X1, Y1, X2 - X1, Y2 - Y1)
+                Using P As New Pen(LineColour)
+                    G.DrawRectangle(P, X1, Y1, X2 - X1, Y2 - Y1)
+                End Using
             Else
                 If Filled Then
-                    G.FillRectangle(New SolidBrush(mvarFillColor), X1, Y1, X2 - X1, Y2 - Y1)
+                    Using FB As New SolidBrush(mvarFillColor)
+                        G.FillRectangle(FB, X1, Y1, X2 - X1, Y2 - Y1)
+                    End Using
                 Else
-                    G.DrawLine(New Pen(LineColour), X1, Y1, X2, Y2)
+                    Using P As New Pen(LineColour)
+                        G.DrawLine(P, X1, Y1, X2, Y2)
+                    End Using
                 End If
             End If
         Catch ex As Exception
