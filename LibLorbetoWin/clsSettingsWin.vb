@@ -182,7 +182,7 @@ Public Class clsSettingsWin
 
             ' A stored width for column 0 means widths were saved by hand, so automatic sizing is
             ' switched off before they are applied.
-            If cSettingsW.LocalSettings.isSettingPresent(Prefix & "0_W") = True Then
+            If LocalSettings.isSettingPresent(Prefix & "0_W") = True Then
                 List1.AutoColumnWidths = False
             End If
 
