@@ -46,6 +46,7 @@ Public Class clsWindow
         Try
             fWin.AddRow(R)
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
