@@ -16,7 +16,7 @@ Partial Public Class cls_MelroRenGCK
     ''' Glimpseck page book with YAML.  It is highly specific to generating Supafoe and
     ''' will not be usable except on that webcomic.
     ''' </summary>
-    Public Sub CleanSupafoe(ProcessBuffer As String, ByVal IsPro As Boolean, ByVal Format As String, LogTo As clsLogger, ForProduction As Boolean)
+    Public Sub CleanSupafoe(ByRef ProcessBuffer As String, ByVal IsPro As Boolean, ByVal Format As String, LogTo As clsLogger, ForProduction As Boolean)
 
         Dim key = "default"
 
@@ -92,7 +92,6 @@ Partial Public Class cls_MelroRenGCK
 
 #If DEBUG Then
 
-        Dim s As String = ProFormatRules(key).Peek().ToString
         LogTo.Log($"Number of rulesets on ProFormatRules({key}) = {ProFormatRules(key).Count}{vbLf}Missing formatting enter/exit code if this is not zero.")
 
 #Else
