@@ -8,7 +8,7 @@ Public Class frmCacheSettings
     Private _FileSize As Integer
     Private _CacheMem As Integer
     Private MAXCACHEFILE_MB As Double = 1
-    Private MAXMEM_MB As Double = Math.Round(My.Computer.Info.TotalPhysicalMemory / 20, 2)
+    Private MAXMEM_MB As Double = Math.Round(My.Computer.Info.TotalPhysicalMemory / 1024 / 1024 / 20, 2)
 
     ReadOnly Property FileSize As Integer
         Get
@@ -29,18 +29,18 @@ Public Class frmCacheSettings
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        If CurrentMaxCacheFileSizeMB > MAXCACHEFILE_MB Then CurrentMaxCacheFileSizeMB = MAXCACHEFILE_MB
-        If CurrentMaxCacheMemMB > MAXMEM_MB Then CurrentMaxCacheMemMB = MAXMEM_MB
-
-        txtFileSizeMB.Text = CStr(CurrentMaxCacheFileSizeMB)
-        txtCacheMemMB.Text = CStr(CurrentMaxCacheMemMB)
-
-        ' This runs after the clamp above, so the starting text can exceed the 1000 that the label
+        ' This runs before the clamp below, so the starting text stays within the 1000 that the label
         ' and SavedOK use.
         If MAXMEM_MB > 1000 Then
             ' As an arbitrary, lets keep the text format as in megabytes..
             MAXMEM_MB = 1000
         End If
+
+        If CurrentMaxCacheFileSizeMB > MAXCACHEFILE_MB Then CurrentMaxCacheFileSizeMB = MAXCACHEFILE_MB
+        If CurrentMaxCacheMemMB > MAXMEM_MB Then CurrentMaxCacheMemMB = MAXMEM_MB
+
+        txtFileSizeMB.Text = CStr(CurrentMaxCacheFileSizeMB)
+        txtCacheMemMB.Text = CStr(CurrentMaxCacheMemMB)
 
         lblMaxFile.Text = Replace(lblMaxFile.Text, "MAXFILE", CStr(MAXCACHEFILE_MB))
         lblMaxMem.Text = Replace(lblMaxMem.Text, "MAXMEM", CStr(MAXMEM_MB))
@@ -68,7 +68,7 @@ Public Class frmCacheSettings
 
             ' CInt rounds to the nearest whole number, halves to even, so "0.5" becomes 0 and
             ' "1.5" becomes 2; with a file limit of 1, only 1 passes. Text that is not a number
-            ' throws and goes to the Catch, which shows no message.
+            ' throws and goes to the Catch, which logs and reports it.
             Dim xx As Integer = CInt(txtFileSizeMB.Text)
             Dim yy As Integer = CInt(txtCacheMemMB.Text)
 
@@ -90,6 +90,7 @@ Public Class frmCacheSettings
             Return True
         Catch ex As Exception
             modGlobals.cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod())
+            MsgBox("Please enter numeric values for the cache file size and max memory.")
             Return False
 
         End Try
