@@ -60,9 +60,9 @@ Public Class frmDateRange
                     cDT2 = cDT2.AddDays(-1)
                 Loop
                 lblFromDate.Text = cDT2.Date.ToString
-                ' The end is the Friday of that Monday's week, not the Sunday.
+                ' The end is the Sunday of that Monday's week.
                 Do
-                    If cDT2.DayOfWeek = DayOfWeek.Friday Then Exit Do
+                    If cDT2.DayOfWeek = DayOfWeek.Sunday Then Exit Do
                     cDT2 = cDT2.AddDays(1)
                 Loop
                 lblToDate.Text = cDT2.Date.ToString
@@ -81,15 +81,15 @@ Public Class frmDateRange
                 lblToDate.Text = DateSerial(Now.Year - 1, 12, 31).Date.ToString
             Case 8 ' This Financial Year
                 ' January to June belong to the year that began the previous July. In March the
-                ' range is 1 July last year to 30 June this year.
+                ' range is 1 July last year to today.
                 If Now.Month <= 6 Then
                     cDT1 = DateSerial(Now.Year - 1, 7, 1).Date
                 Else
                     cDT1 = DateSerial(Now.Year, 7, 1).Date
                 End If
                 lblFromDate.Text = cDT1.ToString
-                ' The end is 30 June after the start, not today.
-                lblToDate.Text = DateSerial(cDT1.Year + 1, 6, 30).Date.ToString
+                ' The end is today.
+                lblToDate.Text = (Now).Date.ToString
             Case 9 ' Last Financial Year
                 If Now.Month >= 7 Then
                     lblFromDate.Text = DateSerial(Now.Year - 1, 7, 1).Date.ToString
