@@ -82,7 +82,7 @@ Public Class frmDownload
 		Try
 			lblFileOnly.Text = "Connecting to " & cSite.Address
 			Application.DoEvents()
-			cFTP.OpenConnection((cSite.Address), CInt(cSite.Port), (cSite.Login), (cSite.Password), blnSSL)
+			If Not cFTP.OpenConnection((cSite.Address), CInt(cSite.Port), (cSite.Login), (cSite.Password), blnSSL) Then Throw New Exception("connection not opened")
 
 		Catch ex As Exception
 			FTPErrorMessage = ex.Message
@@ -95,7 +95,7 @@ Public Class frmDownload
 				' Only non-silent callers get a retry. A second failure ends the download.
 				If MsgBox("Could not connect to " & cSite.Address & " (" & FTPErrorMessage & ")", MsgBoxStyle.RetryCancel) = MsgBoxResult.Retry Then
 					Try
-						cFTP.OpenConnection((cSite.Address), CInt(cSite.Port), (cSite.Login), (cSite.Password), blnSSL)
+						If Not cFTP.OpenConnection((cSite.Address), CInt(cSite.Port), (cSite.Login), (cSite.Password), blnSSL) Then Throw New Exception("connection not opened")
 					Catch ex3 As Exception
 						FTPErrorMessage = ex3.Message
 						Globals.modGlobals.cLog.LogEvent(FTPErrorMessage)
@@ -122,6 +122,10 @@ Public Class frmDownload
 				Else
 					MsgBox("Could not change directory to " & SourceFolder & " (" & FTPErrorMessage & ")")
 				End If
+				Try
+					cFTP.CloseConnection()
+				Catch
+				End Try
 				Me.Hide()
 				Exit Function
 			End Try
@@ -135,7 +139,22 @@ Public Class frmDownload
 			If (FileNames(1).ToString = "*") Then
 				' Only the first entry is checked. A "*" there downloads the whole source folder,
 				' the other names are ignored and the per-file loop is skipped.
-				cFTP.DownloadFolder(SourceFolder, DestFolder, False)
+				Try
+					If Not cFTP.DownloadFolder(SourceFolder, DestFolder, False) Then FTPError = True
+				Catch ex As Exception
+					Try
+						cFTP.CloseConnection()
+					Catch
+					End Try
+					FTPErrorMessage = ex.Message
+					Globals.modGlobals.cLog.LogEvent(FTPErrorMessage)
+					RaiseEvent FTPErrorMsg(FTPErrorMessage)
+					If Not Silent Then
+						MsgBox("Download failed: " & SourceFolder & " (" & FTPErrorMessage & ")")
+					End If
+					RaiseEvent FTPFinished()
+					Return False
+				End Try
 				blnWildCard = True
 			End If
 		End If
@@ -165,7 +184,7 @@ Public Class frmDownload
 				Globals.modGlobals.cLog.AddAction("Downloading " & strFilename & " from " & cSite.Address)
 
 				Try
-					cFTP.DownloadFile(Globals.modGlobals.cFile.FileOnly(strFilename), strFilename)
+					If Not cFTP.DownloadFile(Globals.modGlobals.cFile.FileOnly(strFilename), strFilename) Then FTPError = True
 				Catch ex As Exception
 					Try
 						cFTP.CloseConnection()
