@@ -55,7 +55,7 @@ Public Class frmFileSelect
         ' several files.
         OpenFileDlg.Multiselect = True
         OpenFileDlg.InitialDirectory = mvarDefaultPath
-        OpenFileDlg.Title = Prompt
+        WindowTitle = Prompt
         DisplayOpenDialog()
         If Not Cancelled Then
             For Each fName In OpenFileDlg.FileNames
@@ -136,7 +136,7 @@ Public Class frmFileSelect
         DisplaySaveDialog()
         If Not Cancelled Then
             If ForbidExisting Then
-                If cFile.FileExists(OutputFile) Then
+                If cFile.FileExists(PathPlusFilename) Then
                     MsgBox("You cannot overwrite an existing file. Please try again.")
                     ' Repeats until the user cancels or picks a name that passes the check.
                     GetOutputFile(Title, DefaultFile)
@@ -188,9 +188,9 @@ Public Class frmFileSelect
     Private Sub DisplaySaveDialog()
         Try
 
-            ' This runs after GetOutputFile has set FileName, so a non-empty DefaultFilename
-            ' replaces the DefaultFile argument.
-            If DefaultFilename <> "" Then SaveFileDlg.FileName = cFile.FileOnly(DefaultFilename)
+            ' This runs after GetOutputFile has set FileName. Only a name taken from
+            ' DefaultFilename is cut down to the file part.
+            If DefaultFilename <> "" AndAlso SaveFileDlg.FileName = DefaultFilename Then SaveFileDlg.FileName = cFile.FileOnly(DefaultFilename)
             SaveFileDlg.InitialDirectory = mvarDefaultPath
             SaveFileDlg.Title = WindowTitle
             If SaveFileDlg.ShowDialog() = DialogResult.Cancel Then
