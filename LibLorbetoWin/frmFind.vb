@@ -138,9 +138,9 @@ Partial Public Class frmFind
                 ' this to handle nested replaces that may result in infinite replacement loops
                 ' if whole word turned on...not applicable. Only do this check if wholeword is NOT set
                 If FindOptions.WholeWord = False Then
-                    If FindOptions.Sensitive = True And modGlobals.cText.CountStringInString(FindOptions.EnteredSearchString, FindOptions.ReplaceWith, LibLorbeto.Compat.CompatStd.CompareMethod.vbTextCompare) > 0 Then
+                    If FindOptions.Sensitive = True And modGlobals.cText.CountStringInString(FindOptions.EnteredSearchString, FindOptions.ReplaceWith, LibLorbeto.Compat.CompatStd.CompareMethod.vbBinaryCompare) > 0 Then
                         CheckOne = True
-                    ElseIf FindOptions.Sensitive = False And modGlobals.cText.CountStringInString(FindOptions.EnteredSearchString, FindOptions.ReplaceWith, LibLorbeto.Compat.CompatStd.CompareMethod.vbBinaryCompare) > 0 Then
+                    ElseIf FindOptions.Sensitive = False And modGlobals.cText.CountStringInString(FindOptions.EnteredSearchString, FindOptions.ReplaceWith, LibLorbeto.Compat.CompatStd.CompareMethod.vbTextCompare) > 0 Then
                         CheckOne = True
                     End If
                     If CheckOne Then
@@ -244,7 +244,9 @@ Partial Public Class frmFind
 
             UpdateFindStrings()
             ' Record find text in combo box
-            cmbFind.Items.Add(cmbFind.Text)
+            If cmbFind.FindStringExact(cmbFind.Text) < 0 Then
+                cmbFind.Items.Add(cmbFind.Text)
+            End If
             ClearSpares()
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -274,7 +276,9 @@ Partial Public Class frmFind
 
             UpdateFindStrings()
             ' Record find text in combo box
-            cmbFind.Items.Add(cmbFind.Text)
+            If cmbFind.FindStringExact(cmbFind.Text) < 0 Then
+                cmbFind.Items.Add(cmbFind.Text)
+            End If
             ClearSpares()
         Catch ex As Exception
             MsgBox(ex.Message)
