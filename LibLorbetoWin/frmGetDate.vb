@@ -133,9 +133,13 @@ Friend Class frmGetDate
     Private Function DateApproved() As Boolean
         Try
             ' Empty or non-numeric text makes CInt throw, which is reported as "Invalid Date".
-            ' DateSerial rolls an out-of-range day or month forward instead of failing: day 31,
-            ' month 2, year 2023 gives 3 March 2023.
-            mvarEnteredDate = DateSerial(CInt(TxtYear.Text), CInt(TxtMonth.Text), CInt(txtDay.Text))
+            ' DateSerial rolls an out-of-range day or month forward, so a result whose day or
+            ' month differs from the entry is rejected as "Invalid Date".
+            Dim Candidate As Date = DateSerial(CInt(TxtYear.Text), CInt(TxtMonth.Text), CInt(txtDay.Text))
+            If Candidate.Month <> CInt(TxtMonth.Text) OrElse Candidate.Day <> CInt(txtDay.Text) Then
+                Throw New ArgumentOutOfRangeException("Invalid Date")
+            End If
+            mvarEnteredDate = Candidate
             Return True
         Catch ex As Exception
             MsgBox("Invalid Date")
@@ -342,11 +346,7 @@ Friend Class frmGetDate
 
             txtDay.Text = Format(mvarEnteredDate.Day, "00")
             TxtMonth.Text = Format(mvarEnteredDate.Month, "00")
-            If mvarEnteredDate.Year < 999 Then
-                TxtYear.Text = mvarEnteredDate.Year.ToString
-            Else
-                TxtYear.Text = Format(mvarEnteredDate.Year, "0000")
-            End If
+            TxtYear.Text = Format(mvarEnteredDate.Year, "0000")
 
         Catch ex As Exception
             cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
