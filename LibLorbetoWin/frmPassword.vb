@@ -16,19 +16,20 @@ Public Class clsPassword
         ' Cancelled and Remember then keep the caller's values.
         GetPassword = ""
         Try
-            Dim cPassword As frmPassword = New frmPassword(AllowRemember, Prompt)
-            cPassword.lblPrompt.Text = Prompt
-            cPassword.txtPW.Text = DefaultPW
-            ' OK and Cancel end the dialog through DialogResult. The form stays undisposed, so
-            ' txtPW and the flags are readable below.
-            cPassword.ShowDialog()
+            Using cPassword As frmPassword = New frmPassword(AllowRemember, Prompt)
+                cPassword.lblPrompt.Text = Prompt
+                cPassword.txtPW.Text = DefaultPW
+                ' OK and Cancel end the dialog through DialogResult. The form is disposed only at
+                ' End Using, so txtPW and the flags are readable below.
+                cPassword.ShowDialog()
 
-            Cancelled = cPassword.Cancelled
-            ' Remember is left untouched on cancel, so the caller's value stays.
-            If Not Cancelled Then
-                GetPassword = cPassword.txtPW.Text
-                Remember = cPassword.Remember
-            End If
+                Cancelled = cPassword.Cancelled
+                ' Remember is left untouched on cancel, so the caller's value stays.
+                If Not Cancelled Then
+                    GetPassword = cPassword.txtPW.Text
+                    Remember = cPassword.Remember
+                End If
+            End Using
 
         Catch ex As Exception
             cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
