@@ -23,10 +23,12 @@ Public Class frmSplash
         Catch ex As Exception
         End Try
         Call SetupForm()
-        lblAbout.Visible = False
-        lblApp.Visible = False
-        lblCopyright.Visible = False
-        lblStatus.Visible = False
+        If PicOnly Then
+            lblAbout.Visible = False
+            lblApp.Visible = False
+            lblCopyright.Visible = False
+            lblStatus.Visible = False
+        End If
         Call ResumeLayout()
     End Sub
 
