@@ -143,7 +143,7 @@ Partial Class frmSubstitutions
         'cmdImport
         '
         Me.cmdImport.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cmdImport.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.cmdImport.DialogResult = System.Windows.Forms.DialogResult.None
         Me.cmdImport.Location = New System.Drawing.Point(297, 386)
         Me.cmdImport.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.cmdImport.Name = "cmdImport"
@@ -156,7 +156,7 @@ Partial Class frmSubstitutions
         'cmdExport
         '
         Me.cmdExport.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cmdExport.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.cmdExport.DialogResult = System.Windows.Forms.DialogResult.None
         Me.cmdExport.Location = New System.Drawing.Point(170, 386)
         Me.cmdExport.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.cmdExport.Name = "cmdExport"
