@@ -109,7 +109,16 @@ Public Class frmSubstitutions
         With New frmSubstitute
             .txtLookfor.Text = li.Text
             .txtReplaceWith.Text = li.SubItems(1).Text
-            .ShowDialog()
+            If .ShowDialog = DialogResult.OK Then
+                For Each subpair As clsWordPair In colSubstitutes
+                    If subpair.OriginalWord = li.Text Then
+                        subpair.OriginalWord = .txtLookfor.Text
+                        subpair.NewWord = .txtReplaceWith.Text
+                        Exit For
+                    End If
+                Next
+                FillList()
+            End If
         End With
     End Sub
 
