@@ -30,8 +30,8 @@ Friend Class frmUpload
 
     Public Function DoUpload(ByVal SiteName As String, ByVal DestFolder As String, ByVal FilesWithPaths As clsCollection(Of String), ByVal AsciiUpload As Boolean, ByVal Silent As Boolean) As Boolean
         'Does the actual upload, obtaining site details from the sites module
+        Dim cFTP As clsFTPFluent = Nothing
         Try
-            Dim cFTP As clsFTPFluent
             Dim bUseSSL As Boolean
             Dim cSite As FTPUpload.clsSite
             Dim FilesForUpload As Collection(Of FileInfo)
@@ -65,6 +65,7 @@ Friend Class frmUpload
             ' Errors go to a message box, or to FTPErrorMsg when Silent.
             If cSite.Address = "" Or cSite.Login = "" Or cSite.Password = "" Then
                 FTPErrorMessage = "Site details incomplete - " & SiteName & " - upload failed."
+                FTPError = True
                 Globals.cLog.LogEvent(FTPErrorMessage)
                 If Not Silent Then
                     MsgBox(FTPErrorMessage, MsgBoxStyle.ApplicationModal)
@@ -83,6 +84,7 @@ Friend Class frmUpload
                 If Not cFTP.OpenConnection(cSite.Address, cSite.Port, cSite.Login, cSite.Password, bUseSSL) Then
                     'unable to connect
                     If Silent Then
+                        FTPErrorMessage = "Could not connect to " & cSite.Address
                         RaiseEvent FTPErrorMsg(FTPErrorMessage)
                         Me.Hide()
                         ' These early exits hide the form and return False without raising
@@ -91,7 +93,7 @@ Friend Class frmUpload
                     Else
                         If MsgBox("Could not connect to " & cSite.Address & " (" & FTPErrorMessage & ")", MsgBoxStyle.RetryCancel) = MsgBoxResult.Retry Then
                             Try
-                                cFTP.OpenConnection(cSite.Address, cSite.Port, cSite.Login, cSite.Password, bUseSSL)
+                                If Not cFTP.OpenConnection(cSite.Address, cSite.Port, cSite.Login, cSite.Password, bUseSSL) Then Throw New Exception("connection not opened")
                             Catch eRepeatConnect As Exception
                                 FTPErrorMessage = eRepeatConnect.Message
                                 Globals.cLog.LogEvent(FTPErrorMessage)
@@ -117,6 +119,10 @@ Friend Class frmUpload
                         Else
                             MsgBox("Could not change directory to " & DestFolder & " (" & FTPErrorMessage & ")", MsgBoxStyle.ApplicationModal)
                         End If
+                        Try
+                            cFTP.CloseConnection()
+                        Catch exClose As Exception
+                        End Try
                         Me.Hide()
                         Exit Function
                     End Try
@@ -132,6 +138,7 @@ Friend Class frmUpload
                     If Not Silent Then
                         MsgBox("Error uploading one or more files.", MsgBoxStyle.ApplicationModal)
                     End If
+                    FTPError = True
                 End If
             End If
             ' Errors here are ignored so that ClearForm and FTPFinished still run.
@@ -149,6 +156,12 @@ Friend Class frmUpload
             DoUpload = Not FTPError
             RaiseEvent FTPFinished()
         Catch ex As Exception
+            If cFTP IsNot Nothing Then
+                Try
+                    cFTP.CloseConnection()
+                Catch exClose As Exception
+                End Try
+            End If
             RaiseEvent FTPErrorMsg(ex.Message)
             Me.Hide()
             DoUpload = False
