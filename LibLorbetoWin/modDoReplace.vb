@@ -24,7 +24,7 @@ Public Module modDoReplace
                         txtMain.SelectedText = Options.ReplaceWith
                         txtMain.AddInsertedItem(cFind.LastMatchLocation, Options.ReplaceWith)
                         Return True
-                    ElseIf txtMain.SelectedText.ToLower = cFind.MatchValue.ToLower Then
+                    ElseIf Not Options.Sensitive AndAlso txtMain.SelectedText.ToLower = cFind.MatchValue.ToLower Then
                         ' We are holding the selected text, and we know there is a match value,
                         ' so if it is not sensitive simply replace that selected text with replacement text.
                         txtMain.AddDeletedItem(cFind.LastMatchLocation, cFind.MatchValue)
