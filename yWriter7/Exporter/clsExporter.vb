@@ -185,7 +185,7 @@ Public Class clsExporter
                     For Each SceneOrInclude In InputPart.Content
                         If SceneOrInclude.IsContent Then
 
-                            If Not SceneOrInclude.Content.IsContentFor(ProjectRecord.RequestedExportType) Then
+                            If SceneOrInclude.Content.IsContentFor(ProjectRecord.RequestedExportType) Then
                                 If SceneOrInclude.Content.EffectiveAppendToPrevious AndAlso OutputRecords.Count > 0 Then
                                     Dim PrevRecord = OutputRecords(OutputRecords.Count - 1)
                                     If PrevRecord.SourceProjectRecord.SourceProjectPath.Equals(InputPart.SourceProjectRecord.SourceProjectPath, StringComparison.OrdinalIgnoreCase) AndAlso PrevRecord.SourceChapter.ID = InputPart.SourceChapter.ID Then
@@ -449,7 +449,7 @@ Public Class clsExporter
 
                         Case eGenerateType.markup
 
-                            strContent = ResolveImagePaths(strContent, Content.CurrentType, Content.SourceProjectRecord.ProjectExportFolder)
+                            strContent = ResolveImagePaths(strContent, Content.CurrentType, Content.SourceProjectRecord.ProjectLatexFolder)
 
                             ' Single-quote handling comes from the recipe's LaTeX settings for
                             ' this exporter's project, even when the content came from an included
