@@ -139,7 +139,7 @@ Public Class clsIncludes
                 ' text between the first space and the first "=". A failing check drops the whole
                 ' directive from the output.
                 If PassesIncludeTags(colActiveTags, Tags) Then
-                    Dim NextLine As String = IncludeLine.Replace(Tags, "")
+                    Dim NextLine As String = IncludeLine.Remove(IncludeLine.IndexOf(Tags, IncludeLine.IndexOf(" "c), StringComparison.Ordinal), Tags.Length)
                     ' Example: "[includeif Hero,!Draft=Intro.txt]" loses "Hero,!Draft" and becomes
                     ' "[include=Intro.txt]". The resolved path is discarded because no cycle
                     ' tracking applies here.
