@@ -72,7 +72,7 @@ Module modSubs
         ' Zero or negative means no scene, so nothing is removed.
         If ScID <= 0 Then Exit Sub
 
-        Dim IDs(L.SelectedItems.Count()) As Integer
+        Dim IDs(L.SelectedItems.Count() - 1) As Integer
         Dim i As Integer = 0
         Dim cScene As clsScene = cProject.SceneByID(ScID)
         Dim ThisSelection As clsRow
@@ -262,7 +262,9 @@ Module modSubs
 
         Try
             ' Cleared first, so an empty name or a missing file leaves no image showing.
+            Dim OldImage As Image = Image2.Image
             Image2.Image = Nothing
+            If OldImage IsNot Nothing Then OldImage.Dispose()
             If cFile.FileOnly(Filename) = "" Then Exit Sub
 
             ' Only the file name is kept, because images are always read from the project's images
