@@ -184,9 +184,9 @@ Public Class clsCreateLatex
                 Markup = ConvertMarkupFormatting(Markup, "[r]", "[/r]", "\begin{flushright}", "\end{flushright}")
                 Markup = ConvertMarkupFormatting(Markup, "[c]", "[/c]", "\begin{center}", "\end{center}")
             End If
-            Markup = CleanFormatting(Markup, LatexSingleQuotes)
+            Markup = RestoreInlineTex(Markup)
 
-            Return RestoreInlineTex(Markup)
+            Return CleanFormatting(Markup, LatexSingleQuotes)
 
         Catch ex As Exception
             cLog.AddAction(ex, MethodBase.GetCurrentMethod)
