@@ -148,8 +148,9 @@ Public Class clsRunExport
                         Dim cssContents As String = My.Resources.CSSEbook
                         Exporter.ExportFileWithPath = Path.Combine(P.MakeEbookExportPath, FileName)
                         Exporter.ExportEpub(Recipe, cssContents)
-                        ' HasErrors is reset only when the check actually runs. With the check
-                        ' turned off, it keeps its value from an earlier run on this instance.
+                        ' HasErrors is reset before the check, so with the check turned off it
+                        ' does not keep its value from an earlier run on this instance.
+                        mvarHasErrors = False
                         EpubCheck(Path.Combine(P.MakeEbookExportPath, FileName))
 
                         ' The follow-up program and the display step run only when the check
