@@ -155,6 +155,8 @@ Friend Class frmBackupViewer
 
         Next
 
+        objRTF.Dispose()
+
     End Sub
 
     Private Sub AddZippedFiles(BackupPath As String, strFilter As String)
@@ -200,6 +202,8 @@ Friend Class frmBackupViewer
             If strRTFText.IndexOf(strFilter, 0, StringComparison.CurrentCultureIgnoreCase) >= 0 Then AddToList(strZippedFile, "*" & BackupPath)
 
         Next
+
+        objRTF.Dispose()
 
     End Sub
 
