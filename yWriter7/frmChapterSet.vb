@@ -227,8 +227,13 @@ Public Class frmChapterSet
         ' Guards against this handler running again while it saves and reloads.
         SuppressUpdate = True
         Try
-            SaveSet()
+            If cProject.colChapterSets.ContainsKey(LoadedChidName.Trim) Then
+                cProject.ChapterSet(LoadedChidName.Trim) = New clsChIDSet(LoadedChidName.Trim, GenerateChIDs)
+                cProject.RequestSave()
+            End If
+            lblPending.Visible = False
             LoadedChidName = cmbChapterSet.Text
+            Me.Text = LoadedChidName.Trim
             If cProject.colChapterSets.ContainsKey(LoadedChidName) Then
                 colExpIDs = cProject.SelectedChapterIDsInOrder(cProject.ChapterSet(LoadedChidName).ReadOnlyChidList, False)
                 FillLists()
