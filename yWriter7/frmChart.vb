@@ -41,7 +41,7 @@ Friend Class frmChart
         Dim Y1 As Single = 0.0
         Dim X2 As Single = 0.0
         Dim X1 As Single = 0.0
-        Dim ChartPen As Pen
+        Dim ChartPen As Pen = Nothing
         Dim ChartSceneCount As Integer
         Dim Chapter As LibYW7.clsChapter
         Dim Scene As LibYW7.clsScene
@@ -70,7 +70,9 @@ Friend Class frmChart
             YFactor = (PicChart.Height - 10) / 10
 
             'Font
-            PicChart.Font = New Font("Arial", 6)
+            If Not (PicChart.Font.Name = "Arial" AndAlso PicChart.Font.Size = 6) Then
+                PicChart.Font = New Font("Arial", 6)
+            End If
 
             'Chapters, Scenes - all used
             For Each Chapter In LibYW7.modFilteredScenesChapters.AllChaptersUsedNoInfoType(cProject)
@@ -87,8 +89,8 @@ Friend Class frmChart
                         X2 = 5 + XFactor * ChartSceneCount
                         Y2 = PicChart.Height - 10 - YFactor * Scene.Field(FieldIndex)
 
-                        ' Zero means no previous point, so the first segment has zero length.
-                        If Y1 = 0 Then Y1 = Y2
+                        ' An X of zero means no previous point, so the first segment has zero length.
+                        If X1 = 0 Then Y1 = Y2
                         If X1 = 0 Then X1 = X2
 
                         G.DrawLine(ChartPen, X1, Y1, X2, Y2)
@@ -99,6 +101,8 @@ Friend Class frmChart
                 G.DrawLine(ChartPen, X2, PicChart.Height - 10 + 1, X2, PicChart.Height - 10 + 3)
             Next Chapter
         Catch ex As Exception
+        Finally
+            If ChartPen IsNot Nothing Then ChartPen.Dispose()
         End Try
     End Sub
 #End Region
@@ -135,7 +139,9 @@ Friend Class frmChart
             End If
 
             'Show
+            Dim OldImage As Image = PicChart.Image
             PicChart.Image = Picture
+            If OldImage IsNot Nothing Then OldImage.Dispose()
 
             'Release
             G.Dispose()
