@@ -348,9 +348,9 @@ Public Class frmEbookRecipe
 
     Private Sub ListBoxTags_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListActiveTags.KeyUp
         If e.KeyCode = Keys.Delete Then
-            ' This only clears the selection. A tag leaves the filter by being dragged onto the
-            ' All Tags list.
-            ListActiveTags.SelectedItems.Clear()
+            For i As Integer = ListActiveTags.SelectedIndices.Count - 1 To 0 Step -1
+                ListActiveTags.Items.RemoveAt(ListActiveTags.SelectedIndices(i))
+            Next
         End If
     End Sub
 
@@ -461,7 +461,7 @@ Public Class frmEbookRecipe
         'Export Ebook Recipe
         Try
             ' The export goes ahead only if saving succeeded. Exceptions in this block are
-            ' swallowed without a message.
+            ' logged and reported with a message.
             If SaveCurrent() = True Then
 
                 ' The file is named after the trimmed book title, not the recipe name.
@@ -477,6 +477,8 @@ Public Class frmEbookRecipe
                 End If
             End If
         Catch ex As Exception
+            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            MsgBox("Unable to export this recipe: " & ex.Message)
         End Try
 
     End Sub
@@ -495,8 +497,8 @@ Public Class frmEbookRecipe
                 Dim XML As String = cFile.ReadUnicodeForcedF(selectedFile)
                 If updatedEbookRecipe.CreateFromXML(XML) Then
                     ' The suffixes stop the import from replacing a recipe that has the same name.
-                    updatedEbookRecipe.Key &= " (imp)"
                     updatedEbookRecipe.RecipeTitle &= " (imported)"
+                    updatedEbookRecipe.Key = updatedEbookRecipe.RecipeTitle
 
                     cProjectLocal.cEbookRecipes.Add(updatedEbookRecipe, "")
                     ' The form now shows the imported recipe, but CurrentRecipeName still holds
