@@ -227,8 +227,9 @@ Public Class frmEditBookDetails
             'Use the form name
             Filename = cFile.RemoveIllegalChars(Filename)
             If (Filename.Length > 0) Then
-                If (cProject.cEbookRecipes.Contains(Filename)) Then
-                    cProject.cEbookRecipes.Remove(Filename)
+                If (cProject.cEpubRecipes.Contains(Filename)) Then
+                    cProject.cEpubRecipes.Remove(Filename)
+                    cProject.RequestSave()
                 End If
                 Me.Close()
             End If
