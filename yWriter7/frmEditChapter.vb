@@ -232,7 +232,7 @@ Friend Class frmEditChapter
     End Sub
 
     Private Sub txtTitle_Enter(eventSender As Object, eventArgs As EventArgs) Handles txtTitle.Enter, txtLatexTitle.Enter
-        txtTitle.SelectAll()
+        DirectCast(eventSender, System.Windows.Forms.TextBox).SelectAll()
     End Sub
 
     Private Sub FillSceneSummary()
