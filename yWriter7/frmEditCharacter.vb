@@ -52,11 +52,15 @@ Friend Class frmEditCharacter
     End Sub
 
     ''' <summary>
-    ''' FormToData logs and swallows its own errors, so the dialog still returns OK even if saving
-    ''' failed.
+    ''' FormToData logs and rethrows its errors, so the dialog stays open and does not return OK
+    ''' if saving failed.
     ''' </summary>
     Private Sub cmdSave_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdSave.Click
-        FormToData(CurrentChar)
+        Try
+            FormToData(CurrentChar)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
@@ -161,6 +165,7 @@ Friend Class frmEditCharacter
             cSettingsW.StoreWindowSettings("EditChar", Me)
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            Throw
         End Try
     End Sub
 
@@ -169,7 +174,9 @@ Friend Class frmEditCharacter
     ''' saves it.
     ''' </summary>
     Private Sub cmdClearPic_Click(sender As Object, e As EventArgs) Handles cmdClearPic.Click
+        Dim OldImage As Image = Image2.Image
         Image2.Image = Nothing
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         txtImageFile.Text = ""
     End Sub
 
