@@ -10,6 +10,8 @@ Public Class frmEditGlobalRecords
     Private SuppressChange As Boolean = True
 
     Private ShowWhat As eRecord_Static
+    Private ShownA As clsGlobalRecord
+    Private ShownB As clsGlobalRecord
 
     Private Sub frmEditGlobalRecords_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LibLorbetoWin.Globals.modGlobals.StandardFormSetup(Me, "GlobalRecords", LibLorbetoWin.Globals.modGlobals.CurrentTheme)
@@ -64,15 +66,18 @@ Public Class frmEditGlobalRecords
         cGC = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
         If IsNothing(cGC) Then Exit Sub
 
-        ' On a duplicate the combo keeps the new selection, but the B panel still shows the
-        ' previous record.
+        ' On a duplicate the combo goes back to the record the B panel still shows.
         If cGC.Equals(cmbRecordA.SelectedItem) Then
             MsgBox("You can't select the same record on both sides", MsgBoxStyle.OkOnly)
+            SuppressChange = True
+            cmbRecordB.SelectedIndex = cmbRecordB.Items.IndexOf(ShownB)
+            SuppressChange = False
             Exit Sub
         End If
         DataBToForm(cGC)
     End Sub
     Private Sub DataBToForm(cGC As clsGlobalRecord)
+        ShownB = cGC
         lblAKAB.Text = cGC.AKA
         lblFullNameB.Text = cGC.FullTitle
         lblNameB.Text = cGC.ShortName
@@ -93,11 +98,15 @@ Public Class frmEditGlobalRecords
 
         If cGC.Equals(cmbRecordB.SelectedItem) Then
             MsgBox("You can't select the same record on both sides", MsgBoxStyle.OkOnly)
+            SuppressChange = True
+            cmbRecordA.SelectedIndex = cmbRecordA.Items.IndexOf(ShownA)
+            SuppressChange = False
             Exit Sub
         End If
         DataAToForm(cGC)
     End Sub
     Private Sub DataAToForm(cGC As clsGlobalRecord)
+        ShownA = cGC
         lblAKAA.Text = cGC.AKA
         lblFullNameA.Text = cGC.FullTitle
         lblNameA.Text = cGC.ShortName
