@@ -73,8 +73,14 @@ Public Class frmEditLatexBookStyle
     End Sub
 
     Public Sub DataToForm(Key As String)
-        cmbLatexBookStyles.Text = Key
-        Call FillCombo()
+        Dim bWasSuppressed As Boolean = SuppressChange
+        SuppressChange = True
+        Try
+            cmbLatexBookStyles.Text = Key
+            Call FillCombo()
+        Finally
+            SuppressChange = bWasSuppressed
+        End Try
         Dim oNew As clsLatexBookStyle
         oNew = cBookStyles.ByKey(Key)
         ' An unknown name shows a new style's values rather than keeping the previous style's
