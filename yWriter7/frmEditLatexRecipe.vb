@@ -34,6 +34,7 @@ Public Class frmEditLatexRecipe
             Next
             cmbLatexSceneDivider.Text = cProject.LatexSceneDivider
             cBookSizes.Load(LATEXBOOKSIZES_FILE)
+            cmbBookSize.Items.Clear()
             For Each bookSize In cBookSizes
                 cmbBookSize.Items.Add(bookSize.Key)
             Next
@@ -41,6 +42,7 @@ Public Class frmEditLatexRecipe
             ' selected.
             cmbBookSize.Text = Record.BookSizeKey
             cBookStyles.Load(LATEXBOOKSTYLES_FILE)
+            cmbBookStyle.Items.Clear()
             For Each style In cBookStyles
                 cmbBookStyle.Items.Add(style.Key)
             Next
@@ -57,12 +59,13 @@ Public Class frmEditLatexRecipe
                 chkNoLatexAuthor.Checked = Record.LatexSuppressAuthorAndTitle(cProject)
                 txtLatexFileOverride.Text = Record.LatexHeaderFile_Legacy
             Else
-                Record.OverrideProjectDefaults = False
+                optDefaults.Checked = True
             End If
 
             DataToForm = True
         Catch ex As Exception
-            ' Any failure while loading is reported only through the False result.
+            ' Any failure while loading is logged and reported through the False result.
+            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
             DataToForm = False
         End Try
     End Function
@@ -233,7 +236,8 @@ Public Class frmEditLatexRecipe
                 End If
             End If
         Catch ex As Exception
-
+            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -249,7 +253,7 @@ Public Class frmEditLatexRecipe
             If cTempRecipe.ConvertFromFile_Legacy(fn) Then
                 ' The imported recipe is stored in the project before its values are shown.
                 cProject.cLatexRecipes.Add(cTempRecipe, "")
-                DataToForm(cTempRecipe)
+                If Not DataToForm(cTempRecipe) Then MsgBox("Unable to show the values imported from " & fn)
             Else
                 MsgBox("Unable to import from " & fn)
             End If
