@@ -214,6 +214,8 @@ Public Class frmEditPreset
         End If
     End Sub
     Private Sub FillLatexRecipes()
+        ' Keeps the current LaTeX recipe so it can be reselected after the refill.
+        If cmbLatexRecipes.Text <> "" Then LatexExporterName = cmbLatexRecipes.Text
         FillLatexRecipeCombo(cProject, cmbLatexRecipes)
         If LatexExporterName <> "" Then
             SetRecipeIndex(LatexExporterName, cmbLatexRecipes)
