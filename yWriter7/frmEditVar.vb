@@ -385,7 +385,14 @@ Public Class frmEditVar
     End Sub
 
     Private Sub cmdRemoveSwitch_Click(sender As Object, e As EventArgs) Handles cmdRemoveSwitch.Click
-        Me.ListSwitches.SelectedItems.Clear()
+        Dim cVar As clsVar = TryCast(ListVar.SelectedItem, clsVar)
+        For i As Integer = Me.ListSwitches.SelectedItems.Count - 1 To 0 Step -1
+            Dim lvi As ListViewItem = Me.ListSwitches.SelectedItems(i)
+            If cVar IsNot Nothing AndAlso cVar.colReplacements.Contains(lvi.Text) Then
+                cVar.colReplacements.Remove(lvi.Text)
+            End If
+            lvi.Remove()
+        Next
     End Sub
 
 
