@@ -182,8 +182,9 @@ Partial Friend Class frmEditor
 #End Region
 
     Private Sub ConfigurePronunciationsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConfigurePronunciationsToolStripMenuItem.Click
-        Dim f = New frmLex(cDict, DATAPATH, "YW7Pron.txt")
-        f.ShowDialog()
+        Using f = New frmLex(cDict, DATAPATH, "YW7Pron.txt")
+            f.ShowDialog()
+        End Using
     End Sub
 
     Private Sub cmdStore_Click(sender As Object, e As EventArgs) Handles cmdStore.Click
@@ -547,6 +548,8 @@ Partial Friend Class frmEditor
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            EditorOptions.Dispose()
         End Try
     End Sub
 
