@@ -445,7 +445,7 @@ Partial Class frmEditor
                         'fail
                         cLog.AddAction("Scene split - error adding scene to the chapter")
                         MsgBox("Error adding new scene to the chapter. I will halt the split and put all the content back into the first scene.")
-                        txtMain.Rtf = TextBefore
+                        txtMain.Rtf = MarkupToEditorRTF(TextBefore)
                         Exit For
                     End If
 
