@@ -71,12 +71,13 @@ Partial Friend Class frmEditor
                 ThisScene = cProject.SceneByID(LocalScID)
                 FormToData(ThisScene)
             End If
+        Catch ex As Exception
+            cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
+        Finally
             If Not EditorDone Then
                 StartBackupTimer()
                 StartWCTimer()
             End If
-        Catch ex As Exception
-            cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
@@ -144,7 +145,7 @@ Partial Friend Class frmEditor
     End Sub
     Private Sub txtMain_Mouseclick(sender As Object, e As EventArgs) Handles txtMain.MouseClick
         CapPrePreChar = ""
-        CapPPChar = ""
+        CapPreChar = ""
     End Sub
     Private Sub txtMain_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtMain.KeyPress
         If modVariables.CapitaliseFirst = True Then
@@ -171,6 +172,9 @@ Partial Friend Class frmEditor
             Exit Sub
         End If
         If txtMain.SelectedText.Length = 0 Then
+            If FullScreenEditorWithMarginsToolStripMenuItem.Checked Or FullScreenEditorToolStripMenu.Checked Then
+                Me.TopMost = True
+            End If
             Exit Sub
         End If
 
@@ -189,7 +193,7 @@ Partial Friend Class frmEditor
                             If Item.Title = Temp Or cProject.AKAContains(Item.AKAArray, Temp) Then
                                 ' Yep, got a name match
                                 modEditItem.EditItem(cProject, Item.ID, 0)
-                                Exit Sub
+                                Exit Try
                             End If
                         Next
                     End If
@@ -203,7 +207,7 @@ Partial Friend Class frmEditor
                             If Loc.Title = Temp Or cProject.AKAContains(Loc.AKAArray, Temp) Then
                                 ' Yep, got a name match
                                 modEditLocation.EditLocation(cProject, Loc.ID, 0)
-                                Exit Sub
+                                Exit Try
                             End If
                         Next
                     End If
@@ -220,7 +224,7 @@ Partial Friend Class frmEditor
                             If Character.Title = Temp Or Character.FullName = Temp Or cProject.AKAContains(Character.AKAArray, Temp) Then
                                 ' Yep, got one
                                 modEditChar.EditChar(cProject, Character.ID, 0)
-                                Exit Sub
+                                Exit Try
                             End If
                         Next
                     End If
@@ -279,7 +283,7 @@ Partial Friend Class frmEditor
         Return False
     End Function
     Private Sub txtMain_KeyDown(eventSender As Object, eventArgs As KeyEventArgs) Handles txtMain.KeyDown
-        If UseRightControl = False And (eventArgs.KeyData And Keys.RControlKey) Then
+        If UseRightControl = False And eventArgs.KeyCode = Keys.RControlKey Then
             Exit Sub
         End If
 
@@ -419,11 +423,11 @@ Partial Friend Class frmEditor
     Private Sub txtMain_KeyUp(eventSender As Object, eventArgs As KeyEventArgs) Handles txtMain.KeyUp
         ' This is for find on the fly only. Don't care about keyup events related to formatting, etc
 
-        If UseRightControl = False And (eventArgs.KeyData And Keys.RControlKey) = True Then
+        If UseRightControl = False And eventArgs.KeyCode = Keys.RControlKey Then
             Exit Sub
         End If
 
-        If UseRightControl = False And (eventArgs.KeyData And Keys.RMenu) = True Then
+        If UseRightControl = False And eventArgs.KeyCode = Keys.RMenu Then
             Exit Sub
         End If
 
