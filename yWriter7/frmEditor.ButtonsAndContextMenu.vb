@@ -232,6 +232,7 @@ Partial Friend Class frmEditor
             Else
                 'Empty list
                 tsmEditListItem.Enabled = False
+                ctxCopyObjects.Enabled = False
             End If
 
             If Clipboard.ContainsText Then
@@ -595,7 +596,7 @@ Partial Friend Class frmEditor
             cFill.FillAll(cProject, eRecord.Locationlist, ListLocAll)
             HighlightCharLocItems()
         Catch ex As Exception
-
+            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -715,10 +716,20 @@ Partial Friend Class frmEditor
         'using the tabs, and we need to be able to choose a thing to write about
         Try
             cFill.FillAll(cProject, eRecord.Charlist, ListCharAll, False)
+        Catch ex As Exception
+            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+        End Try
+
+        Try
             cFill.FillAll(cProject, eRecord.Locationlist, ListLocAll)
+        Catch ex As Exception
+            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+        End Try
+
+        Try
             cFill.FillAll(cProject, eRecord.Itemlist, ListItemsAll)
         Catch ex As Exception
-
+            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -734,12 +745,20 @@ Partial Friend Class frmEditor
             Else
                 DisplayCharacter(-1)
             End If
+        Catch ex As Exception
+            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+        End Try
 
+        Try
             cFill.FillPresent(cProject, eRecord.Locationlist, ScID, ListLocUsed)
+        Catch ex As Exception
+            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+        End Try
 
+        Try
             cFill.FillPresent(cProject, eRecord.Itemlist, ScID, ListItemsUsed)
         Catch ex As Exception
-
+            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
