@@ -120,7 +120,7 @@ Partial Friend Class frmEditor
             Dim mDate As Date
             Dim dInput As Date
             dInput = cProject.MRUSpecificDate
-            If dInput.Year = 0 Then
+            If dInput = Date.MinValue Then
                 dInput = Now
             End If
             mDate = cGetDate.GetDate("Date of scene", dInput)
@@ -564,9 +564,9 @@ Partial Friend Class frmEditor
                 chr.AKA = s
             Else
                 ' Aliases are a semicolon-separated list, e.g. "Bob" plus "Robert" gives
-                ' "Bob;Robert". Contains is a substring test, so a selection that appears inside
-                ' an existing alias, e.g. "Al" inside "Alice", is not added.
-                If Not chr.AKA.Contains(s) Then
+                ' "Bob;Robert". A selection is skipped only when it already matches a whole entry,
+                ' so "Al" is still added alongside "Alice".
+                If Not cProject.AKAContains(chr.AKAArray, s) Then
                     chr.AKA = chr.AKA & ";" & s
                 End If
             End If
