@@ -416,6 +416,7 @@ Partial Friend Class frmEditor
                 If txtMain.SelectionLength > 0 Then
                     theRtf = txtMain.SelectedRtf
                 Else
+                    txtMain.SelectAll()
                     theRtf = txtMain.Rtf
                 End If
                 Dim MU As String = cRTF.RTFToMarkup(theRtf)
