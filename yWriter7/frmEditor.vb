@@ -289,7 +289,7 @@ Partial Friend Class frmEditor
     End Sub
 
     Private Sub frmEditor_KeyDown(eventSender As Object, eventArgs As KeyEventArgs) Handles Me.KeyDown
-        If UseRightControl OrElse (eventArgs.KeyData And Keys.RControlKey) = 0 Then
+        If UseRightControl OrElse eventArgs.KeyCode <> Keys.RControlKey Then
             ' Every key that passes the right-Control filter updates the last-keypress time, not
             ' only text keys.
             LastKeypress = LibLorbeto.Compat.CompatStd.Now
