@@ -75,8 +75,8 @@ Friend Class frmEditorSettings
             optSameFile.Checked = True
         Else
             optSequential.Checked = True
-            txtFreq.Text = cSettings.sGet("SequentialFrequency", 5)
         End If
+        txtFreq.Text = cSettings.sGet("SequentialFrequency", 5)
         chkCreateTextToo.CheckState = IIf(cSettings.sGet("CreateTextToo", False), System.Windows.Forms.CheckState.Checked, System.Windows.Forms.CheckState.Unchecked)
         ' This default must match the one in cmdDefault_Click.
         txtPunctuationChar.Text = cSettings.sGet("PunctuationChars", "!,.:;{}[]\|~`@#$%^&*()_+-=<>?/¿¡‘’" & ChrW(&H97) & ChrW(&H96) & ChrW(&H202F))
