@@ -287,7 +287,7 @@ Public Class frmExportSetup
 
     Private Sub frmExportSetup_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         'Autosave preset before exiting
-        If Not SavePreset() Then
+        If cmbPreset.Text.Trim.Length > 0 AndAlso Not SavePreset() Then
             e.Cancel = True
             Return
         End If
@@ -372,7 +372,7 @@ Public Class frmExportSetup
             ' written into that preset first.
             If Not SavePreset() Then Throw New Exception("Could not save preset")
             Dim MyExportEngine As New clsRunExport
-            MyExportEngine.DoExport(cProject, FinalOutputType, PresetKey, True)
+            MyExportEngine.DoExport(cProject, FinalOutputType, LoadedPresetKey, True)
         Catch ex As Exception
             ' Exceptions go back to the calling button handler.
             Throw
@@ -731,7 +731,11 @@ Public Class frmExportSetup
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdExportToHtml.Click
 
-        NotifyExport(LibYW7.eFinalExportType.Html, LoadedPresetKey)
+        Try
+            NotifyExport(LibYW7.eFinalExportType.Html, LoadedPresetKey)
+        Catch ex As Exception
+            LibLorbetoWin.modShowError.LogAndShow(ex, Reflection.MethodBase.GetCurrentMethod)
+        End Try
 
     End Sub
 
@@ -770,8 +774,6 @@ Public Class frmExportSetup
                 Return False
             End If
 
-            FillPresetList()
-
             ' Ensure we are working with a preset where known. We'll be saving this on close.
             LoadedPresetKey = PresetKey.Trim
 
@@ -783,6 +785,8 @@ Public Class frmExportSetup
                 Preset.Name = LoadedPresetKey
                 cProject.cPresets.Add(Preset, LoadedPresetKey)
             End If
+
+            FillPresetList()
 
             Preset.UseChapterSet = chkChapters.Checked
             ' The chapter set key is only overwritten when chapters are on, so turning them off
@@ -980,21 +984,37 @@ Public Class frmExportSetup
 
     Private Sub cmdExportText_Click(sender As Object, e As EventArgs) Handles cmdExportText.Click
 
-        NotifyExport(LibYW7.eFinalExportType.Text, LoadedPresetKey)
+        Try
+            NotifyExport(LibYW7.eFinalExportType.Text, LoadedPresetKey)
+        Catch ex As Exception
+            LibLorbetoWin.modShowError.LogAndShow(ex, Reflection.MethodBase.GetCurrentMethod)
+        End Try
 
     End Sub
 
 
     Private Sub cmdExportRTF_Click(sender As Object, e As EventArgs) Handles cmdExportRTF.Click
-        NotifyExport(LibYW7.eFinalExportType.Rtf, LoadedPresetKey)
+        Try
+            NotifyExport(LibYW7.eFinalExportType.Rtf, LoadedPresetKey)
+        Catch ex As Exception
+            LibLorbetoWin.modShowError.LogAndShow(ex, Reflection.MethodBase.GetCurrentMethod)
+        End Try
     End Sub
 
     Private Sub cmdExportDocX_Click(sender As Object, e As EventArgs) Handles cmdExportDocX.Click
-        NotifyExport(LibYW7.eFinalExportType.Doc, LoadedPresetKey)
+        Try
+            NotifyExport(LibYW7.eFinalExportType.Doc, LoadedPresetKey)
+        Catch ex As Exception
+            LibLorbetoWin.modShowError.LogAndShow(ex, Reflection.MethodBase.GetCurrentMethod)
+        End Try
     End Sub
 
     Private Sub cmdExportMarkup_Click(sender As Object, e As EventArgs) Handles cmdExportMarkup.Click
-        NotifyExport(LibYW7.eFinalExportType.Markup, LoadedPresetKey)
+        Try
+            NotifyExport(LibYW7.eFinalExportType.Markup, LoadedPresetKey)
+        Catch ex As Exception
+            LibLorbetoWin.modShowError.LogAndShow(ex, Reflection.MethodBase.GetCurrentMethod)
+        End Try
     End Sub
 
 #End Region
