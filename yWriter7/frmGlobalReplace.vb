@@ -43,6 +43,7 @@ Friend Class frmGlobalReplace
         Howmany = 0
         x = txtLookfor.Text
         y = txtReplaceWith.Text
+        If x = "" Then Exit Sub
 
         ' Checked before the confirmation, so the user is never asked about a replace that
         ' would then be refused.
