@@ -31,7 +31,7 @@ Friend Class frmImportWIP
                     ' For DOCX the file is read straight to markup, and the preview is built from
                     ' that markup.
                     strContentMarkup = ReadDocX.ReadFileToMarkup(strImportFile)
-                    RichTextBox1.Text = cRTF.MarkupToRTF(strContentMarkup)
+                    RichTextBox1.Rtf = cRTF.MarkupToRTF(strContentMarkup)
                 Case "rtf"
                     ImportFormat = eImportType.typeRTF
                     ' For RTF it runs the other way: the file must be loaded into the box first,
@@ -192,7 +192,8 @@ Friend Class frmImportWIP
                 End Select
 
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
