@@ -231,7 +231,9 @@ Public Class frmLatexProfile
 
     Private Sub ListBoxTags_KeyUp(sender As Object, e As KeyEventArgs) Handles ListActiveTags.KeyUp
         If e.KeyCode = Keys.Delete Then
-            ListActiveTags.SelectedItems.Clear()
+            For intIndex As Integer = ListActiveTags.SelectedIndices.Count - 1 To 0 Step -1
+                ListActiveTags.Items.RemoveAt(ListActiveTags.SelectedIndices(intIndex))
+            Next
         End If
     End Sub
 
