@@ -21,8 +21,8 @@ Partial Friend Class frmMain
             ' With nothing selected, nothing is deleted or saved.
             If SelChaps.Count() > 0 Then
                 For Each Chap As Integer In SelChaps
-                    cProject.DeleteChapterANDScenesByID(Chap)
                     cLog.AddAction("Removed chapter " & cProject.ChapterByID(Chap).Title)
+                    cProject.DeleteChapterANDScenesByID(Chap)
                 Next
                 SaveProject(False)
                 ChapterListNeedsRefill = True
@@ -137,7 +137,7 @@ Partial Friend Class frmMain
                 Storyboard = New frmStoryBoard(cProject)
                 Storyboard.Show()
             Catch ex2 As Exception
-                cLog.AddAction(ex, MethodBase.GetCurrentMethod())
+                cLog.AddAction(ex2, MethodBase.GetCurrentMethod())
             End Try
         End Try
     End Sub
