@@ -41,7 +41,8 @@ Partial Friend Class frmMain
             DisplayCurrentScene()
             IgnoreFocusChange = False
         Catch ex As Exception
-
+            IgnoreFocusChange = False
+            cLog.AddAction(ex, MethodBase.GetCurrentMethod)
         End Try
     End Sub
 
@@ -470,8 +471,10 @@ Partial Friend Class frmMain
                 ' Bold is built from BaseFont; a row that was bold and is no longer a section
                 ' start is set back to regular.
                 If oChapter.SectionStart Then
-                    oItem.RowFont = New Font(BaseFont, FontStyle.Bold)
-                ElseIf oItem.RowFont IsNot Nothing Then
+                    If oItem.RowFont Is Nothing OrElse oItem.RowFont.Style <> FontStyle.Bold Then
+                        oItem.RowFont = New Font(BaseFont, FontStyle.Bold)
+                    End If
+                ElseIf oItem.RowFont IsNot Nothing AndAlso oItem.RowFont.Style <> FontStyle.Regular Then
                     oItem.RowFont = New Font(oItem.RowFont, FontStyle.Regular)
                 End If
             Catch ex As Exception
@@ -517,6 +520,7 @@ Partial Friend Class frmMain
                 Next i
                 CurrentSceneNeedsRefresh = True
             End If
+            sl.Dispose()
 
         Catch ex As Exception
             cLog.AddAction(ex, MethodBase.GetCurrentMethod)
@@ -545,6 +549,7 @@ Partial Friend Class frmMain
                     cProject.SceneByID(ScID).AddLocationByID(LocID)
                 Next i
             End If
+            sl.Dispose()
 
             ' Set even when the dialog is cancelled.
             CurrentSceneNeedsRefresh = True
