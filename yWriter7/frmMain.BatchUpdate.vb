@@ -632,7 +632,7 @@ Partial Friend Class frmMain
             End Try
 
         Catch ex As Exception
-
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, MethodBase.GetCurrentMethod)
         End Try
 
         'Done with the current batch, so reset everything
@@ -673,7 +673,7 @@ Partial Friend Class frmMain
             End If
 
         Catch ex As Exception
-
+            LibLorbetoWin.Globals.modGlobals.cLog.AddAction(ex, MethodBase.GetCurrentMethod)
         End Try
 
     End Sub
