@@ -261,13 +261,13 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub ctxListProjectLoc_Opening(sender As Object, e As CancelEventArgs) Handles ctxListProjectLoc.Opening
-        ' Unlike the character and item menus, an empty project returns here and leaves the copy
-        ' and paste entries as they were last set.
+        ' As in the character and item menus, the copy and paste entries are set whether or not
+        ' the project is empty.
         If cProject.IsEmpty Then
             Me.AddNewLocationToProject.Enabled = False
-            Return
+        Else
+            Me.AddNewLocationToProject.Enabled = True
         End If
-        Me.AddNewLocationToProject.Enabled = True
         If SJLProjectLoc.SelectedItems.Count > 0 Then
             ctxCopyProjectLoc.Enabled = True
         Else
@@ -338,6 +338,7 @@ Partial Friend Class frmMain
         Dim fGrid As New frmSceneGrid(cProject)
         ' Shown modally, so the main window waits until the grid closes.
         fGrid.ShowDialog()
+        fGrid.Dispose()
 
     End Sub
 #End Region
