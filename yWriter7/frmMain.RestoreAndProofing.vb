@@ -112,13 +112,13 @@ Partial Friend Class frmMain
 		cSubs.BusyMouse()
 		Try
 			' Each scene is saved as soon as it is converted. An exception stops the remaining
-			' scenes and is only logged, so earlier scenes stay converted.
+			' scenes and is logged and shown, so earlier scenes stay converted.
 			For Each cSc As LibYW7.clsScene In cProject.Scenes
 				cSc.Markup = cSc.PlainText
 				cSc.Save()
 			Next
 		Catch ex As Exception
-			cLog.AddAction(ex, System.Reflection.MethodInfo.GetCurrentMethod)
+			LogAndShow(ex, System.Reflection.MethodInfo.GetCurrentMethod)
 		End Try
 		' This sits outside the Try, so the cursor is restored even after an error.
 		cSubs.NormalMouse()
@@ -209,6 +209,10 @@ Partial Friend Class frmMain
 		If MsgBox("This will combine the selected scenes, using the viewpoint from the first one and appending the title, descripion and content from the rest." & vbNewLine & "Are you sure?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
 
 		cScIDs = MainFormSubs.GetSelectedSceneIDs(Me)
+		If cScIDs.Count = 0 Then
+			MsgBox("Select one or more scenes first")
+			Exit Sub
+		End If
 		' A locked scene is open in an editor. Merging it would lose the editor's later saves,
 		' so the merge is refused before anything is changed.
 		For Each n As Integer In cScIDs
