@@ -163,7 +163,7 @@ Partial Class frmMain
                 ' a scene is left untouched.
                 If intPos > 0 Then ' pos = 0 means they're all spaces
                     Dim strText As String
-                    strText = Strings.Left(.PlainText, intPos)
+                    strText = Strings.Left(strScText, intPos)
                     strText = Replace(strText, "/*", "")
                     strText = strText.Trim
                     ' The cut applies to titles only. 200 characters plus " ..." gives a
