@@ -19,7 +19,7 @@ Partial Friend Class frmMain
             ' Putting the caret at the start makes the notes open at their first line rather than
             ' wherever the caret was last left.
             Me.txtSceneNotes.Select(0, 0)
-            Me.txtDesc.ScrollToCaret()
+            Me.txtSceneNotes.ScrollToCaret()
             Me.txtSceneNotes.ReadOnly = Scene.Locked
 
         Catch ex As Exception
