@@ -130,6 +130,7 @@ Partial Friend Class frmMain
         Dim iScID As Integer
         Dim iID As Integer
         Dim bVPChanged As Boolean
+        Dim colRemovedChars As New System.Collections.Generic.List(Of Integer)
 
         Try
             iScID = CurrentScID()
@@ -155,6 +156,7 @@ Partial Friend Class frmMain
                         bVPChanged = True
                     End If
                     cProject.SceneByID(iScID).RemoveCharByID(iID)
+                    colRemovedChars.Add(iID)
                     ' Only character rows are deleted from the list here; item and location rows
                     ' stay until the list is refilled.
                     lst.DeleteRow(i)
@@ -165,8 +167,15 @@ Partial Friend Class frmMain
 
             If bVPChanged = True Then
                 'behavior is to default the VP to the first member of the sub-characters list after removing the current viewpoint.
-                If lst.Items.Count > 0 Then
-                    cProject.SceneByID(iScID).SetViewpointByID(Val(SJLCharUsed.Items.Item(0).Tag))
+                Dim iNewVP As Integer = 0
+                For j As Integer = 0 To SJLCharUsed.Items.Count - 1
+                    If Not colRemovedChars.Contains(CInt(Val(SJLCharUsed.Items.Item(j).Tag))) Then
+                        iNewVP = CInt(Val(SJLCharUsed.Items.Item(j).Tag))
+                        Exit For
+                    End If
+                Next
+                If iNewVP > 0 Then
+                    cProject.SceneByID(iScID).SetViewpointByID(iNewVP)
                 Else
                     cProject.SceneByID(iScID).SetViewpointByID(0)
                 End If
