@@ -316,7 +316,7 @@ Partial Friend Class frmMain
         'Get ID of row where the drop occurs
         Dim dropPoint As Point = SJLChapters.PointToClient(New Point(e.X, e.Y))
         Dim targetRow As LibLorbetoControls.CustomControls.clsRow = SJLChapters.GetItemAt(dropPoint.X, dropPoint.Y)
-        chID = CInt(targetRow.Key)
+        If targetRow IsNot Nothing Then chID = CInt(targetRow.Key)
         Try
 
             dropPoint = SJLScenes.PointToClient(New Point(e.X, e.Y))
