@@ -399,7 +399,7 @@ Partial Class frmMain
         cmdSaveGoals.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
         cmdSaveGoals.AutoSize = True
         cmdSaveGoals.FlatStyle = FlatStyle.System
-        cmdSaveGoals.Location = New Point(658, 846)
+        cmdSaveGoals.Location = New Point(658, 112)
         cmdSaveGoals.Margin = New Padding(2, 1, 2, 1)
         cmdSaveGoals.Name = "cmdSaveGoals"
         cmdSaveGoals.Size = New Size(119, 34)
