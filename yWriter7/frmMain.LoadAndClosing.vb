@@ -444,6 +444,7 @@ Partial Friend Class frmMain
             FillSceneListNew(ShowingChID, ScID)
             ResetDraggingWhat()
         Catch ex As Exception
+            cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod())
         End Try
     End Sub
 
