@@ -263,6 +263,7 @@ Partial Friend Class frmMain
                         IgnoreFocusChange = False
                         DisplayChapterAndFillScenes(ChID, True, ScID)
                     Catch ex As Exception
+                        IgnoreFocusChange = False
                         'It doesn't really matter if we can't mark the active chapter in the chapter list, might be a timing issue 
                     End Try
                 End If
