@@ -103,7 +103,7 @@ Public Class frmMetadataExport
 
         SB.AppendLine("SERIES=" & cProject.SeriesName)
         SB.AppendLine("NUMBER=" & cProject.SeriesIndex)
-        SB.AppendLine("NOVEL=" & cProject.SeriesIndex)
+        SB.AppendLine("NOVEL=" & cProject.Title)
         SB.AppendLine("FIELDS=" & Join(Fields, ","))
 
         SB.AppendLine(modMetadata.BuildCanonicalRows(cProject))
@@ -229,7 +229,7 @@ Public Class frmMetadataExport
 
         SB.AppendLine("SERIES=" & cProject.SeriesName)
         SB.AppendLine("NUMBER=" & cProject.SeriesIndex)
-        SB.AppendLine("NOVEL=" & cProject.SeriesIndex)
+        SB.AppendLine("NOVEL=" & cProject.Title)
         SB.AppendLine("FIELDS=" & Join(FieldNames, ", "))
         SB.AppendLine(modMetadata.BuildCanonicalRows(cProject))
         SB.AppendLine()
