@@ -360,7 +360,9 @@ Public Class frmMobiEpub
 
     Private Sub ListBoxTags_KeyUp(sender As Object, e As KeyEventArgs) Handles ListActiveTags.KeyUp
         If e.KeyCode = Keys.Delete Then 'delete key
-            ListActiveTags.SelectedItems.Clear()
+            For i As Integer = ListActiveTags.SelectedIndices.Count - 1 To 0 Step -1
+                ListActiveTags.Items.RemoveAt(ListActiveTags.SelectedIndices(i))
+            Next
         End If
     End Sub
 
