@@ -69,12 +69,11 @@ Public Class frmProjectVar
             TextBox1.Text = cVar.ImageFile
             If cVar.Conditional Then
                 chkConditional.Checked = True
-                ' If the saved text matches no entry, the previous combo selection is left in
-                ' place.
+                ' If the saved text matches no entry, the combo selection is cleared and the
+                ' saved text is put back as the combo text.
                 Dim index = cmbCond.FindStringExact(cVar.AKA)
-                If index >= 0 Then
-                    cmbCond.SelectedIndex = index
-                End If
+                cmbCond.SelectedIndex = index
+                If index < 0 Then cmbCond.Text = cVar.AKA
             Else
                 chkConditional.Checked = False
             End If
