@@ -124,6 +124,7 @@ Public Class frmSceneGrid
     Private Sub SavedChar(ID As Integer)
     End Sub
     Private Sub frmSceneGrid_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+        Me.DeleteHandlers()
         Me.SaveFormSettings()
     End Sub
     Private Sub SaveFormSettings()
