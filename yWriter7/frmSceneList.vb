@@ -439,6 +439,7 @@ Friend Class frmSceneList
                         ' Each scene is taken out of its current chapter before being inserted
                         ' ahead of the target scene, so it is never in two chapters at once.
                         RemoveSceneFromChapterSKIPTRASH(cProject, DragFromChID, DragScID, False)
+                        cProject.ChapterByID(DragFromChID).Save()
                         InsertSceneBeforeID(cProject, DragToChID, DragScID, DragOnID)
                         cProject.SceneByID(DragScID).MarkUpdated(Now)
                     Next i
@@ -482,6 +483,8 @@ Friend Class frmSceneList
     Private Sub ListScenes_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles ListScenes.ItemDrag
         If AnyScenesLocked(cProject) Then
             MsgBox("You can't move scenes around unless all editor windows are closed (including external)")
+        Else
+            DragStart()
         End If
     End Sub
 
@@ -495,8 +498,9 @@ Friend Class frmSceneList
                 DraggedScenes(Index) = sID
                 Index = Index + 1
             Next
-            DoDragDrop(New DataObject(DataFormats.StringFormat, DraggedScenes), Effect)
             DraggingScenes = True
+            DoDragDrop(New DataObject(DataFormats.StringFormat, DraggedScenes), Effect)
+            DraggingScenes = False
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
