@@ -175,7 +175,9 @@ Friend Class frmStoryBoard
             End If
 
             DrawStoryboard(B, G, RowsVisible, ColsVisible, TopRow, LeftCol, CardSize)
+            Dim OldImage As Image = picStoryBoard.Image
             picStoryBoard.Image = B
+            If OldImage IsNot Nothing Then OldImage.Dispose()
             G.Dispose()
             ' DoEvents lets pending messages run while SuppressChange is still raised, so any
             ' resize they cause does not start a nested refresh.
@@ -236,6 +238,7 @@ Friend Class frmStoryBoard
                 X = 2
                 Y = CInt(Row * RowHeight - RowHeight / 2 + TopMargin - CardFont.Height / 2) - 9
                 G.DrawString(VPName, CardFont, Brush, X, Y)
+                Brush.Dispose()
             Next Row
 
             Dim Pen As New Pen(SystemColors.WindowText)
@@ -304,8 +307,8 @@ Friend Class frmStoryBoard
                         ' Catch skips the remaining columns.
                         Row = colRows.Item(CStr(TempSc.ViewPointID)) - TopRow + 1
                     Else
-                        ' Scenes without a viewpoint are drawn in the top visible row.
-                        Row = 1
+                        ' Scenes without a viewpoint are drawn in absolute row 1.
+                        Row = 1 - TopRow + 1
                     End If
 
                     X = (Col - 1) * ColWidth + ColGap + LeftMargin
@@ -315,6 +318,7 @@ Friend Class frmStoryBoard
                     DrawCard(G, X, Y, TempSc)
                 End If
             Next Col
+            Pen.Dispose()
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
@@ -388,6 +392,9 @@ Friend Class frmStoryBoard
             G.DrawImage(Bmp, X + 1, Y + 1)
 
             GX.Dispose()
+            Bmp.Dispose()
+            SF.Dispose()
+            If pen IsNot Pens.Black Then pen.Dispose()
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
@@ -638,7 +645,7 @@ Friend Class frmStoryBoard
             ' Adds the 11 colours per pass until the count exceeds CharCount, which also covers
             ' the extra NONE row. With 15 characters: 11 after the first pass, 22 after the
             ' second, then exit.
-            For x As Integer = 1 To cProject.CharCount
+            For x As Integer = 0 To cProject.CharCount
                 colColours.Add(modColours.BlueInk)
                 colColours.Add(modColours.DarkRedInk)
                 colColours.Add(modColours.PurpleInk)
@@ -709,11 +716,14 @@ Friend Class frmStoryBoard
                     'draw the card to the bitmap
                     DrawCard(G, 0, 0, cProject.SceneByID(DraggingID))
                     'create the cursor
-                    Dim Crs As New Cursor(B.GetHicon)
+                    DragIcon = B.GetHicon
+                    Dim Crs As New Cursor(DragIcon)
+                    DragCursor = Crs
                     'apply the cursor to the picturebox
                     picStoryBoard.Cursor = Crs
                     'erase the card on the storyboard
                     G.Dispose()
+                    B.Dispose()
                     ' Draws over the displayed image in place; the next full redraw restores it.
                     Dim Img As Image = picStoryBoard.Image
                     G = Graphics.FromImage(Img)
@@ -770,10 +780,11 @@ Friend Class frmStoryBoard
     Private Sub XYToColRow(X As Single, Y As Single, ByRef Col As Integer, ByRef Row As Integer)
 
         Try
-            ' Hit-testing rounds to the nearest cell and ignores LeftMargin; CInt uses banker's
-            ' rounding at .5. With Medium cards (ColWidth 164, RowHeight 105), X 100 gives
-            ' CInt(0.61) = 1, and Y 150 gives CInt((150 + 52.5 - 30) / 105) = CInt(1.64) = 2.
-            Col = CInt(X / ColWidth)
+            ' Columns are counted from the first card's left edge, past LeftMargin and ColGap.
+            ' Rows round to the nearest cell; CInt uses banker's rounding at .5. With Medium cards
+            ' (ColWidth 164, RowHeight 105), X 100 gives Floor(6 / 164) + 1 = 1, and Y 150 gives
+            ' CInt((150 + 52.5 - 30) / 105) = CInt(1.64) = 2.
+            Col = CInt(Math.Floor((X - LeftMargin - ColGap) / ColWidth)) + 1
             ' The 30 equals TopMargin. Changing one without the other moves hit-testing away from
             ' where cards are drawn. Results are relative to the view: add LeftCol - 1 or TopRow -
             ' 1 to get the absolute column or row.
@@ -806,6 +817,9 @@ Friend Class frmStoryBoard
     Private MouseRow As Integer
     Private DraggingCard As Boolean
     Private DraggingID As Integer
+    Private DragCursor As Cursor
+    Private DragIcon As IntPtr = IntPtr.Zero
+    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
     'if we're currently displaying a card at this col and row then return the sceneID
     Private Function SceneIDInRowAndCol() As Integer
         Dim SceneIndex As Integer = LeftCol + MouseCol - 1
@@ -844,6 +858,14 @@ Friend Class frmStoryBoard
                 DraggingCard = False
                 'redraw the cursor as a default cursor
                 picStoryBoard.Cursor = Cursors.Default
+                If DragCursor IsNot Nothing Then
+                    DragCursor.Dispose()
+                    DragCursor = Nothing
+                End If
+                If DragIcon <> IntPtr.Zero Then
+                    If LibLorbeto.Compat.App.IsWindows() Then DestroyIcon(DragIcon)
+                    DragIcon = IntPtr.Zero
+                End If
 
                 Dim DragRowIndex As Integer = (MouseRow + TopRow - 1)
                 Dim DragColIndex As Integer = (MouseCol + LeftCol - 1)
@@ -965,11 +987,11 @@ Friend Class frmStoryBoard
         'plan of action - draw the WHOLE storyboard to image, and then we'll draw OUR part of it on the page
 
         Try
-            ' PageBounds is in hundredths of an inch, and integer division keeps only whole cards.
-            ' A landscape Letter page (1100 x 850) at Medium size gives (1100 - 80) \ 164 = 6
-            ' columns and (850 - 30) \ 105 = 7 rows.
-            PrinterHeight = e.PageBounds.Height
-            PrinterWidth = e.PageBounds.Width
+            ' MarginBounds is in hundredths of an inch, and integer division keeps only whole cards.
+            ' A landscape Letter page with 1-inch margins (900 x 650) at Medium size gives
+            ' (900 - 80) \ 164 = 5 columns and (650 - 30) \ 105 = 5 rows.
+            PrinterHeight = e.MarginBounds.Height
+            PrinterWidth = e.MarginBounds.Width
 
             'if we can fit ColsVisible cols into image at this zoom factor
             PrinterColsVisible = (PrinterWidth - LeftMargin) \ ColWidth
