@@ -141,7 +141,7 @@ Friend Class frmWordTarget
             ' Assigning to an Integer rounds the quotient, e.g. (10000 - 2500) / 30 = 250 per day.
             WordsPerDay = (WordsToWrite - WordsSoFar) / NumDays
 
-            If WordsPerDay < 0 Then
+            If WordsToWrite - WordsSoFar < 0 Then
                 lblStatus.Text = "Word count achieved"
                 f = False
                 Exit Sub
@@ -153,9 +153,9 @@ Friend Class frmWordTarget
 
             ProgressBar1.Minimum = 0
             ProgressBar1.Maximum = WordsToWrite
-            ' If the project count is below the start count, this value is negative and outside
-            ' the bar's range, so this line throws and the catch clears f.
-            ProgressBar1.Value = (WordsSoFar)
+            ' If the project count is below the start count, this value is negative, so the bar
+            ' is shown empty.
+            ProgressBar1.Value = Math.Max(0, WordsSoFar)
             lblStatus.Text = "You need to write " & (WordsToWrite - WordsSoFar) & " more words"
 
             lblStart.Text = intStartCount
