@@ -141,6 +141,7 @@ Public Class frmYWColours
                 RaiseEvent ApplyTheme()
                 cTheme.SetTheme(Me)
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End If
     End Sub
@@ -187,7 +188,12 @@ Public Class frmYWColours
         selfile = IO.Path.Combine(ThemeFolder, selfile)
         ' Load first, so if it throws, THEMEFILE and the saved setting still name the previous
         ' file.
-        cTheme.LoadTheme(selfile)
+        Try
+            cTheme.LoadTheme(selfile)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return
+        End Try
         THEMEFILE = selfile
         cSettings.sSet("LastThemeUsed", cFile.FileOnly(THEMEFILE))
         ListBox1.SelectedIndex = 0
