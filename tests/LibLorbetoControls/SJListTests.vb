@@ -65,4 +65,54 @@ Public Class SJListTests
             Assert.InRange(L.TopItem().Index, 30, 50)
         End Using
     End Sub
+
+    ' Word counts with a thousands separator sort by their whole value, and one value written two
+    ' ways compares as equal.
+    <Fact>
+    Public Sub Sort_NumbersWithSeparators()
+        Using F As New Form
+            Dim L As SJList = ShownList(F)
+            L.SetHeader("Words")
+            L.Add("a", "1,200")
+            L.Add("b", "900")
+            L.Add("c", "10")
+            L.Add("d", "10.0")
+            L.SetupSort(0, SortOrder.Ascending)
+            L.DrawGrid()
+            Assert.Equal(New String() {"b", "a"}, RowKeys(L).Skip(2).ToArray())
+            Assert.Equal(0, New clsRowComparer().Compare(L.Items("c"), L.Items("d")))
+        End Using
+    End Sub
+
+    ' A stored top row is put back: the body is drawn from that row.
+    <Fact>
+    Public Sub MakeTop_ScrollsToRow()
+        Using F As New Form With {.ClientSize = New Size(300, 200)}
+            Dim L As SJList = ShownList(F)
+            For I As Integer = 0 To 59
+                L.Add(CStr(I), "Row " & I)
+            Next
+            L.DrawGrid()
+            L.MakeTop(40)
+            Assert.Equal(40, L.TopItem().Index)
+        End Using
+    End Sub
+
+    ' A click on the header is no click on a row: the selection stays as it was.
+    <Fact>
+    Public Sub HeaderClick_KeepsSelection()
+        Using F As New Form
+            Dim L As SJList = ShownList(F)
+            L.SetHeader("Title")
+            L.Add("1", "alpha")
+            L.Add("2", "Bravo")
+            L.DrawGrid()
+            L.FocusRowByKey("2")
+            Dim Click As New MouseEventArgs(MouseButtons.Left, 1, 5, 3, 0)
+            For Each Handler As String In {"PicDisplay_MouseDown", "PicDisplay_MouseUp"}
+                GetType(SJList).GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(L, {L, Click})
+            Next
+            Assert.Equal(New String() {"2"}, L.SelectedKeys())
+        End Using
+    End Sub
 End Class
