@@ -87,4 +87,23 @@ Public Class RichTextBoxUndoTests
             Assert.Equal("abc", T.Text)
         End Using
     End Sub
+
+    ' Undo puts deleted text back at its place even while other text is selected, and overwrites
+    ' none of it.
+    <Fact>
+    Public Sub UndoDelete_WithSelection_KeepsText()
+        Using F As New Form, T As New RichTextBoxUndo
+            F.Controls.Add(T)
+            F.Show()
+            T.Text = "Hello world again"
+            T.SelectionStart = 5
+            T.SelectionLength = 6
+            T.AddDeletedItem(5, " world")
+            T.SelectedText = ""
+            T.SelectionStart = 0
+            T.SelectionLength = 3
+            T.Undo()
+            Assert.Equal("Hello world again", T.Text)
+        End Using
+    End Sub
 End Class
