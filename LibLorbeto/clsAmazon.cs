@@ -18,7 +18,7 @@ namespace LibLorbeto
                 SearchString = Strings.Replace(SearchString, "-", " ");
                 SearchString = Strings.Replace(SearchString, ",", " ");
                 SearchString = Strings.Replace(SearchString, ConstPublic.ascii_DblQuote, " ");
-                SearchString = Strings.Replace(SearchString, "by", " ");
+                SearchString = System.Text.RegularExpressions.Regex.Replace(SearchString, @"\bby\b", " ");
                 // Collapses runs of spaces left by the replacements.
                 while (Strings.InStr(SearchString, "  ") > 0)
                     SearchString = Strings.Replace(SearchString, "  ", " ");
@@ -52,8 +52,8 @@ namespace LibLorbeto
 
                 while (Strings.InStr(SearchString, "  ") > 0)
                     SearchString = Strings.Replace(SearchString, "  ", " ");
-                // Only spaces are encoded; other characters go into the URL as they are.
-                SearchString = Strings.Replace(SearchString, " ", "%20");
+                // The search terms are percent-encoded as a single query value.
+                SearchString = Uri.EscapeDataString(SearchString);
                 Globals.modGlobals.cWWW.WebSiteVisit("http://www.amazon.com/gp/search?ie=UTF8&keywords=" + SearchString + "&tag=" + AssociatesID + "&index=books&linkCode=ur2&camp=1789&creative=9325");
             }
             catch (Exception ex)
