@@ -58,6 +58,8 @@ Friend Module MainWindow
                 Dim Dlg As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(F) F.Modal AndAlso Not Answered.Contains(F))
                 If Dlg Is Nothing Then Return
                 Answered.Add(Dlg)
+                ' A dialog shown again (a file dialog after a refusal) is answered again.
+                AddHandler Dlg.VisibleChanged, Sub() If Not Dlg.Visible Then Answered.Remove(Dlg)
                 If Left.Count = 0 Then Dlg.Close() : Return
                 Dim Answer As String = Left.Dequeue
                 Dim Buttons = AllControls(Dlg).OfType(Of Button)
