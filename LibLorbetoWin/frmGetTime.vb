@@ -63,7 +63,7 @@ Friend Class frmGetTime
         Try
             If CInt(txtHours.Text) >= 0 And CInt(txtHours.Text) <= 23 Then
                 If CInt(txtMinutes.Text) >= 0 And CInt(txtMinutes.Text) <= 59 Then
-                    If GetSeconds And (CInt(txtSeconds.Text) >= 0 And CInt(txtSeconds.Text) <= 59) Then
+                    If GetSeconds AndAlso (CInt(txtSeconds.Text) >= 0 And CInt(txtSeconds.Text) <= 59) Then
                         EnteredTime = TimeSerial(CInt(txtHours.Text), CInt(txtMinutes.Text), CInt(txtSeconds.Text))
                     Else
                         If GetSeconds Then
