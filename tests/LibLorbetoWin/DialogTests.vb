@@ -44,4 +44,20 @@ Public Class DialogTests
             Next
         End Using
     End Sub
+
+    ' Find and Replace with "Case sensitive" ticked: replacing "cat" with "Cat" goes ahead, not
+    ' refused as a replace held in its own find text.
+    <Fact>
+    Public Sub FindDialog_CaseSensitiveReplaceOfTheCapitalIsAllowed()
+        Using F As New frmFind, Closer As Timer = MainWindow.AnswerDialogs()
+            Dim Replaced As Boolean = False
+            AddHandler F.ReplaceEvent, Sub(Options) Replaced = True
+            F.Show()
+            CType(F.Controls.Find("chkCaseSensitive", True)(0), CheckBox).Checked = True
+            F.Controls.Find("cmbFind", True)(0).Text = "cat"
+            F.Controls.Find("cmbReplace", True)(0).Text = "Cat"
+            CType(F.Controls.Find("cmdReplace", True)(0), Button).PerformClick()
+            Assert.True(Replaced)
+        End Using
+    End Sub
 End Class
