@@ -60,4 +60,29 @@ Public Class DialogTests
             Assert.True(Replaced)
         End Using
     End Sub
+
+    ' A date typed as 31/02/2023 is refused ("Invalid Date"), not taken as 3 March.
+    <Fact>
+    Public Sub DateDialog_31FebruaryIsNotTakenAs3March()
+        Dim Typed As Boolean = False
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick,
+                Sub()
+                    Dim Dlg As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(D) D.Modal)
+                    If Dlg Is Nothing Then Return
+                    If Dlg.Name <> "frmGetDate" Then
+                        Dlg.Close()
+                    ElseIf Not Typed Then
+                        Typed = True
+                        Dlg.Controls.Find("txtDay", True)(0).Text = "31"
+                        ' Clicked after this tick, so the timer can close the message it brings.
+                        Dlg.BeginInvoke(Sub() CType(Dlg.Controls.Find("cmdOK", True)(0), Button).PerformClick())
+                    Else
+                        CType(Dlg.Controls.Find("cmdCancel", True)(0), Button).PerformClick()
+                    End If
+                End Sub
+            T.Start()
+            Assert.NotEqual(New Date(2023, 3, 3), New clsGetDate().GetDate("Date of scene", New Date(2023, 2, 28)))
+        End Using
+    End Sub
 End Class
