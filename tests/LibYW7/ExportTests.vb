@@ -203,4 +203,19 @@ Public Class ExportTests
         Assert.Contains("  2.1 Rain stops.", Text)
     End Sub
 
+    ' An unused scene exported with the others gets the divider before it, like any other.
+    <Fact>
+    Public Sub ExportedUnusedSceneGetsADividerBeforeIt()
+        P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 2).Unused = True
+        Dim o As clsPickOpts = AllChapters()
+        o.WithUnused = True
+        o.OutputFilename = IO.Path.Combine(P.ExportFolder, "Novel.rtf")
+        Call (New clsExportToRTFNew).ExportToRTF(P, o)
+        Assert.Equal(2, Split(IO.File.ReadAllText(o.OutputFilename), "* * *").Length)
+        o.OutputFilename = IO.Path.Combine(P.ExportFolder, "Novel.docx")
+        Call (New clsExportToDocX).ExportToDocX(P, o)
+        Assert.Equal(2, Split(ZipText(o.OutputFilename, "word/document.xml"), "* * *").Length)
+        Assert.Equal(2, Split(ProjectAsText(P, False, True, False), "* * *").Length)
+    End Sub
+
 End Class
