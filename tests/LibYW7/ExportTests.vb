@@ -218,4 +218,15 @@ Public Class ExportTests
         Assert.Equal(2, Split(ProjectAsText(P, False, True, False), "* * *").Length)
     End Sub
 
+    ' With summaries, each scene's description is written once.
+    <Fact>
+    Public Sub DocXSummaryHoldsTheDescriptionOnce()
+        P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1).DescText = "A wet arrival."
+        Dim o As clsPickOpts = AllChapters()
+        o.SaveSummaries = True
+        o.OutputFilename = IO.Path.Combine(P.ExportFolder, "Novel.docx")
+        Call (New clsExportToDocX).ExportToDocX(P, o)
+        Assert.Equal(2, Split(ZipText(o.OutputFilename, "word/document.xml"), "A wet arrival.").Length)
+    End Sub
+
 End Class
