@@ -229,4 +229,36 @@ Public Class ExportTests
         Assert.Equal(2, Split(ZipText(o.OutputFilename, "word/document.xml"), "A wet arrival.").Length)
     End Sub
 
+    Private Function LatexOfAllChapters() As String
+        IO.File.WriteAllText(IO.Path.Combine(P.ProjectPath, "Header.tex"), "\documentclass{memoir}" & vbCrLf)
+        SaveLatexRecipe(P, New clsLatexRecipe With {.LatexRecipeTitle = "Test profile", .LatexHeaderFile_Legacy = "Header.tex"})
+        Dim o As clsPickOpts = AllChapters()
+        o.SelectedLatexProfile = "Test profile"
+        Return IO.File.ReadAllText((New clsExportToLaTeX).Export(P, o))
+    End Function
+
+    ' With no front matter, \mainmatter comes once, and a scene appended to the one before gets
+    ' no scene divider.
+    <Fact>
+    Public Sub LatexStartsTheMainMatterOnceAndKeepsAppendedScenesJoined()
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        Dim Sc As Integer = P.AddNewScene(Ch1)
+        P.SceneByID(Sc).Markup = "Later that night."
+        P.SceneByID(Sc).AppendToPrevious = True
+        Dim Tex As String = LatexOfAllChapters()
+        Assert.Equal(2, Split(Tex, "\mainmatter").Length)
+        Assert.Equal(2, Split(Tex, "\subsection*{}").Length)
+    End Sub
+
+    ' Inline LaTeX in either of its forms reaches the output without its markers.
+    <Fact>
+    Public Sub LatexKeepsInlineTexBare()
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        P.SceneByChIDAndIndex(Ch1, 1).Markup = "Edmund came <TEX \hfill /TEX> to the town."
+        P.SceneByChIDAndIndex(Ch1, 2).Markup = "The inn <tex version=""3"">\vfill</tex> was full."
+        Dim Tex As String = LatexOfAllChapters()
+        Assert.Contains("Edmund came \hfill to the town.", Tex)
+        Assert.Contains("The inn \vfill was full.", Tex)
+    End Sub
+
 End Class
