@@ -261,4 +261,30 @@ Public Class ExportTests
         Assert.Contains("The inn \vfill was full.", Tex)
     End Sub
 
+    ' Two chapters with one title each get their title on their own first row.
+    <Fact>
+    Public Sub SynopsesTitleEachChapterEvenWhenTitlesRepeat()
+        For Each C As clsChapter In P.Chapters
+            C.Title = "Saltmarsh"
+        Next
+        Dim o As clsPickOpts = AllChapters()
+        o.ReportFile = IO.Path.Combine(P.ExportFolder, "Brief.html")
+        Call (New clsPrintBriefSynopsis(P)).Print(o)
+        Assert.Equal(3, Split(IO.File.ReadAllText(o.ReportFile), "Saltmarsh").Length)
+        o.ReportFile = IO.Path.Combine(P.ExportFolder, "Full.html")
+        Call (New clsPrintFullSynopsis(P)).Print(o)
+        Assert.Equal(3, Split(IO.File.ReadAllText(o.ReportFile), "Saltmarsh").Length)
+    End Sub
+
+    ' Each index card is headed by its own scene's title.
+    <Fact>
+    Public Sub IndexCardsShowTheSceneTitles()
+        Dim o As clsPickOpts = AllChapters()
+        o.ReportFile = IO.Path.Combine(P.ExportFolder, "Cards.html")
+        Call (New clsPrintSceneIndexCards(P)).Print(o)
+        Dim Html As String = IO.File.ReadAllText(o.ReportFile)
+        Assert.Contains("Arrival", Html)
+        Assert.Contains("Morning", Html)
+    End Sub
+
 End Class
