@@ -287,4 +287,19 @@ Public Class ExportTests
         Assert.Contains("Morning", Html)
     End Sub
 
+    ' A time after noon keeps its hour when metadata is read and written back.
+    <Fact>
+    Public Sub MetadataKeepsAnAfternoonTime()
+        Assert.Contains("DT=20240105.1430", (New clsMetadata("DT=20240105.1430")).ToBlock(False))
+    End Sub
+
+    ' A character's name is tagged where it stands alone, not inside a longer word.
+    <Fact>
+    Public Sub MetadataRepairTagsWholeNamesOnly()
+        Dim S As clsScene = P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1)
+        S.Metadata = "E=Edmund rides to Edmundsbury"
+        RepairSceneMetadata(P, S, True)
+        Assert.Contains($"C{S.ViewPointID} rides to Edmundsbury", S.Metadata)
+    End Sub
+
 End Class
