@@ -302,4 +302,29 @@ Public Class ExportTests
         Assert.Contains($"C{S.ViewPointID} rides to Edmundsbury", S.Metadata)
     End Sub
 
+    ' A scene that opens two parts of its own keeps the text that comes before the first.
+    <Fact>
+    Public Sub EpubKeepsTheTextBeforeTheFirstPartOfAScene()
+        P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1).Markup = "Edmund came to the town on a wet night." & vbCrLf & "<HTM <p class='chapter'>Part A</p> /HTM>" & vbCrLf & "In part A." & vbCrLf & "<HTM <p class='chapter'>Part B</p> /HTM>" & vbCrLf & "In part B."
+        Dim o As clsPickOpts = AllChapters()
+        o.PickedFilename = "Book"
+        Assert.True((New clsExportToEPUBIntegrated).ExportToEpub(P, New clsEbookExportSettings, o, ""))
+        Dim Xhtml As String = ZipText(IO.Path.Combine(P.ExportFolder, "Epub", "Book.epub"), "html")
+        Assert.Contains("In part B.", Xhtml)
+        Assert.Contains("Edmund came to the town on a wet night.", Xhtml)
+    End Sub
+
+    ' The same through a preset's HTML, which is also written whole, from its head on.
+    <Fact>
+    Public Sub HtmlOfAPresetKeepsTheTextBeforeTheFirstPartOfAScene()
+        P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1).Markup = "Edmund came to the town on a wet night." & vbCrLf & "<HTM <p class='chapter'>Part A</p> /HTM>" & vbCrLf & "In part A." & vbCrLf & "<HTM <p class='chapter'>Part B</p> /HTM>" & vbCrLf & "In part B."
+        P.cEbookRecipes.Add(New clsEbookRecipe_Obsolete With {.Title = "Salt"}, "Salt")
+        Dim Preset As New clsPreset With {.Name = "Book", .RecipeFilename = "Book", .EbookRecipeKey = "Salt", .LEGACY_ChIDsSemiColonSeparated = P.Chapters.ChapterByIndex(1).ID & ";" & P.Chapters.ChapterByIndex(2).ID & ";"}
+        Assert.True((New clsExportToEPUBIntegrated(True)).ExportPreset(P, False, Preset, P.ExportFolder))
+        Dim Html As String = IO.File.ReadAllText(IO.Path.Combine(P.ExportFolder, "Book.html"))
+        Assert.StartsWith("<HTML>", Html)
+        Assert.Contains("In part B.", Html)
+        Assert.Contains("Edmund came to the town on a wet night.", Html)
+    End Sub
+
 End Class
