@@ -327,4 +327,21 @@ Public Class ExportTests
         Assert.Contains("Edmund came to the town on a wet night.", Html)
     End Sub
 
+    ' Exporting all presets makes the EPUB each preset asks for, whatever its exporter says.
+    <Fact>
+    Public Sub EbookExportOfAllPresetsKeepsThePresetsEpubChoice()
+        Dim Exporter As New LibLorbeto.clsSettings
+        Exporter.sSet("Title", "Salt")
+        Exporter.SaveSettings(clsEpub.CreateFilenameFromExportName(P.EBKFolder, "Kindle"))
+        Dim Calibre As String = ProjectTests.NewFolder()
+        IO.File.WriteAllText(IO.Path.Combine(Calibre, "ebook-convert"), "")
+        LibLorbeto.Globals.modGlobals.cSettings.sSet("CalibrePath", Calibre)
+        P.cPresets.Add(New clsPreset With {.Name = "Shop", .EbookRecipeKey = "Kindle", .ExportEpubOverride = True, .LEGACY_ChIDsSemiColonSeparated = P.Chapters.ChapterByIndex(1).ID & ";"}, "Shop")
+        Dim Scripts As String = ""
+        Dim E As New clsExportToEbook
+        AddHandler E.RunBat, Sub(F) Scripts &= F
+        Assert.True(E.ExportToEbook(P, New clsEbookExportSettings, New clsPickOpts With {.UseAllPresets = True}, "", ""))
+        Assert.Contains("ConvertToEpub", Scripts)
+    End Sub
+
 End Class
