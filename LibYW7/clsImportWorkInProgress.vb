@@ -206,9 +206,10 @@ Public Class clsImportWorkInProgress
                             End If
 
                             ' The tail length comes from the length before the head cleanup,
-                            ' capped at 10. The content must still hold that many characters here.
+                            ' capped at 10 and at what the head cleanup left.
                             Dim intDelimeterEnd As Integer = intDelimeterStart
                             If intDelimeterEnd > 10 Then intDelimeterEnd = 10
+                            If intDelimeterEnd > SceneContent.Length Then intDelimeterEnd = SceneContent.Length
                             Dim DelimeterToProcess As String = SceneContent.Substring(SceneContent.Length - intDelimeterEnd)
 
                             Dim strDelimeterProcessed As String = DelimeterToProcess
