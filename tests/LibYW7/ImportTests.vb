@@ -66,4 +66,14 @@ Public Class ImportTests
         Assert.Equal("Inn", P.LocationByID(S.LocationIDByIndex(1)).Title)
         Assert.Equal("Idea", P.NoteByID(1).Title)
     End Sub
+
+    <Fact>
+    Public Sub WorkInProgressWithABoldHeadingBeforeAShortLastScene()
+        Dim P As New clsProject
+        Dim Text As String = "[h1][b]Chapter 1[/b][/h1]" & vbCrLf & "It began." & vbCrLf &
+            "[h1][b]Chapter 2[/b][/h1]" & vbCrLf & vbCrLf & "The End."
+        Assert.True((New clsImportWorkInProgress).ExtractWorkInProgressFromText(P, Text, "Chapter", "* * *"))
+        Assert.Equal(2, P.ChapterCount)
+        Assert.Equal("The End.", P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(2).ID, 1).Markup)
+    End Sub
 End Class
