@@ -76,4 +76,16 @@ Public Class ImportTests
         Assert.Equal(2, P.ChapterCount)
         Assert.Equal("The End.", P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(2).ID, 1).Markup)
     End Sub
+
+    <Fact>
+    Public Sub OutlineParagraphsBecomeScenesThreeToAChapter()
+        Dim P As New clsProject
+        Assert.True(P.CreateEmptyProject(IO.Path.Combine(ProjectTests.NewFolder(), "Outline.yw7")))
+        ' The file opens with a blank line, and the second paragraph ends with "!" and has no ".".
+        Dim Text As String = String.Join(vbCrLf, "", "The ship comes in.", "Run, Ilse, run!", "She hides.", "Night falls.")
+        Assert.True(ImportOutlineToScenes(P, Text, True))
+        Assert.Equal({3, 1}, P.ChaptersAsList.Select(Function(C) C.SceneCount).ToArray)
+        Assert.Equal("Run, Ilse, run!", P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 2).Title)
+        P.Clear()
+    End Sub
 End Class
