@@ -122,4 +122,22 @@ Public Class ProjectTests
         Assert.Contains(Got, Function(U) U.ToWhat = eRecord.Scene AndAlso U.DidWhat = eDidWhat.Deleted)
         P.Clear()
     End Sub
+
+    ''' <summary>Ctrl with Next or Previous in the editor: the nearest used scene with the same viewpoint each way.</summary>
+    <Fact>
+    Public Sub SameViewpointSearchFindsTheNearestSceneEachWay()
+        Dim P As clsProject = SmallProject(NewFolder())
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        Dim Arrival As clsScene = P.SceneByChIDAndIndex(Ch1, 1)
+        Dim Inn As clsScene = P.SceneByChIDAndIndex(Ch1, 2)
+        Dim Morning As clsScene = P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(2).ID, 1)
+        Dim Late As Integer = P.AddNewScene(Ch1)
+        For Each S As clsScene In {Inn, P.SceneByID(Late), Morning}
+            S.SetViewpointByID(Arrival.ViewPointID)
+        Next
+        Arrival.Unused = True
+        Assert.Equal(Late, P.NextSceneWithSameViewpoint(Inn.ID))
+        Assert.Equal(Late, P.PrevSceneWithSameViewpoint(Morning.ID))
+        P.Clear()
+    End Sub
 End Class
