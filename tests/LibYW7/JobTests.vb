@@ -92,4 +92,20 @@ Public Class JobTests
         Assert.Equal(1, Q.ChapterByID(Own).SceneCount)
         Q.Clear()
     End Sub
+
+    ''' <summary>The editor's backup timer keeps offering the last edit; a later call writes it.</summary>
+    <Fact>
+    Public Sub TheLastEditIsBackedUpWhileItStaysUnchanged()
+        Dim Sc As clsScene = P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1)
+        Dim Written As Integer = 0
+        AddHandler P.Progress, Sub(S) If S.StartsWith("Last Autosave") Then Written += 1
+        ' After this call the module's first-backup write is used up.
+        EditorBackups.AutoBackup(P, "{\rtf1 Edmund came to the town.}", Sc.Title, Sc.ID, False)
+        EditorBackups.ResetBackupTimer(P)
+        Written = 0
+        For I As Integer = 1 To 5
+            EditorBackups.AutoBackup(P, "{\rtf1 Edmund came to the town at night.}", Sc.Title, Sc.ID, False)
+        Next
+        Assert.Equal(1, Written)
+    End Sub
 End Class
