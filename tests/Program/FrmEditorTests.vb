@@ -148,6 +148,21 @@ Public Class FrmEditorTests
             End Sub)
     End Sub
 
+    ' Scene > Third to first person with nothing selected turns the whole scene once: the text is
+    ' replaced, not put in again at the caret.
+    <Fact>
+    Public Sub ThirdToFirst_WithNoSelection_ReplacesTheScene()
+        WithEditor(Sub(P, Sc) Sc.Markup = "He came to the town.",
+            Sub(Ed, File, ScID)
+                Ed.txtMain.Select(0, 0)
+                Using MainWindow.AnswerDialogs("OK")
+                    Ed.ChangeThirdToFirstToolStripMenuItem.PerformClick()
+                End Using
+                Ed.cmdSave.PerformClick()
+                Assert.Equal("I came to the town.", SavedMarkup(File))
+            End Sub)
+    End Sub
+
     ' Under Mono the Characters tab is laid out 22 px shorter than designed and its two lists are
     ' the only controls that shrink: each still has room for four rows below its header.
     <Fact>
