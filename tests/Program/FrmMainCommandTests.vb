@@ -402,6 +402,32 @@ Public Class FrmMainCommandTests
             End Sub)
     End Sub
 
+    ''' <summary>The viewpoint removed from the scene through "All Characters" passes to the scene's other character.</summary>
+    <Fact>
+    Public Sub RemoveViewpointFromAllCharacters_PassesItToTheOtherCharacter()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Arrival As clsScene = P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1)
+        Dim Edmund As Integer = Arrival.ViewPointID
+        Dim Rosa As Integer = P.AddNewChar
+        P.CharByID(Rosa).Title = "Rosa"
+        Arrival.AddCharByID(Rosa)
+        Assert.True(P.CriticalSave)
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                SelectOnly(frm.SJLScenes, Arrival.ID)
+                frm.TabControlScene.SelectedTab = frm.tabSceneCharacters
+                Settle()
+                SelectOnly(frm.SJLCharAll, Edmund)
+                RightClick(frm.SJLCharAll)
+                frm.ctxRemoveSJ.PerformClick()
+                frm.ctxSJLRC.Close()
+                ClickMenu(frm.mnuProject, frm.mnuSaveProj)
+            End Sub)
+        Dim S As clsScene = Reload(P.FileWithPath).SceneByID(Arrival.ID)
+        Assert.Equal({Rosa}, S.CharIDs)
+        Assert.Equal(Rosa, S.ViewPointID)
+    End Sub
+
     ''' <summary>Reports > Daily Writing Target after the start date: one row a day from today through the end date.</summary>
     <Fact>
     Public Sub DailyWritingTarget_AfterTheStartDate_RunsThroughTheEndDate()
