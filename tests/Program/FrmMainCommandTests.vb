@@ -428,6 +428,24 @@ Public Class FrmMainCommandTests
         Assert.Equal(Rosa, S.ViewPointID)
     End Sub
 
+    ''' <summary>Scene > Copy first line to scene title: raw code before the first sentence is left out.</summary>
+    <Fact>
+    Public Sub CopyFirstLineToTitle_LeavesOutRawCode()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Arrival As clsScene = P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1)
+        Arrival.Markup = "<htm><hr></htm>Edmund came. He slept."
+        Assert.True(P.CriticalSave)
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                SelectOnly(frm.SJLScenes, Arrival.ID)
+                Using MainWindow.AnswerDialogs("Yes")
+                    ClickMenu(frm.mnuScene, frm.mnuCopyFirstLineToSceneTitle, frm.mnuToSelectedScenesTitle)
+                End Using
+                ClickMenu(frm.mnuProject, frm.mnuSaveProj)
+            End Sub)
+        Assert.Equal("Edmund came.", Reload(P.FileWithPath).SceneByID(Arrival.ID).Title)
+    End Sub
+
     ''' <summary>Reports > Daily Writing Target after the start date: one row a day from today through the end date.</summary>
     <Fact>
     Public Sub DailyWritingTarget_AfterTheStartDate_RunsThroughTheEndDate()
