@@ -163,6 +163,22 @@ Public Class FrmEditorTests
             End Sub)
     End Sub
 
+    ' Add as alternate to: the selected name joins the character's aliases even when an alias
+    ' already holds it inside a longer name.
+    <Fact>
+    Public Sub AddAsAlternate_AddsANameFoundInsideALongerAlias()
+        WithEditor(Sub(P, Sc) P.CharByID(Sc.ViewPointID).AKA = "Edmundo",
+            Sub(Ed, File, ScID)
+                Ed.txtMain.Select(0, 6)
+                GetType(yWriter7.frmEditor).GetMethod("ctxRC_Opening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ed, {Ed.ctxRC, New System.ComponentModel.CancelEventArgs})
+                Ed.AddAsAlternateToToolStripMenuItem.DropDownItems(0).PerformClick()
+                Application.OpenForms.OfType(Of yWriter7.frmMain).Single.mnuSaveProj.PerformClick()
+                Dim Q As New clsProject
+                Assert.True(Q.LoadProjV7(File))
+                Assert.Equal("Edmundo;Edmund", Q.CharByID(Q.SceneByID(ScID).ViewPointID).AKA)
+            End Sub)
+    End Sub
+
     ' Under Mono the Characters tab is laid out 22 px shorter than designed and its two lists are
     ' the only controls that shrink: each still has room for four rows below its header.
     <Fact>
