@@ -62,6 +62,20 @@ Public Class FrmEditorTests
             End Sub)
     End Sub
 
+    ' With "Use right Ctrl for DBCS entry" on, Ctrl+Shift+1 still marks the selection as the
+    ' first highlight.
+    <Fact>
+    Public Sub HighlightKey_WorksWithRightCtrlForDBCSEntry()
+        WithEditor(Sub(P, Sc) Return,
+            Sub(Ed, File, ScID)
+                Ed.UseRightctrlForDBCSEntryToolStripMenuItem.PerformClick()
+                Ed.txtMain.Select(0, 6)
+                GetType(Control).GetMethod("OnKeyDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(Ed.txtMain, {New KeyEventArgs(Keys.Control Or Keys.Shift Or Keys.D1)})
+                Ed.cmdSave.PerformClick()
+                Assert.Equal("[h1]Edmund[/h1] came to the town on a wet night.", SavedMarkup(File))
+            End Sub)
+    End Sub
+
     ' Scene > Split scene on '* * *' keeps the centred paragraph before the marker centred.
     <Fact>
     Public Sub SplitScene_KeepsAlignment()
