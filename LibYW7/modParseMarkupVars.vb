@@ -644,7 +644,7 @@ Public Module modParseMarkupVars
                     strAllTags = ExtractTagsFromIncludeLine(strIncludeLine)
                     If PassesIncludeTags(Scene, colActiveTags, strAllTags) Then
                         '#We are allowed to include, so convert includeif into include keyword
-                        strIncludeWithoutTags = Replace(strIncludeLine, strAllTags, "")
+                        strIncludeWithoutTags = strIncludeLine.Remove(strIncludeLine.IndexOf(strAllTags, strIncludeLine.IndexOf(" "c), StringComparison.Ordinal), strAllTags.Length)
                         ' Tags are removed and the keyword turned into "[include", leaving a line
                         ' HandleIncludeFile reads after its first '='.
                         strIncludeWithoutTags = Replace(strIncludeWithoutTags, "[includeif ", "[include", 1, -1, CompareMethod.Text)
