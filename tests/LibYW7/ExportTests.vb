@@ -203,4 +203,145 @@ Public Class ExportTests
         Assert.Contains("  2.1 Rain stops.", Text)
     End Sub
 
+    ' An unused scene exported with the others gets the divider before it, like any other.
+    <Fact>
+    Public Sub ExportedUnusedSceneGetsADividerBeforeIt()
+        P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 2).Unused = True
+        Dim o As clsPickOpts = AllChapters()
+        o.WithUnused = True
+        o.OutputFilename = IO.Path.Combine(P.ExportFolder, "Novel.rtf")
+        Call (New clsExportToRTFNew).ExportToRTF(P, o)
+        Assert.Equal(2, Split(IO.File.ReadAllText(o.OutputFilename), "* * *").Length)
+        o.OutputFilename = IO.Path.Combine(P.ExportFolder, "Novel.docx")
+        Call (New clsExportToDocX).ExportToDocX(P, o)
+        Assert.Equal(2, Split(ZipText(o.OutputFilename, "word/document.xml"), "* * *").Length)
+        Assert.Equal(2, Split(ProjectAsText(P, False, True, False), "* * *").Length)
+    End Sub
+
+    ' With summaries, each scene's description is written once.
+    <Fact>
+    Public Sub DocXSummaryHoldsTheDescriptionOnce()
+        P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1).DescText = "A wet arrival."
+        Dim o As clsPickOpts = AllChapters()
+        o.SaveSummaries = True
+        o.OutputFilename = IO.Path.Combine(P.ExportFolder, "Novel.docx")
+        Call (New clsExportToDocX).ExportToDocX(P, o)
+        Assert.Equal(2, Split(ZipText(o.OutputFilename, "word/document.xml"), "A wet arrival.").Length)
+    End Sub
+
+    Private Function LatexOfAllChapters() As String
+        IO.File.WriteAllText(IO.Path.Combine(P.ProjectPath, "Header.tex"), "\documentclass{memoir}" & vbCrLf)
+        SaveLatexRecipe(P, New clsLatexRecipe With {.LatexRecipeTitle = "Test profile", .LatexHeaderFile_Legacy = "Header.tex"})
+        Dim o As clsPickOpts = AllChapters()
+        o.SelectedLatexProfile = "Test profile"
+        Return IO.File.ReadAllText((New clsExportToLaTeX).Export(P, o))
+    End Function
+
+    ' With no front matter, \mainmatter comes once, and a scene appended to the one before gets
+    ' no scene divider.
+    <Fact>
+    Public Sub LatexStartsTheMainMatterOnceAndKeepsAppendedScenesJoined()
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        Dim Sc As Integer = P.AddNewScene(Ch1)
+        P.SceneByID(Sc).Markup = "Later that night."
+        P.SceneByID(Sc).AppendToPrevious = True
+        Dim Tex As String = LatexOfAllChapters()
+        Assert.Equal(2, Split(Tex, "\mainmatter").Length)
+        Assert.Equal(2, Split(Tex, "\subsection*{}").Length)
+    End Sub
+
+    ' Inline LaTeX in either of its forms reaches the output without its markers.
+    <Fact>
+    Public Sub LatexKeepsInlineTexBare()
+        Dim Ch1 As Integer = P.Chapters.ChapterByIndex(1).ID
+        P.SceneByChIDAndIndex(Ch1, 1).Markup = "Edmund came <TEX \hfill /TEX> to the town."
+        P.SceneByChIDAndIndex(Ch1, 2).Markup = "The inn <tex version=""3"">\vfill</tex> was full."
+        Dim Tex As String = LatexOfAllChapters()
+        Assert.Contains("Edmund came \hfill to the town.", Tex)
+        Assert.Contains("The inn \vfill was full.", Tex)
+    End Sub
+
+    ' Two chapters with one title each get their title on their own first row.
+    <Fact>
+    Public Sub SynopsesTitleEachChapterEvenWhenTitlesRepeat()
+        For Each C As clsChapter In P.Chapters
+            C.Title = "Saltmarsh"
+        Next
+        Dim o As clsPickOpts = AllChapters()
+        o.ReportFile = IO.Path.Combine(P.ExportFolder, "Brief.html")
+        Call (New clsPrintBriefSynopsis(P)).Print(o)
+        Assert.Equal(3, Split(IO.File.ReadAllText(o.ReportFile), "Saltmarsh").Length)
+        o.ReportFile = IO.Path.Combine(P.ExportFolder, "Full.html")
+        Call (New clsPrintFullSynopsis(P)).Print(o)
+        Assert.Equal(3, Split(IO.File.ReadAllText(o.ReportFile), "Saltmarsh").Length)
+    End Sub
+
+    ' Each index card is headed by its own scene's title.
+    <Fact>
+    Public Sub IndexCardsShowTheSceneTitles()
+        Dim o As clsPickOpts = AllChapters()
+        o.ReportFile = IO.Path.Combine(P.ExportFolder, "Cards.html")
+        Call (New clsPrintSceneIndexCards(P)).Print(o)
+        Dim Html As String = IO.File.ReadAllText(o.ReportFile)
+        Assert.Contains("Arrival", Html)
+        Assert.Contains("Morning", Html)
+    End Sub
+
+    ' A time after noon keeps its hour when metadata is read and written back.
+    <Fact>
+    Public Sub MetadataKeepsAnAfternoonTime()
+        Assert.Contains("DT=20240105.1430", (New clsMetadata("DT=20240105.1430")).ToBlock(False))
+    End Sub
+
+    ' A character's name is tagged where it stands alone, not inside a longer word.
+    <Fact>
+    Public Sub MetadataRepairTagsWholeNamesOnly()
+        Dim S As clsScene = P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1)
+        S.Metadata = "E=Edmund rides to Edmundsbury"
+        RepairSceneMetadata(P, S, True)
+        Assert.Contains($"C{S.ViewPointID} rides to Edmundsbury", S.Metadata)
+    End Sub
+
+    ' A scene that opens two parts of its own keeps the text that comes before the first.
+    <Fact>
+    Public Sub EpubKeepsTheTextBeforeTheFirstPartOfAScene()
+        P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1).Markup = "Edmund came to the town on a wet night." & vbCrLf & "<HTM <p class='chapter'>Part A</p> /HTM>" & vbCrLf & "In part A." & vbCrLf & "<HTM <p class='chapter'>Part B</p> /HTM>" & vbCrLf & "In part B."
+        Dim o As clsPickOpts = AllChapters()
+        o.PickedFilename = "Book"
+        Assert.True((New clsExportToEPUBIntegrated).ExportToEpub(P, New clsEbookExportSettings, o, ""))
+        Dim Xhtml As String = ZipText(IO.Path.Combine(P.ExportFolder, "Epub", "Book.epub"), "html")
+        Assert.Contains("In part B.", Xhtml)
+        Assert.Contains("Edmund came to the town on a wet night.", Xhtml)
+    End Sub
+
+    ' The same through a preset's HTML, which is also written whole, from its head on.
+    <Fact>
+    Public Sub HtmlOfAPresetKeepsTheTextBeforeTheFirstPartOfAScene()
+        P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 1).Markup = "Edmund came to the town on a wet night." & vbCrLf & "<HTM <p class='chapter'>Part A</p> /HTM>" & vbCrLf & "In part A." & vbCrLf & "<HTM <p class='chapter'>Part B</p> /HTM>" & vbCrLf & "In part B."
+        P.cEbookRecipes.Add(New clsEbookRecipe_Obsolete With {.Title = "Salt"}, "Salt")
+        Dim Preset As New clsPreset With {.Name = "Book", .RecipeFilename = "Book", .EbookRecipeKey = "Salt", .LEGACY_ChIDsSemiColonSeparated = P.Chapters.ChapterByIndex(1).ID & ";" & P.Chapters.ChapterByIndex(2).ID & ";"}
+        Assert.True((New clsExportToEPUBIntegrated(True)).ExportPreset(P, False, Preset, P.ExportFolder))
+        Dim Html As String = IO.File.ReadAllText(IO.Path.Combine(P.ExportFolder, "Book.html"))
+        Assert.StartsWith("<HTML>", Html)
+        Assert.Contains("In part B.", Html)
+        Assert.Contains("Edmund came to the town on a wet night.", Html)
+    End Sub
+
+    ' Exporting all presets makes the EPUB each preset asks for, whatever its exporter says.
+    <Fact>
+    Public Sub EbookExportOfAllPresetsKeepsThePresetsEpubChoice()
+        Dim Exporter As New LibLorbeto.clsSettings
+        Exporter.sSet("Title", "Salt")
+        Exporter.SaveSettings(clsEpub.CreateFilenameFromExportName(P.EBKFolder, "Kindle"))
+        Dim Calibre As String = ProjectTests.NewFolder()
+        IO.File.WriteAllText(IO.Path.Combine(Calibre, "ebook-convert"), "")
+        LibLorbeto.Globals.modGlobals.cSettings.sSet("CalibrePath", Calibre)
+        P.cPresets.Add(New clsPreset With {.Name = "Shop", .EbookRecipeKey = "Kindle", .ExportEpubOverride = True, .LEGACY_ChIDsSemiColonSeparated = P.Chapters.ChapterByIndex(1).ID & ";"}, "Shop")
+        Dim Scripts As String = ""
+        Dim E As New clsExportToEbook
+        AddHandler E.RunBat, Sub(F) Scripts &= F
+        Assert.True(E.ExportToEbook(P, New clsEbookExportSettings, New clsPickOpts With {.UseAllPresets = True}, "", ""))
+        Assert.Contains("ConvertToEpub", Scripts)
+    End Sub
+
 End Class

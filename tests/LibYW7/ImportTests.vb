@@ -66,4 +66,26 @@ Public Class ImportTests
         Assert.Equal("Inn", P.LocationByID(S.LocationIDByIndex(1)).Title)
         Assert.Equal("Idea", P.NoteByID(1).Title)
     End Sub
+
+    <Fact>
+    Public Sub WorkInProgressWithABoldHeadingBeforeAShortLastScene()
+        Dim P As New clsProject
+        Dim Text As String = "[h1][b]Chapter 1[/b][/h1]" & vbCrLf & "It began." & vbCrLf &
+            "[h1][b]Chapter 2[/b][/h1]" & vbCrLf & vbCrLf & "The End."
+        Assert.True((New clsImportWorkInProgress).ExtractWorkInProgressFromText(P, Text, "Chapter", "* * *"))
+        Assert.Equal(2, P.ChapterCount)
+        Assert.Equal("The End.", P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(2).ID, 1).Markup)
+    End Sub
+
+    <Fact>
+    Public Sub OutlineParagraphsBecomeScenesThreeToAChapter()
+        Dim P As New clsProject
+        Assert.True(P.CreateEmptyProject(IO.Path.Combine(ProjectTests.NewFolder(), "Outline.yw7")))
+        ' The file opens with a blank line, and the second paragraph ends with "!" and has no ".".
+        Dim Text As String = String.Join(vbCrLf, "", "The ship comes in.", "Run, Ilse, run!", "She hides.", "Night falls.")
+        Assert.True(ImportOutlineToScenes(P, Text, True))
+        Assert.Equal({3, 1}, P.ChaptersAsList.Select(Function(C) C.SceneCount).ToArray)
+        Assert.Equal("Run, Ilse, run!", P.SceneByChIDAndIndex(P.Chapters.ChapterByIndex(1).ID, 2).Title)
+        P.Clear()
+    End Sub
 End Class

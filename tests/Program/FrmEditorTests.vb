@@ -62,6 +62,20 @@ Public Class FrmEditorTests
             End Sub)
     End Sub
 
+    ' With "Use right Ctrl for DBCS entry" on, Ctrl+Shift+1 still marks the selection as the
+    ' first highlight.
+    <Fact>
+    Public Sub HighlightKey_WorksWithRightCtrlForDBCSEntry()
+        WithEditor(Sub(P, Sc) Return,
+            Sub(Ed, File, ScID)
+                Ed.UseRightctrlForDBCSEntryToolStripMenuItem.PerformClick()
+                Ed.txtMain.Select(0, 6)
+                GetType(Control).GetMethod("OnKeyDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(Ed.txtMain, {New KeyEventArgs(Keys.Control Or Keys.Shift Or Keys.D1)})
+                Ed.cmdSave.PerformClick()
+                Assert.Equal("[h1]Edmund[/h1] came to the town on a wet night.", SavedMarkup(File))
+            End Sub)
+    End Sub
+
     ' Scene > Split scene on '* * *' keeps the centred paragraph before the marker centred.
     <Fact>
     Public Sub SplitScene_KeepsAlignment()
@@ -145,6 +159,37 @@ Public Class FrmEditorTests
                 Assert.True(Q.LoadProjV7(File))
                 Dim S As clsScene = Q.SceneByID(ScID)
                 Assert.Equal({IDs(0), IDs(1), IDs(2)}, {S.CharIDs.Last, S.LocIDs.LastOrDefault, S.ItemIDs.LastOrDefault})
+            End Sub)
+    End Sub
+
+    ' Scene > Third to first person with nothing selected turns the whole scene once: the text is
+    ' replaced, not put in again at the caret.
+    <Fact>
+    Public Sub ThirdToFirst_WithNoSelection_ReplacesTheScene()
+        WithEditor(Sub(P, Sc) Sc.Markup = "He came to the town.",
+            Sub(Ed, File, ScID)
+                Ed.txtMain.Select(0, 0)
+                Using MainWindow.AnswerDialogs("OK")
+                    Ed.ChangeThirdToFirstToolStripMenuItem.PerformClick()
+                End Using
+                Ed.cmdSave.PerformClick()
+                Assert.Equal("I came to the town.", SavedMarkup(File))
+            End Sub)
+    End Sub
+
+    ' Add as alternate to: the selected name joins the character's aliases even when an alias
+    ' already holds it inside a longer name.
+    <Fact>
+    Public Sub AddAsAlternate_AddsANameFoundInsideALongerAlias()
+        WithEditor(Sub(P, Sc) P.CharByID(Sc.ViewPointID).AKA = "Edmundo",
+            Sub(Ed, File, ScID)
+                Ed.txtMain.Select(0, 6)
+                GetType(yWriter7.frmEditor).GetMethod("ctxRC_Opening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ed, {Ed.ctxRC, New System.ComponentModel.CancelEventArgs})
+                Ed.AddAsAlternateToToolStripMenuItem.DropDownItems(0).PerformClick()
+                Application.OpenForms.OfType(Of yWriter7.frmMain).Single.mnuSaveProj.PerformClick()
+                Dim Q As New clsProject
+                Assert.True(Q.LoadProjV7(File))
+                Assert.Equal("Edmundo;Edmund", Q.CharByID(Q.SceneByID(ScID).ViewPointID).AKA)
             End Sub)
     End Sub
 
