@@ -9,11 +9,11 @@ Public Class clsTabControl
         Using TabBrush As New SolidBrush(ThisTab.BackColor)
             e.Graphics.FillRectangle(TabBrush, e.Bounds)
         End Using
-        Dim Padding As Rectangle = e.Bounds
+        Dim TextBounds As Rectangle = e.Bounds
         ' Selected tab text is raised 2 pixels, others lowered 1.
         Dim Offset As Integer = If((e.State And DrawItemState.Selected) = DrawItemState.Selected, -2, +1)
-        Padding.Offset(1, Offset)
-        TextRenderer.DrawText(e.Graphics, ThisTab.Text, e.Font, Padding, ThisTab.ForeColor)
+        TextBounds.Offset(1, Offset)
+        TextRenderer.DrawText(e.Graphics, ThisTab.Text, e.Font, TextBounds, ThisTab.ForeColor)
     End Sub
     Private Sub SystemColorsChanged(sender As Object, e As EventArgs) Handles MyBase.SystemColorsChanged
     End Sub
