@@ -430,7 +430,6 @@ Protected moChannelColor As Color = Color.Empty
 
 		DrawLeft = DrawLeft + ThumbLeftImage.Width
 
-		Dim rtls As New Rectangle(New Point(DrawLeft, 1), New Size(ThumbWidth, Me.Height - 2))
 		e.Graphics.DrawImage(ThumbLeftSpanImage, DrawLeft, 1, ThumbWidth * 2, Me.Height - 2)
 
 		DrawLeft = DrawLeft + ThumbWidth
@@ -641,10 +640,10 @@ Protected moChannelColor As Color = Color.Empty
 
 	Private Sub SetupBrushTint()
 		' The alpha of 120 makes the overlay partly see-through over the channel color.
-		Dim TintedBrush As Color = Color.FromArgb(120, moChannelColor)
+		Dim TintColor As Color = Color.FromArgb(120, moChannelColor)
 
 		If ThumbBrush IsNot Nothing Then ThumbBrush.Dispose()
-		ThumbBrush = New SolidBrush(TintedBrush)
+		ThumbBrush = New SolidBrush(TintColor)
 
 	End Sub
 
