@@ -159,7 +159,7 @@ Public Class clsXcopy
         BGRead.WorkerSupportsCancellation = True
         BGRead.WorkerReportsProgress = True
         BGRead.RunWorkerAsync()
-        'Make sure we're not blocked  'SJC_S1_V273
+        'Make sure we're not blocked
         ResetEvent.Set()
 
         'Write to the destination drive. NOTE: Don't include progress reporting yet, don't want this going into the queue as well
@@ -200,8 +200,7 @@ tryagain:
 
     Private Sub BGRead_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
         'Read files
-        Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
-        Dim Result As Boolean = CBool(RunReadJob(worker, e)) 'Sets True / False (for compilater warning)
+        RunReadJob(CType(sender, BackgroundWorker), e)
 
         If mvarStopCopy Then
             ' On a stop, CopyStopped is raised here and FinishedCopy follows from
@@ -281,7 +280,6 @@ tryagain:
         If WritingBuffer Then
             'NOP - still writing from a previous cycle of the timer
         Else
-            Dim Worker As BackgroundWorker = CType(sender, BackgroundWorker)
             WriteBuffer()
         End If
     End Sub
@@ -592,7 +590,7 @@ tryagain:
                 End If
             Catch ex As Exception
                 RaiseEvent Progress("COPY FAILED")
-                RaiseEvent ErrorRpt("Error copying " & DestFilename, ex)   'SJC_S1_V344
+                RaiseEvent ErrorRpt("Error copying " & DestFilename, ex)
                 ' A file whose details could not be read or compared is skipped but still counted
                 ' as processed.
                 CopyReason.DoCopy = False
@@ -609,7 +607,7 @@ tryagain:
                     'File is larger than cache size - copy directly to primary
                     RaiseEvent Progress("Copying " & SourceFilenameOnly & " [" & CopyReason.Why & "]")
                     Try
-                        If Not cFile.CopyFile(F.strFileWithPath, DestFilename) Then   'SJC_S1_V280
+                        If Not cFile.CopyFile(F.strFileWithPath, DestFilename) Then
                             XCopy = False
                             If Not mvarStopCopy Then
                                 RaiseEvent Progress("COPY FAILED")
@@ -620,7 +618,7 @@ tryagain:
                         Interlocked.Increment(mvarFilesProcessed)
                         Interlocked.Increment(mVarCopyCount)
 
-                    Catch ex As Exception   'SJC_S1_V281
+                    Catch ex As Exception
                         RaiseEvent Progress("COPY FAILED")
                         RaiseEvent ErrorRpt("Error copying " & DestFilename, ex)
                         CopyReason.DoCopy = False
@@ -733,7 +731,7 @@ tryagain:
                         File.WriteAllBytes(cFile.FixLongPath(strDestFile), strSourceFile.strContent)
                         cFile.SetFileDates(strSourceFile.strFileWithPath, strDestFile)
                         RaiseEvent Progress("Wrote " & strSourceFile.strFilenameOnly & " [" & strData.CopyRequired.Why & "]")
-                    Catch ex As AccessViolationException   'SJC_S1_V281
+                    Catch ex As AccessViolationException
                         RaiseEvent ErrorRpt("ERROR writing " & strSourceFile.strFilenameOnly, ex)
                     Catch ex As Exception
                         RaiseEvent ErrorRpt("ERROR writing " & strSourceFile.strFilenameOnly, ex)
@@ -749,7 +747,7 @@ tryagain:
                     'wait for next timer event
                     WritingBuffer = False
                     ' Entries left in colCache wait for the writer that a later tick starts.
-                    Exit While    'SJC_S1_V354
+                    Exit While
                 End Try
 
                 ' Checked after each file, so a stop lets the current write finish first.
