@@ -113,8 +113,7 @@ ErrorHandler:
 
 
     Private Sub BGRead_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
-        Dim Worker As BackgroundWorker = CType(sender, BackgroundWorker)
-        Dim bolReadSuccess As Boolean = RunReadJob(Worker, e)
+        RunReadJob(CType(sender, BackgroundWorker), e)
 
         If mvarStopCopy Then
             RaiseEvent CopyStopped()
@@ -188,7 +187,6 @@ ErrorHandler:
             Exit Sub
         End If
 
-        Dim Worker As BackgroundWorker = CType(sender, BackgroundWorker)
         WriteBuffer()
 
     End Sub
@@ -220,8 +218,7 @@ ErrorHandler:
     End Function
 
     Public Function ReadLoadedCount() As Integer
-        Dim iTMP As Integer = LoadedCount()
-        Return iTMP
+        Return LoadedCount()
     End Function
 
     Public ReadOnly Property CopyCount() As Integer
