@@ -110,18 +110,16 @@ Public Class clsLex
         Try
             colWords.Clear()
 
-            Dim sbWord As New System.Text.StringBuilder
             Dim intStartSearch As Integer = 0
             Dim intSpaceFound As Integer = 0
             Dim intCRFound As Integer = 0
             Dim intEndWord As Integer = 0
 
             Dim cWord As New clsWord
-            Dim nextWord As New clsWord
 
             Dim strWord As String = ""
             ' Nothing for an enum is 0, which is FontStyle.Regular.
-            Dim mvarDefaultFontStyle As FontStyle = Nothing
+            Dim DefaultFontStyle As FontStyle = Nothing
             Dim Centered As Boolean = False
 
             Dim boolCR As Boolean, hasSpace As Boolean, boolReadNext As Boolean
@@ -173,7 +171,7 @@ Public Class clsLex
                     strWord = strWord.Replace(Microsoft.VisualBasic.vbTab, "") 'FIX Tabs
 
                     cWord = New clsWord()
-                    cWord.Style = mvarDefaultFontStyle
+                    cWord.Style = DefaultFontStyle
                     cWord.Centered = Centered
 
                     If boolReadNext Then
@@ -215,21 +213,21 @@ Public Class clsLex
                         End If
 
                         Centered = cWord.Centered
-                        mvarDefaultFontStyle = cWord.Style
+                        DefaultFontStyle = cWord.Style
 
                         If strWord.Contains("</B>") Then
                             ' Xor toggles the bit off again for the words that follow.
-                            mvarDefaultFontStyle = mvarDefaultFontStyle Xor FontStyle.Bold
+                            DefaultFontStyle = DefaultFontStyle Xor FontStyle.Bold
                             strWord = strWord.Replace("</B>", "")
                         End If
 
                         If strWord.Contains("</I>") Then
-                            mvarDefaultFontStyle = mvarDefaultFontStyle Xor FontStyle.Italic
+                            DefaultFontStyle = DefaultFontStyle Xor FontStyle.Italic
                             strWord = strWord.Replace("</I>", "")
                         End If
 
                         If strWord.Contains("</U>") Then
-                            mvarDefaultFontStyle = mvarDefaultFontStyle Xor FontStyle.Underline
+                            DefaultFontStyle = DefaultFontStyle Xor FontStyle.Underline
                             strWord = strWord.Replace("</U>", "")
                         End If
 
@@ -259,7 +257,7 @@ Public Class clsLex
             ' Empty input still yields one empty word.
             strWord = strText.Substring(intStartSearch)
             cWord = New clsWord()
-            cWord.Style = mvarDefaultFontStyle
+            cWord.Style = DefaultFontStyle
             cWord.Centered = Centered
             cWord.Word = strWord
             colWords.Add(cWord)
@@ -350,7 +348,7 @@ Public Class clsLex
             Dim extraSpacePerLine As Single
             Dim linesPerPage As Integer
             Dim inLine As Boolean
-            Dim fPageNumbers As Single
+            Dim SpaceWidth As Single
             Dim cPage As clsPage
             Dim cSentence As clsSentence
             Dim cWord As clsWord
@@ -389,10 +387,8 @@ Public Class clsLex
             End If
 
             ' One space width is allowed as slack on each line.
-            fPageNumbers = TextRenderer.MeasureText(" ", mvarRFont).Width
-            cPage = New clsPage()
+            SpaceWidth = TextRenderer.MeasureText(" ", mvarRFont).Width
             cSentence = New clsSentence()
-            mvarRFont = mvarRFont
             cPage = AddPage()
             cPage.Add(cSentence)
 
@@ -406,7 +402,7 @@ Public Class clsLex
 
                 ' Wraps once the line would pass the slack width plus 5%. Example: max 500 and a
                 ' space of 4 wrap above 529.2.
-                If wordMeasure + cSentence.Width > (mvarMaxSentenceLength + fPageNumbers) * 1.05 Then
+                If wordMeasure + cSentence.Width > (mvarMaxSentenceLength + SpaceWidth) * 1.05 Then
                     cSentence = New clsSentence()
                     ' The page limit is checked only when a new line starts.
                     If cPage.SentenceCount >= linesPerPage Then cPage = AddPage() 'New page cause sentence too wide
@@ -423,7 +419,7 @@ Public Class clsLex
                 If cWord.EOL Then 'New paragraph
 
                     cSentence.EOP = True
-                    cSentence.TrimLastWord(fPageNumbers)
+                    cSentence.TrimLastWord(SpaceWidth)
                     inLine = False
 
                     If cSentence.Sentence.Contains("Chapter") Or cSentence.Sentence.Contains("CHAPTER") Then
