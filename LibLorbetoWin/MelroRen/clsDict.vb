@@ -23,10 +23,6 @@ Public Class clsDict
 
     Public Sub AddWordPair(WordPair As clsWordPair)
         If Words Is Nothing Then Words = New clsCollection(Of clsWordPair)
-        With WordPair
-            .NewWord = .NewWord
-            .OriginalWord = .OriginalWord
-        End With
         Words.Add(WordPair)
 
     End Sub
