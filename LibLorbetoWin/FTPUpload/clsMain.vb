@@ -38,12 +38,9 @@ Public Class clsMain
     ''' Builds a new site manager form on each call and blocks until it closes.
     ''' </summary>
     Public Function ShowMainForm() As DialogResult
-        Dim res As DialogResult
-
         Using mv As New frmMain
-            res = mv.ShowDialog()
+            Return mv.ShowDialog()
         End Using
-        Return res
     End Function
     ' Downloads files from a remote site to a local folder.
     Public Function DownloadFile(ByVal SiteName As String, _
@@ -82,12 +79,10 @@ Public Class clsMain
                                ByVal FilesWithPaths As clsCollection(Of String), _
                                ByVal AsciiUpload As Boolean, _
                                ByVal Silent As Boolean) As Boolean
-        Dim bUL As Boolean
         mvarSilent = Silent
 
         fUpload.Show()
-        bUL = fUpload.DoUpload(SiteName, DestFolder, FilesWithPaths, AsciiUpload, mvarSilent)
-        Return bUL
+        Return fUpload.DoUpload(SiteName, DestFolder, FilesWithPaths, AsciiUpload, mvarSilent)
     End Function
 
     Public Sub HaltUploads()
