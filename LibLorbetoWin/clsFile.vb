@@ -151,14 +151,14 @@ Public Class clsFile
     Private Function CopyFileWithProgress(ByVal Sourcefilename As String,
     ByVal DestFilename As String) As Boolean
 
-        Dim lintSourceData As System.IO.FileStream
-        Dim lintDestdata As System.IO.FileStream
+        Dim SourceStream As System.IO.FileStream
+        Dim DestStream As System.IO.FileStream
 
-        Dim lintSourceReader As System.IO.BinaryReader
-        Dim lintDestWriter As System.IO.BinaryWriter
-        Dim lintBytesRead As Integer
+        Dim SourceReader As System.IO.BinaryReader
+        Dim DestWriter As System.IO.BinaryWriter
+        Dim BytesRead As Integer
         Const CopyBufferSize As Integer = 65000
-        Dim MyData(CopyBufferSize - 1) As Byte
+        Dim CopyBuffer(CopyBufferSize - 1) As Byte
 
         ' Make sure user can write to the file
         mvarStopCopy = False
@@ -171,43 +171,43 @@ Public Class clsFile
 
             'The source file must be open for reading and
             ' not be write protected.
-            lintSourceData = New IO.FileStream(Sourcefilename,
+            SourceStream = New IO.FileStream(Sourcefilename,
                IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
-            lintSourceReader = New BinaryReader(lintSourceData)
+            SourceReader = New BinaryReader(SourceStream)
 
-            lintDestdata = New IO.FileStream(DestFilename, IO.FileMode.Create, IO.FileAccess.Write)
-            lintDestWriter = New IO.BinaryWriter(lintDestdata)
+            DestStream = New IO.FileStream(DestFilename, IO.FileMode.Create, IO.FileAccess.Write)
+            DestWriter = New IO.BinaryWriter(DestStream)
 
             ' The total is fixed before the loop, and the running count in Progress rises toward
             ' it chunk by chunk.
-            mvarCopyFileSize = lintSourceData.Length
+            mvarCopyFileSize = SourceStream.Length
             mvarCopyFileProgress = 0
 
-            lintBytesRead = lintSourceReader.Read(MyData, 0, CopyBufferSize)
+            BytesRead = SourceReader.Read(CopyBuffer, 0, CopyBufferSize)
 
-            While lintBytesRead > 0
+            While BytesRead > 0
 
-                lintDestWriter.Write(MyData, 0, lintBytesRead)
+                DestWriter.Write(CopyBuffer, 0, BytesRead)
                 ' A full 65000-byte chunk yields to the message loop, so a StopCopy from the UI is
                 ' seen during long copies. A 200,000-byte file reads 65000, 65000, 65000 and 5000
                 ' bytes, yielding after the first three only.
-                If lintBytesRead = CopyBufferSize Then cDelay.RegularDoEvents()
-                mvarCopyFileProgress += lintBytesRead
+                If BytesRead = CopyBufferSize Then cDelay.RegularDoEvents()
+                mvarCopyFileProgress += BytesRead
                 RaiseEvent Progress(Sourcefilename, mvarCopyFileProgress, mvarCopyFileSize)
 
                 ' The stop flag is checked after the chunk is written and reported, so a stopped
                 ' copy leaves a partial destination that is deleted below.
                 If mvarStopCopy Then Exit While
-                lintBytesRead = lintSourceReader.Read(MyData, 0, CopyBufferSize)
+                BytesRead = SourceReader.Read(CopyBuffer, 0, CopyBufferSize)
 
             End While
 
             ' All four streams are closed before the delete below, because the open destination
             ' handle would block File.Delete.
-            lintSourceReader.Close()
-            lintDestWriter.Close()
-            lintSourceData.Close()
-            lintDestdata.Close()
+            SourceReader.Close()
+            DestWriter.Close()
+            SourceStream.Close()
+            DestStream.Close()
 
             'Remove the file if it was incompletely copied
             If mvarStopCopy Then
@@ -224,8 +224,8 @@ Public Class clsFile
             CopyFileWithProgress = False
             Throw ex
         Finally
-            If lintSourceData IsNot Nothing Then lintSourceData.Close()
-            If lintDestdata IsNot Nothing Then lintDestdata.Close()
+            If SourceStream IsNot Nothing Then SourceStream.Close()
+            If DestStream IsNot Nothing Then DestStream.Close()
         End Try
     End Function
 
