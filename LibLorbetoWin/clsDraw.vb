@@ -55,9 +55,7 @@ Public Class clsDraw
             ' Drawing goes into a backing bitmap so the text survives repaints. A bitmap sized
             ' to the client area is made only if no image exists.
             If Pic1.Image Is Nothing Then
-                Dim B As Bitmap
-                B = New Bitmap(Pic1.ClientRectangle.Width, Pic1.ClientRectangle.Height)
-                Pic1.Image = B
+                Pic1.Image = New Bitmap(Pic1.ClientRectangle.Width, Pic1.ClientRectangle.Height)
             End If
             g = Graphics.FromImage(Pic1.Image)
 

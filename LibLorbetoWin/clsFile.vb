@@ -40,7 +40,6 @@ Public Class clsFile
     End Sub
     '
     Public Sub RunFileWithWait(ByVal Filename As String, Optional ByVal FilePath As String = "")
-        Dim CommandLine As String = ""
         Dim CurrentDrive As String
         Dim CurrentDir As String
         'Ensure the drive and path are reset to current each time
@@ -58,9 +57,9 @@ Public Class clsFile
             ' goes through cText.AddQuotes.
             If Filename.Contains(ascii_DblQuote) Then
                 ' With Wait set to True, Shell blocks until the started program exits.
-                Dim proc As Integer = Shell(Filename, AppWinStyle.NormalFocus, True)
+                Shell(Filename, AppWinStyle.NormalFocus, True)
             Else
-                Dim proc As Integer = Shell(cText.AddQuotes(Filename), AppWinStyle.NormalFocus, True)
+                Shell(cText.AddQuotes(Filename), AppWinStyle.NormalFocus, True)
             End If
         Catch ex As System.IO.FileNotFoundException
             ChDir(CurrentDir)
@@ -78,7 +77,6 @@ Public Class clsFile
         End Try
     End Sub
     Public Sub RunFileWithWait(ByVal Filename As String, FilePath As String, Parameters As String)
-        Dim CommandLine As String = ""
         Dim CurrentDrive As String
         Dim CurrentDir As String
         'Ensure the drive and path are reset to current each time
@@ -93,10 +91,10 @@ Public Class clsFile
                 ChDrive(NewDrive)
             End If
             If Filename.Contains(ascii_DblQuote) Then
-                Dim ProcID As Integer = Shell(Filename & " " & Parameters, AppWinStyle.NormalFocus, True)
+                Shell(Filename & " " & Parameters, AppWinStyle.NormalFocus, True)
             Else
                 ' Parameters are appended after a space, outside the quoted file name.
-                Dim ProcID As Integer = Shell(cText.AddQuotes(Filename) & " " & Parameters, AppWinStyle.NormalFocus, True)
+                Shell(cText.AddQuotes(Filename) & " " & Parameters, AppWinStyle.NormalFocus, True)
             End If
         Catch ex As System.IO.FileNotFoundException
         Catch ex2 As System.Exception
