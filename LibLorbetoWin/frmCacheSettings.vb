@@ -69,23 +69,23 @@ Public Class frmCacheSettings
             ' CInt rounds to the nearest whole number, halves to even, so "0.5" becomes 0 and
             ' "1.5" becomes 2; with a file limit of 1, only 1 passes. Text that is not a number
             ' throws and goes to the Catch, which logs and reports it.
-            Dim xx As Integer = CInt(txtFileSizeMB.Text)
-            Dim yy As Integer = CInt(txtCacheMemMB.Text)
+            Dim FileSizeMB As Integer = CInt(txtFileSizeMB.Text)
+            Dim CacheMemMB As Integer = CInt(txtCacheMemMB.Text)
 
-            If xx < 0.1 Or xx > MAXCACHEFILE_MB Then
+            If FileSizeMB < 0.1 Or FileSizeMB > MAXCACHEFILE_MB Then
                 MsgBox("Maximum cache file size must be between 0.1Mb and " & MAXCACHEFILE_MB & "Mb")
                 SavedOK = False
                 Exit Function
             End If
 
-            If yy < 1 Or yy > MAXMEM_MB Then
+            If CacheMemMB < 1 Or CacheMemMB > MAXMEM_MB Then
                 MsgBox("Max memory must be between 1 and " & CStr(MAXMEM_MB) & " (mb)")
                 SavedOK = False
                 Exit Function
             End If
 
-            _FileSize = xx
-            _CacheMem = yy
+            _FileSize = FileSizeMB
+            _CacheMem = CacheMemMB
 
             Return True
         Catch ex As Exception

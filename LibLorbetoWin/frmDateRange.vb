@@ -29,7 +29,7 @@ Public Class frmDateRange
     Private Sub cmbDates_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbDates.SelectedIndexChanged
         Dim cDT1 As DateTime
         Dim cDT2 As DateTime
-        Dim iDay As Integer
+        Dim MondayCount As Integer
 
         ' Both labels start at today, so presets that set only the From date end today. Custom
         ' Range also resets both to today.
@@ -51,12 +51,12 @@ Public Class frmDateRange
             Case 3 ' Last week complete
                 cDT1 = Now
                 cDT2 = cDT1.Date
-                iDay = 0
+                MondayCount = 0
                 ' Counts Mondays while stepping back; today counts when it is a Monday. On a
                 ' Wednesday the walk passes this Monday (1) and stops at the previous Monday (2).
                 Do
-                    If cDT2.DayOfWeek = DayOfWeek.Monday Then iDay = iDay + 1
-                    If iDay >= 2 Then Exit Do
+                    If cDT2.DayOfWeek = DayOfWeek.Monday Then MondayCount = MondayCount + 1
+                    If MondayCount >= 2 Then Exit Do
                     cDT2 = cDT2.AddDays(-1)
                 Loop
                 lblFromDate.Text = cDT2.Date.ToString

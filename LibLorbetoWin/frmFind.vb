@@ -99,7 +99,7 @@ Partial Public Class frmFind
     End Sub
 
     Private Function MakeFindOptions(DoWhat As SJFind.FindType, Direction As SJFind.SearchDirection) As SJFind.FindOptions
-        Dim CheckOne As Boolean
+        Dim ReplaceInFind As Boolean
         Try
             Dim FindOptions As New SJFind.FindOptions
 
@@ -139,11 +139,11 @@ Partial Public Class frmFind
                 ' if whole word turned on...not applicable. Only do this check if wholeword is NOT set
                 If FindOptions.WholeWord = False Then
                     If FindOptions.Sensitive = True And modGlobals.cText.CountStringInString(FindOptions.EnteredSearchString, FindOptions.ReplaceWith, LibLorbeto.Compat.CompatStd.CompareMethod.vbBinaryCompare) > 0 Then
-                        CheckOne = True
+                        ReplaceInFind = True
                     ElseIf FindOptions.Sensitive = False And modGlobals.cText.CountStringInString(FindOptions.EnteredSearchString, FindOptions.ReplaceWith, LibLorbeto.Compat.CompatStd.CompareMethod.vbTextCompare) > 0 Then
-                        CheckOne = True
+                        ReplaceInFind = True
                     End If
-                    If CheckOne Then
+                    If ReplaceInFind Then
                         Throw New Exception("Invalid Search/Replace. Your 'replace' string is contained in your 'find' string. Try again after ticking 'Whole Word'")
                     End If
                 End If

@@ -68,21 +68,21 @@ Public Class frmCacheSettings
 
 			' CInt rounds half to even, so "0.5" gives 0 and fails the check below, while "0.7"
 			' gives 1. Text that is not a number throws, and the error is logged and reported.
-			Dim txtFileSizeMB As Integer = CInt(Me.txtFileSizeMB.Text)
-			Dim txtCacheMemMB As Integer = CInt(Me.txtCacheMemMB.Text)
+			Dim FileSizeMB As Integer = CInt(Me.txtFileSizeMB.Text)
+			Dim CacheMemMB As Integer = CInt(Me.txtCacheMemMB.Text)
 
 			' For an Integer, below 0.1 means 0 or negative.
-			If txtFileSizeMB < 0.1 Or txtFileSizeMB > MAXCACHEFILE_MB Then
+			If FileSizeMB < 0.1 Or FileSizeMB > MAXCACHEFILE_MB Then
 				MsgBox("Maximum cache file size must be between 0.1Mb and " & CStr(MAXCACHEFILE_MB) & "Mb")
 				Return False
 			End If
-			If txtCacheMemMB < 1 Or txtCacheMemMB > MAXMEM_MB Then
+			If CacheMemMB < 1 Or CacheMemMB > MAXMEM_MB Then
 				MsgBox("Max memory must be between 1 and " & CStr(MAXMEM_MB) & " (mb)")
 				Return False
 			End If
 
-			_FileSize = txtFileSizeMB
-			_CacheMem = txtCacheMemMB
+			_FileSize = FileSizeMB
+			_CacheMem = CacheMemMB
 
 			Return True
 
