@@ -107,7 +107,7 @@ Public Class frmPassword
         Remember = False
     End Sub
 
-    Private Sub cmbOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+    Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         Try
             ' On a mismatch the dialog stays open and nothing is recorded.
             If Me.RequireConfirmation AndAlso (txtPW.Text <> txtConfirmPwd.Text) Then
@@ -123,7 +123,7 @@ Public Class frmPassword
         End Try
     End Sub
 
-    Private Sub cmbCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
+    Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         PasswordCancelled()
         Me.Hide()
     End Sub

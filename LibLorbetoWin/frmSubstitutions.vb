@@ -99,7 +99,7 @@ Public Class frmSubstitutions
     Private Sub cmdDemote_Click(sender As Object, e As EventArgs) Handles cmdDemote.Click
     End Sub
 
-    Private Sub ListView1_DoubleClick(sender As Object, e As EventArgs) Handles ListSubs.DoubleClick
+    Private Sub ListSubs_DoubleClick(sender As Object, e As EventArgs) Handles ListSubs.DoubleClick
 
         Dim li As ListViewItem = ListSubs.FocusedItem
 
