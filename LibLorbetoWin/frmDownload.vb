@@ -136,7 +136,7 @@ Public Class frmDownload
 		'Check for wildcard specifying full download
 		If ((FileNames.Count > 0)) Then
 				'...check for wildcard
-			If (FileNames(1).ToString = "*") Then
+			If (FileNames(1) = "*") Then
 				' Only the first entry is checked. A "*" there downloads the whole source folder,
 				' the other names are ignored and the per-file loop is skipped.
 				Try

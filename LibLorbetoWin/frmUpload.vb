@@ -204,7 +204,7 @@ Friend Class frmUpload
             End Try
             ' Shows whole kilobytes. 1,536,000 bytes gives "1500kb". Math.Round rounds halves to
             ' even, so 2560 bytes gives "2kb".
-            lblMbDone.Text = CType(System.Math.Round(Bytestransferred / 1024, 0), String) & "kb"
+            lblMbDone.Text = System.Math.Round(Bytestransferred / 1024, 0) & "kb"
             lblFileOnly.Text = Globals.cFile.FileOnly(LocalPath)
             lblPath.Text = Globals.cFile.PathOnly(LocalPath)
             RaiseEvent FTPProgress("Uploading " & Globals.cFile.FileOnly(LocalPath) & " - " & lblMbDone.Text)
