@@ -190,9 +190,9 @@ Friend Class frmGetDate
     End Sub
 
     Private Sub txtDay_LostFocus(sender As Object, e As EventArgs) Handles txtDay.LostFocus
-        ' 2 is DialogResult.Cancel. When cancelling, the field is not padded or re-selected, so
-        ' Escape and Cancel are not held up by a bad day.
-        If Me.DialogResult <> 2 Then
+        ' When cancelling, the field is not padded or re-selected, so Escape and Cancel are not
+        ' held up by a bad day.
+        If Me.DialogResult <> DialogResult.Cancel Then
             If Len(txtDay.Text) = 1 Then
                 ' If only 1 digit, add a zero
                 txtDay.Text = "0" & txtDay.Text
@@ -248,7 +248,7 @@ Friend Class frmGetDate
     End Sub
 
     Private Sub TxtMonth_LostFocus(sender As Object, e As EventArgs) Handles TxtMonth.LostFocus
-        If Me.DialogResult <> 2 Then
+        If Me.DialogResult <> DialogResult.Cancel Then
             If Len(TxtMonth.Text) = 1 Then TxtMonth.Text = "0" & TxtMonth.Text 'if only 1 digit, add a zero
         End If
     End Sub
