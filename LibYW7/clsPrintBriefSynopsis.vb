@@ -24,7 +24,6 @@ Public Class clsPrintBriefSynopsis
         Dim intScene As Integer
         Dim intChapter As Integer
         Dim cReport As clsReport
-        Dim strOldChapter As String
         Dim blnChapterShown As Boolean
         Dim cChapter As clsChapter
         Dim cScene As clsScene
@@ -48,7 +47,6 @@ Public Class clsPrintBriefSynopsis
             If cProject.ChapterCount = 0 Then Exit Sub
             cReport = New clsReport(ReportName)
 
-            strOldChapter = ""
             BusyMouse()
             cReport.AddTitle()
             cReport.AddCentered("Does not include any scenes or chapters marked as 'Unused'")
@@ -92,7 +90,6 @@ Public Class clsPrintBriefSynopsis
                             cReport.AddCell("&nbsp;", "")
                         Else
                             cReport.AddGreyCell(cChapter.Title, "")
-                            strOldChapter = cChapter.Title
                             blnChapterShown = True
                         End If
                         ' intScene is the scene's position in the chapter, counted before

@@ -53,7 +53,6 @@ Public Class clsPrintFullSynopsis
             cSubs.BusyMouse()
 
             Dim cReport As New clsReport(ReportName)
-            Dim ChapTitle As String = ""
             Dim ChapHeaderDone As Boolean
             Dim sceneIndex As Integer
             Dim cChapter As clsChapter
@@ -111,7 +110,6 @@ Public Class clsPrintFullSynopsis
                         cReport.AddCell(cChapter.ShortTitle)
                         cReport.AddCell(ChapterWordcount(cProject, cChapter.ID, cOpts.WithUnused) & " words<br />" & cChapter.Notes)
                         cReport.AddCell("")
-                        ChapTitle = cChapter.Title
                         ChapHeaderDone = True
                         cReport.CloseRow()
                     End If
