@@ -189,9 +189,6 @@ Partial Public Class clsExportToEPUBIntegrated
                     Dim bHasContent As Boolean = False
                     ' Non-regular chapters are skipped entirely.
                     If chapt.RegularChapter = True Then
-                        Dim fname As String = IO.Path.Combine(cFile.PathOnly(EpubFilename), Replace(chapt.Title, " ", ""))
-                        fname = cFile.StripBadFileChar(fname)
-
                         'We use bSuppressChapterBreak to indicate chapters in the EPUB that need a page break
                         'prior to starting and I've set them as title="true", see below.
                         If chapt.Title.StartsWith("@#") Or (chapt.SuppressChapterBreak And chapt.SuppressChapterTitle) Then

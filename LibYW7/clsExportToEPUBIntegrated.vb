@@ -354,10 +354,8 @@ Partial Public Class clsExportToEPUBIntegrated
                 Dim SomethingWasExported As Boolean
 
                 Dim FileID As Integer = 0
-                Dim strBasename As String = ""
                 Dim ThisTitle As String
                 Dim isUnSectioned As Boolean
-                Dim strFileExportContent As New StringBuilder
                 cEpub.Clear()
                 Dim SceneBreak As String = "@ChapterContentTitle@"
                 Dim IndentStringx As String = "<p class='centered'>" & cProject.HtmlSceneDivider & "</p>"
@@ -368,13 +366,10 @@ Partial Public Class clsExportToEPUBIntegrated
                 cSubs.BusyMouse()
 
                 Dim HTMLChapter As New StringBuilder
-                Dim ThisChTitle As String = ""
-                Dim IX As Integer = 1
 
                 Dim chapterCount As Integer = colChIDs.Count()
                 Dim currentChapter As Integer = 0
                 Dim lastTitle As String = ""
-                Dim SuppressChapterBreak As Boolean
 
                 Dim Chapters As List(Of clsChapter) = cProject.ChaptersAsList
                 For Each cChapter As clsChapter In Chapters
@@ -403,9 +398,6 @@ Partial Public Class clsExportToEPUBIntegrated
 
                         ' Non-regular chapters still count toward progress but produce no part.
                         If cChapter.RegularChapter Then
-                            strBasename = cFile.RemoveIllegalChars(Compat.Replace(cChapter.Title, " ", ""))
-                            strBasename = Path.Combine(cFile.PathOnly(Filename), strBasename)
-
                             ' "@#" must be tested before "@", because "@#" titles also start with
                             ' "@". "@#" suppresses both title and break, "@" only the title. Both
                             ' set the flags on the project's chapter object itself.
@@ -420,7 +412,6 @@ Partial Public Class clsExportToEPUBIntegrated
                                 ThisTitle = cChapter.Title
                             End If
 
-                            SuppressChapterBreak = cChapter.SuppressChapterBreak
                             isUnSectioned = cChapter.SuppressChapterTitle
                             'Now loop through all the scenes in the selected chapter.
                             For intScCount As Integer = 1 To cChapter.SceneCount
@@ -523,14 +514,12 @@ Partial Public Class clsExportToEPUBIntegrated
                                     Dim str As String
 
                                     If Compat.Replace(parts(0), SceneBreak, "").Trim().Length > 0 Then
-                                        strFileExportContent.Append(parts(0))
                                         FileID += 1
                                         Dim firstChapter As clsEpubChapter = cEpub.AddPart("ID" & FileID, strConverted, ThisTitle, parts(0), isUnSectioned, cProject.BookShortCode, True)
                                         AddAdditionalFields(cProject, cChapter, firstChapter)
                                     End If
 
                                     For px As Integer = 1 To numberOfParts - 1
-                                        Dim ch As Integer = 1
                                         str = "@ChapterContentTitle@" & vbCrLf & pattern & parts(px)
                                         ' FileID only grows when a part is added, so parts are
                                         ' numbered ID1, ID2, ... with no gaps. Chapters that
@@ -542,12 +531,10 @@ Partial Public Class clsExportToEPUBIntegrated
                                             ' heading prefix is directly followed by ">".
                                             str = Compat.Replace(str, pattern & ">", pattern & "><small>" & strConverted & "</small>")
                                         End If
-                                        strFileExportContent.Append(str)
                                         Dim newChapter As clsEpubChapter = cEpub.AddPart("ID" & FileID, strConverted, ThisTitle, str, isUnSectioned, cProject.BookShortCode, True)
                                         AddAdditionalFields(cProject, cChapter, newChapter)
                                     Next
                                 Else
-                                    strFileExportContent.Append(ThisChapterContent)
                                     FileID += 1
                                     Dim newChapter As clsEpubChapter = cEpub.AddPart("ID" & FileID, strConverted, ThisTitle, ThisChapterContent, isUnSectioned, cProject.BookShortCode, True)
                                     AddAdditionalFields(cProject, cChapter, newChapter)
