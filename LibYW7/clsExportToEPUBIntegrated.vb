@@ -358,7 +358,7 @@ Partial Public Class clsExportToEPUBIntegrated
                 Dim isUnSectioned As Boolean
                 cEpub.Clear()
                 Dim SceneBreak As String = "@ChapterContentTitle@"
-                Dim IndentStringx As String = "<p class='centered'>" & cProject.HtmlSceneDivider & "</p>"
+                Dim SceneDivider As String = "<p class='centered'>" & cProject.HtmlSceneDivider & "</p>"
 
 
                 If Filename = "" Then Return (False)
@@ -425,10 +425,10 @@ Partial Public Class clsExportToEPUBIntegrated
                                         If cScene.ExportWhenHTML Then
                                             'Only do this scene if the export condition includes the tag.
                                             'We will always export a scene if there are no conditional tags.
-                                            strSceneText = modParseMarkupVars.MarkupWithParsedVars(cProject, cScene, colActiveTags, eFinalExportType.Ebook, IndentStringx, colVars)
+                                            strSceneText = modParseMarkupVars.MarkupWithParsedVars(cProject, cScene, colActiveTags, eFinalExportType.Ebook, SceneDivider, colVars)
                                         End If
                                     Else
-                                        strSceneText = modParseMarkupVars.MarkupWithParsedVars(cProject, cScene, colActiveTags, eFinalExportType.Ebook, IndentStringx, colVars)
+                                        strSceneText = modParseMarkupVars.MarkupWithParsedVars(cProject, cScene, colActiveTags, eFinalExportType.Ebook, SceneDivider, colVars)
                                     End If
 
                                     'The availability of the title of a previously-exported file is used in chapter-break
@@ -480,7 +480,7 @@ Partial Public Class clsExportToEPUBIntegrated
                                                 If Not nextScene.Unused And PassesExportFilters(nextScene) Then
                                                     If Not nextScene.AppendToPrevious Then
                                                         HTMLChapter.AppendLine("")
-                                                        HTMLChapter.AppendLine(IndentStringx)
+                                                        HTMLChapter.AppendLine(SceneDivider)
                                                         HTMLChapter.AppendLine("")
                                                     End If
                                                 End If
