@@ -73,8 +73,6 @@ Public Module modExp
 
             P.cPresets.Remove(ExportTitle)
             DeleteCustomExport = True
-
-            DeleteCustomExport = True
         Catch ex As Exception
             Throw ex
         End Try
