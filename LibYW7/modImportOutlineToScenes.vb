@@ -15,7 +15,7 @@ Public Module modImportOutlineToScenes
     Public Function ImportOutlineToScenes(cProject As clsProject, strContent As String, PlainText As Boolean) As Boolean
 
         Dim Result As Boolean = False
-        Dim i As Integer
+        Dim ChapterNumber As Integer
         Dim ShortDesc As String
         Dim DotPos As Integer
         Dim CHID As Integer
@@ -38,7 +38,7 @@ Public Module modImportOutlineToScenes
             strContent = strContent.Replace(vbCrLf, vbLf)
             'Now replace LF with CRLF
             strContent = strContent.Replace(vbLf, vbCrLf)
-            i = 0
+            ChapterNumber = 0
 
             Dim paragraphs() As String
             paragraphs = Split(strContent, vbCrLf)
@@ -48,21 +48,21 @@ Public Module modImportOutlineToScenes
             [cChar].Title = "Unnamed"
             cProject.AddChar([cChar])
 
-            For iCHLoop = 0 To paragraphs.Length - 1
-                If Trim(paragraphs(iCHLoop)) <> "" Then
+            For ParaIndex = 0 To paragraphs.Length - 1
+                If Trim(paragraphs(ParaIndex)) <> "" Then
                     'First, find the end of the first sentence to use as the short description
-                    DotPos = Instr(paragraphs(iCHLoop), ".", CompatStd.CompareMethod.Text)
+                    DotPos = Instr(paragraphs(ParaIndex), ".", CompatStd.CompareMethod.Text)
                     ' If "!" comes before the first ".", the sentence ends there, e.g. "Run! Now."
                     ' gives "Run!".
-                    If Instr(paragraphs(iCHLoop), "!", CompatStd.CompareMethod.Text) <> 0 And (DotPos = 0 Or Instr(paragraphs(iCHLoop), "!", CompatStd.CompareMethod.Text) < DotPos) Then
+                    If Instr(paragraphs(ParaIndex), "!", CompatStd.CompareMethod.Text) <> 0 And (DotPos = 0 Or Instr(paragraphs(ParaIndex), "!", CompatStd.CompareMethod.Text) < DotPos) Then
                         'And if there's an explamation mark BEFORE the full stop, shorten 
                         'short desc to end at that:
-                        DotPos = Instr(paragraphs(iCHLoop), "!", CompatStd.CompareMethod.Text)
+                        DotPos = Instr(paragraphs(ParaIndex), "!", CompatStd.CompareMethod.Text)
                     End If
                     If DotPos <> 0 Then
                         ' InStr is 1-based, so Left keeps the punctuation mark, e.g. "She runs.
                         ' Then" gives "She runs."
-                        ShortDesc = Left(paragraphs(iCHLoop), DotPos)
+                        ShortDesc = Left(paragraphs(ParaIndex), DotPos)
                     Else
                         ShortDesc = "No short description"
                     End If
@@ -70,9 +70,9 @@ Public Module modImportOutlineToScenes
                     ' starts at scenes 0, 3, 6 and so on.
                     If (SceneCount Mod 3) = 0 Then
                         'Every three scenes, add a chapter
-                        i = i + 1 'chapter counter
+                        ChapterNumber = ChapterNumber + 1
                         cChapter = New clsChapter
-                        cChapter.Title = "Chapter " & i
+                        cChapter.Title = "Chapter " & ChapterNumber
                         cChapter.DescText = ""
                         cProject.AddChapter(cChapter)
                         'Capture new chapter's ID to hang scenes onto:
@@ -82,7 +82,7 @@ Public Module modImportOutlineToScenes
                     cScene = New clsScene
                     cScene.Markup = ""
                     cScene.Title = ShortDesc
-                    cScene.DescText = paragraphs(iCHLoop)
+                    cScene.DescText = paragraphs(ParaIndex)
                     cScene.Goal = ""
                     cScene.Conflict = ""
                     cScene.Outcome = ""
@@ -90,7 +90,7 @@ Public Module modImportOutlineToScenes
                     cProject.AddSceneToProjectAndChapter(cScene, CHID)
                     SceneCount = SceneCount + 1
                 End If 'Not empty para
-            Next iCHLoop
+            Next ParaIndex
 
             ' The project is saved only when every paragraph was imported. The outer handler
             ' rethrows anything the inner one does not catch.

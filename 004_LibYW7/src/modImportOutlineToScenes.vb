@@ -14,11 +14,11 @@ Public Module modImportOutlineToScenes
     ''' throwing, and only success reaches CriticalSave.
     ''' </summary>
     Public Function ImportOutlineToScenes(cProject As clsProject, strContent As String, PlainText As Boolean) As Boolean
-        Dim Counter As Integer
+        Dim ChapterNumber As Integer
         Dim SceneCounter As Integer
         Dim varContent As String()
-        Dim line As String
-        Dim sentence As Integer
+        Dim ShortDesc As String
+        Dim SentenceEnd As Integer
         Dim i As Integer
         Dim cChapter As clsChapter
         Dim cScene As clsScene
@@ -35,7 +35,7 @@ Public Module modImportOutlineToScenes
                 strContent = strContent.Replace(vbCrLf, vbLf)
                 strContent = strContent.Replace(vbLf, vbCrLf)
 
-                Counter = 0
+                ChapterNumber = 0
                 SceneCounter = 0
                 varContent = Split(strContent, vbCrLf, False)
                 cCharacter = New clsCharacter
@@ -47,16 +47,16 @@ Public Module modImportOutlineToScenes
                     ' The short description runs to the first "." or "!", whichever comes first:
                     ' "He runs! She waits." gives "He runs!". A paragraph with neither gets "No
                     ' short description".
-                    sentence = InStr(varContent(i), ".", CompareMethod.Text)
-                    If InStr(varContent(i), "!", CompareMethod.Text) <> 0 And (sentence = 0 Or InStr(varContent(i), "!", CompareMethod.Text) < sentence) Then sentence = InStr(varContent(i), "!", CompareMethod.Text)
-                    If sentence <> 0 Then line = Left(varContent(i), sentence) Else line = "No short description"
+                    SentenceEnd = InStr(varContent(i), ".", CompareMethod.Text)
+                    If InStr(varContent(i), "!", CompareMethod.Text) <> 0 And (SentenceEnd = 0 Or InStr(varContent(i), "!", CompareMethod.Text) < SentenceEnd) Then SentenceEnd = InStr(varContent(i), "!", CompareMethod.Text)
+                    If SentenceEnd <> 0 Then ShortDesc = Left(varContent(i), SentenceEnd) Else ShortDesc = "No short description"
                     ' A new chapter starts at every third scene: scenes 0 to 2 go in Chapter 1,
                     ' and 3 to 5 in Chapter 2. Seven paragraphs make 3 chapters.
                     If SceneCounter Mod 3 = 0 Then
-                        Counter = Counter + 1
+                        ChapterNumber = ChapterNumber + 1
                         cChapter = New clsChapter
                         With cChapter
-                            .Title = "Chapter " & Counter
+                            .Title = "Chapter " & ChapterNumber
                             .DescText = ""
                         End With
                         cProject.AddChapter(cChapter)
@@ -65,7 +65,7 @@ Public Module modImportOutlineToScenes
                     cScene = New clsScene
                     With cScene
                         .Markup = ""
-                        .Title = line
+                        .Title = ShortDesc
                         ' The whole paragraph is the description. Scene markup stays empty.
                         .DescText = varContent(i)
                         .Goal = ""
