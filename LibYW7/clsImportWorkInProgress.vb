@@ -289,7 +289,7 @@ Public Class clsImportWorkInProgress
         ElseIf tempText.Length > 80 Then
             Return Left(tempText, 80)
         Else
-            Return If(tempText, "")
+            Return tempText
         End If
     End Function
 
