@@ -386,7 +386,7 @@ Partial Friend Class frmEditor
         cLang.TransMsgBox("You can rate four aspects of this scene from 1 (low) to 10 (high). You can also set the scene's status. (Rename these variables on the Project Settings form.)")
     End Sub
 
-    Private Sub ToolStripButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tssStrikeThru.Click
+    Private Sub tssStrikeThru_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tssStrikeThru.Click
         MarkSelectionStrikethrough()
     End Sub
 

@@ -216,7 +216,7 @@ Partial Friend Class frmEditor
         RestrictDescSize()
     End Sub
 
-    Private Sub Splitter1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitterDesc.SplitterMoved
+    Private Sub SplitterDesc_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitterDesc.SplitterMoved
         ''Restrict the size of description pane
         RestrictDescSize()
     End Sub
@@ -608,7 +608,7 @@ Partial Friend Class frmEditor
 
 #Region "Export - tags, etc."
 
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles chkExporterTagPresent.CheckedChanged
+    Private Sub chkExporterTagPresent_CheckedChanged(sender As Object, e As EventArgs) Handles chkExporterTagPresent.CheckedChanged
         If chkExporterTagPresent.Checked = True Then
             PanelTagSelection.Visible = True
         Else

@@ -52,7 +52,7 @@ Partial Friend Class frmMain
         End If
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click_2(sender As Object, e As EventArgs) Handles mnuCopyFirstLineToDesc.Click
+    Private Sub mnuCopyFirstLineToDesc_Click(sender As Object, e As EventArgs) Handles mnuCopyFirstLineToDesc.Click
 
     End Sub
 
@@ -264,7 +264,7 @@ Partial Friend Class frmMain
     End Sub
 
 
-    Private Sub ctxCopySJ_Click_1(sender As Object, e As EventArgs) Handles ctxCopySJ.Click
+    Private Sub ctxCopySJ_Click(sender As Object, e As EventArgs) Handles ctxCopySJ.Click
         Dim l As SJList = WhichSJListClicked(sender)
 
         Dim idsToCopy As New clsCollection(Of Integer)
@@ -291,7 +291,7 @@ Partial Friend Class frmMain
         End If
     End Sub
 
-    Private Sub ctxPasteSJ_Click_1(sender As Object, e As EventArgs) Handles ctxPasteSJ.Click
+    Private Sub ctxPasteSJ_Click(sender As Object, e As EventArgs) Handles ctxPasteSJ.Click
         Dim lst As SJList = WhichSJListClicked(sender)
         Dim clpText As String
         Dim strPasteType As String

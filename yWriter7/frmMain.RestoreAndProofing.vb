@@ -147,7 +147,7 @@ Partial Friend Class frmMain
 		cFile.RunFile(cProject.ProjectPath)
 	End Sub
 
-	Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmDailyLog.Click
+	Private Sub tsmDailyLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmDailyLog.Click
 		' There is no word log to show without a loaded project.
 		If cProject.IsEmpty Then Exit Sub
 

@@ -388,10 +388,10 @@ Partial Friend Class frmMain
     Private Sub Splitter6_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles Splitter6.SplitterMoved
     End Sub
 
-    Private Sub ctxCopySJ_Click(sender As Object, e As EventArgs) Handles ctxCopyProjectItems.Click
-        Dim CChapters As SJList = WhichSJListClicked(sender)
+    Private Sub ctxCopyProjectItems_Click(sender As Object, e As EventArgs) Handles ctxCopyProjectItems.Click
+        Dim lst As SJList = WhichSJListClicked(sender)
         Dim SelectedIDs As New clsCollection(Of Integer)
-        Dim selectedItems = CChapters.SelectedKeys
+        Dim selectedItems = lst.SelectedKeys
         ' Nothing is selected, so there is nothing to copy.
         If selectedItems Is Nothing Then Exit Sub
 
@@ -401,21 +401,21 @@ Partial Friend Class frmMain
 
         If SelectedIDs.Count > 0 Then
             ' Only the project items list copies to the clipboard. Other lists do nothing here.
-            If CChapters.Equals(SJLProjectItems) Then
+            If lst.Equals(SJLProjectItems) Then
                 Clipboard.SetText(modPackage.Copy(cProject, eRecord.Item, SelectedIDs))
             End If
         End If
     End Sub
 
-    Private Sub ctxPasteSJ_Click(sender As Object, e As EventArgs) Handles ctxPasteProjectItems.Click
-        Dim CChapters As SJList = WhichSJListClicked(sender)
+    Private Sub ctxPasteProjectItems_Click(sender As Object, e As EventArgs) Handles ctxPasteProjectItems.Click
+        Dim lst As SJList = WhichSJListClicked(sender)
 
         If Clipboard.ContainsText Then
             Dim clipString As String = Clipboard.GetText
             GetPasteType(cProject, clipString)
             ' Only the project items list accepts a paste. Text pasted into other lists is
             ' ignored.
-            If CChapters.Equals(SJLProjectItems) Then
+            If lst.Equals(SJLProjectItems) Then
                 Paste(cProject, eRecord.Item, clipString)
             End If
         End If
