@@ -61,8 +61,6 @@ Partial Friend Class frmEditor
     Private TBHidden As New RichTextBox()
     Private CapPrePreChar As String = ""
     Private CapPreChar As String = ""
-    Private CapPPChar As String = ""
-    Private CapPChar As String = ""
     ''' <summary>
     ''' A bound of 4 gives five elements (0 to 4). The field handler below only reacts to tags 0 to
     ''' 3.
