@@ -329,7 +329,7 @@ Friend Class frmBackupViewer
         cLang.TransMsgBox("Highlight text with the mouse and use Ctrl-C to copy. Then you can paste the text into any scene.")
     End Sub
 
-    Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles txtFilter.TextChanged
+    Private Sub txtFilter_TextChanged(sender As Object, e As EventArgs) Handles txtFilter.TextChanged
 
     End Sub
 

@@ -213,7 +213,7 @@ Public Class frmChapterSet
         Dim strResult As String = "[Include=" & cProject.FileWithPath & " CHID=" & GenerateChIDs() & "]"
     End Sub
 
-    Private Sub frmPresets_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub frmChapterSet_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         ' The caller always gets OK, however the form was closed.
         Me.DialogResult = DialogResult.OK
     End Sub

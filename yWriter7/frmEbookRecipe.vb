@@ -28,7 +28,7 @@ Public Class frmEbookRecipe
 
     End Sub
 
-    Private Sub TextBox5_TextChanged(sender As Object, e As EventArgs) Handles txtBlurb.TextChanged
+    Private Sub txtBlurb_TextChanged(sender As Object, e As EventArgs) Handles txtBlurb.TextChanged
 
     End Sub
 
@@ -254,7 +254,7 @@ Public Class frmEbookRecipe
         End If
     End Sub
 
-    Private Sub FrmMobiEpub_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEbookRecipe_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         StandardFormSetup(Me)
     End Sub
 
@@ -324,11 +324,11 @@ Public Class frmEbookRecipe
 
     End Sub
 
-    Private Sub ListTags_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedIndexChanged
+    Private Sub ListAllTags_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedIndexChanged
 
     End Sub
 
-    Private Sub ListTags_SelectedValueChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedValueChanged
+    Private Sub ListAllTags_SelectedValueChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedValueChanged
         Try
             If ListAllTags.SelectedItem Is Nothing Then
                 Exit Sub
@@ -346,7 +346,7 @@ Public Class frmEbookRecipe
 
     End Sub
 
-    Private Sub ListBoxTags_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListActiveTags.KeyUp
+    Private Sub ListActiveTags_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListActiveTags.KeyUp
         If e.KeyCode = Keys.Delete Then
             For i As Integer = ListActiveTags.SelectedIndices.Count - 1 To 0 Step -1
                 ListActiveTags.Items.RemoveAt(ListActiveTags.SelectedIndices(i))

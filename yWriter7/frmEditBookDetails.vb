@@ -14,7 +14,7 @@ Public Class frmEditBookDetails
         cProject = P
         mvarCurrentRecipe = eRecipe
     End Sub
-    Private Sub TextBox5_TextChanged(sender As Object, e As EventArgs) Handles txtBlurb.TextChanged
+    Private Sub txtBlurb_TextChanged(sender As Object, e As EventArgs) Handles txtBlurb.TextChanged
 
     End Sub
 
@@ -195,7 +195,7 @@ Public Class frmEditBookDetails
 
     End Sub
 
-    Private Sub FrmMobiEpub_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEditBookDetails_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         StandardFormSetup(Me)
         ' Passing Nothing to the constructor starts a fresh configuration from project values.
         If (mvarCurrentRecipe Is Nothing) Then

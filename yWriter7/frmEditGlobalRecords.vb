@@ -132,7 +132,7 @@ Public Class frmEditGlobalRecords
         If SuppressChange Then Exit Sub
     End Sub
 
-    Private Sub cmdMakeBParent_Click(sender As Object, e As EventArgs) Handles cmdMakeAChildOfB.Click
+    Private Sub cmdMakeAChildOfB_Click(sender As Object, e As EventArgs) Handles cmdMakeAChildOfB.Click
 
         ' cRecordA holds the record chosen in the B combo and cRecordB the one chosen in the A
         ' combo. The same swap applies in the handlers below.
@@ -167,7 +167,7 @@ Public Class frmEditGlobalRecords
         cGlobalRecords.Save(GLOBALRECORDS_FILE)
     End Sub
 
-    Private Sub cmdMakeAParent_Click(sender As Object, e As EventArgs) Handles cmdMakeBChildOfA.Click
+    Private Sub cmdMakeBChildOfA_Click(sender As Object, e As EventArgs) Handles cmdMakeBChildOfA.Click
 
         Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
         Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)

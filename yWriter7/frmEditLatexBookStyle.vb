@@ -14,7 +14,7 @@ Public Class frmEditLatexBookStyle
         SuppressChange = False
     End Sub
 
-    Private Sub cmdDefault_Click(sender As Object, e As EventArgs) Handles cmdDefaultClass.Click
+    Private Sub cmdDefaultClass_Click(sender As Object, e As EventArgs) Handles cmdDefaultClass.Click
         txtDocumentClass.Text = "\documentclass[11pt,openany,twoside,extrafontsizes,final]{memoir}"
     End Sub
 

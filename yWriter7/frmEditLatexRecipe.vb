@@ -162,7 +162,7 @@ Public Class frmEditLatexRecipe
         End Try
     End Sub
 
-    Private Sub cmdAddLatex_Click(sender As Object, e As EventArgs) Handles cmdAddLatex_Legacy.Click
+    Private Sub cmdAddLatex_Legacy_Click(sender As Object, e As EventArgs) Handles cmdAddLatex_Legacy.Click
         Dim r As String = cFileSel.GetFile(cProject.ProjectPath, "LatexHeader.txt", "Choose an existing Latex header file", "*.txt")
         If r <> "" Then
             cProject.AddToLatexHeaders(r)
@@ -197,7 +197,7 @@ Public Class frmEditLatexRecipe
         Me.Hide()
     End Sub
 
-    Private Sub frmLatexProfile_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmEditLatexRecipe_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Fills the placeholder at load, so "(Use [@@@] in scene text)" reads "(Use [Latex_ISBN]
         ' in scene text)".
         lblLatexTag.Text = Replace(lblLatexTag.Text, "@@@", "Latex_ISBN")
@@ -205,7 +205,7 @@ Public Class frmEditLatexRecipe
         StandardFormSetup(Me)
     End Sub
 
-    Private Sub cmdRemove_Click(sender As Object, e As EventArgs) Handles cmdRemove_Legacy.Click
+    Private Sub cmdRemove_Legacy_Click(sender As Object, e As EventArgs) Handles cmdRemove_Legacy.Click
         Try
             Dim t As String = cmbLatexHeaders_Legacy.Text
             If t.Length > 0 Then
@@ -221,7 +221,7 @@ Public Class frmEditLatexRecipe
         End Try
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdExport.Click
+    Private Sub cmdExport_Click(sender As Object, e As EventArgs) Handles cmdExport.Click
         Try
             If SaveCurrent() Then
                 ' SaveCurrent has already cleaned and checked the title. For example, "Trade 6x9"
@@ -260,7 +260,7 @@ Public Class frmEditLatexRecipe
         End If
     End Sub
 
-    Private Sub RadioButton2_CheckedChanged(sender As Object, e As EventArgs) Handles optDefaults.CheckedChanged
+    Private Sub optDefaults_CheckedChanged(sender As Object, e As EventArgs) Handles optDefaults.CheckedChanged
         If optDefaults.Checked Then
             GroupBoxOverride.Visible = False
         End If

@@ -140,7 +140,7 @@ Public Class frmEditPreset
         Me.DoDragDrop(New DataObject(DataFormats.StringFormat, DataString), DragDropEffects.Move)
     End Sub
 
-    Private Sub frmExportCustom_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmEditPreset_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         StandardFormSetup(Me)
 
@@ -293,7 +293,7 @@ Public Class frmEditPreset
     End Sub
 
 
-    Private Sub cmbExporters_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbEbookExporters.SelectedIndexChanged
+    Private Sub cmbEbookExporters_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbEbookExporters.SelectedIndexChanged
 
         ' Keeps the chosen ebook recipe so FillEbookExporters can reselect it after each refill.
         EbookExporterName = cmbEbookExporters.Text
@@ -317,7 +317,7 @@ Public Class frmEditPreset
     Private Sub txtExportFilename_TextChanged(sender As Object, e As EventArgs) Handles txtExportFilename.TextChanged
     End Sub
 
-    Private Sub frmPresets_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmEditPreset_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' Closing the window also reports OK to the caller.
         Me.DialogResult = DialogResult.OK
 

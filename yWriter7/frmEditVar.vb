@@ -200,7 +200,7 @@ Public Class frmEditVar
 
     End Sub
 
-    Private Sub frmVar_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEditVar_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
         With ListVar
             .DisplayMember = "Name"
@@ -284,7 +284,7 @@ Public Class frmEditVar
 
     End Sub
 
-    Private Sub Label3_Click(sender As Object, e As EventArgs) Handles Label4.Click
+    Private Sub Label4_Click(sender As Object, e As EventArgs) Handles Label4.Click
 
     End Sub
 

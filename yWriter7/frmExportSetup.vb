@@ -671,7 +671,7 @@ Public Class frmExportSetup
 
     End Sub
 
-    Private Sub cmdEditLatex_Click(sender As Object, e As EventArgs) Handles cmdEditLatexHeader.Click
+    Private Sub cmdEditLatexHeader_Click(sender As Object, e As EventArgs) Handles cmdEditLatexHeader.Click
 
         Try
             Dim fLatexRecipe As New frmEditLatexRecipe(cProject)
@@ -729,7 +729,7 @@ Public Class frmExportSetup
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdExportToHtml.Click
+    Private Sub cmdExportToHtml_Click(sender As Object, e As EventArgs) Handles cmdExportToHtml.Click
 
         Try
             NotifyExport(LibYW7.eFinalExportType.Html, LoadedPresetKey)
@@ -739,7 +739,7 @@ Public Class frmExportSetup
 
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles cmdEditTags.Click
+    Private Sub cmdEditTags_Click(sender As Object, e As EventArgs) Handles cmdEditTags.Click
 
         Dim f As New frmEditExporterTags(cProject)
         f.ShowDialog()

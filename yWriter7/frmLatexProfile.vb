@@ -211,11 +211,11 @@ Public Class frmLatexProfile
         End Try
     End Sub
 
-    Private Sub ListTags_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedIndexChanged
+    Private Sub ListAllTags_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedIndexChanged
 
     End Sub
 
-    Private Sub ListTags_SelectedValueChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedValueChanged
+    Private Sub ListAllTags_SelectedValueChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedValueChanged
         Try
             If ListAllTags.SelectedItem IsNot Nothing Then
                 txtTag.Text = ListAllTags.SelectedItem.ToString
@@ -229,7 +229,7 @@ Public Class frmLatexProfile
 
     End Sub
 
-    Private Sub ListBoxTags_KeyUp(sender As Object, e As KeyEventArgs) Handles ListActiveTags.KeyUp
+    Private Sub ListActiveTags_KeyUp(sender As Object, e As KeyEventArgs) Handles ListActiveTags.KeyUp
         If e.KeyCode = Keys.Delete Then
             For intIndex As Integer = ListActiveTags.SelectedIndices.Count - 1 To 0 Step -1
                 ListActiveTags.Items.RemoveAt(ListActiveTags.SelectedIndices(intIndex))

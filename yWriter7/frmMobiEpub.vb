@@ -29,7 +29,7 @@ Public Class frmMobiEpub
         End If
     End Sub
 
-    Private Sub TextBox5_TextChanged(sender As Object, e As EventArgs) Handles txtBlurb.TextChanged
+    Private Sub txtBlurb_TextChanged(sender As Object, e As EventArgs) Handles txtBlurb.TextChanged
 
     End Sub
 
@@ -252,7 +252,7 @@ Public Class frmMobiEpub
         End Try
     End Sub
 
-    Private Sub FrmMobiEpub_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmMobiEpub_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Icon = My.Resources.yWriter7ico
         cFormFont.SetFormFont(Me, cUIFont.UIFont)
 
@@ -335,7 +335,7 @@ Public Class frmMobiEpub
         End Try
     End Sub
 
-    Private Sub ListTags_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedIndexChanged
+    Private Sub ListAllTags_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedIndexChanged
 
     End Sub
 
@@ -343,7 +343,7 @@ Public Class frmMobiEpub
     ''' With MultiExtended selection, SelectedItem is the first selected item. That is the one
     ''' Add/Update would replace.
     ''' </summary>
-    Private Sub ListTags_SelectedValueChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedValueChanged
+    Private Sub ListAllTags_SelectedValueChanged(sender As Object, e As EventArgs) Handles ListAllTags.SelectedValueChanged
         Try
             If ListAllTags.SelectedItem IsNot Nothing Then
                 txtTag.Text = ListAllTags.SelectedItem.ToString()
@@ -358,7 +358,7 @@ Public Class frmMobiEpub
 
     End Sub
 
-    Private Sub ListBoxTags_KeyUp(sender As Object, e As KeyEventArgs) Handles ListActiveTags.KeyUp
+    Private Sub ListActiveTags_KeyUp(sender As Object, e As KeyEventArgs) Handles ListActiveTags.KeyUp
         If e.KeyCode = Keys.Delete Then 'delete key
             For i As Integer = ListActiveTags.SelectedIndices.Count - 1 To 0 Step -1
                 ListActiveTags.Items.RemoveAt(ListActiveTags.SelectedIndices(i))

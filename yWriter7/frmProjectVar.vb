@@ -122,7 +122,7 @@ Public Class frmProjectVar
         cVar.ImageFile = TextBox1.Text
     End Sub
 
-    Private Sub frmVar_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmProjectVar_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ListVar.DisplayMember = "Title"
         ListVar.Sorted = True
         If cLang.CurrentLanguage <> "English" Then
@@ -166,7 +166,7 @@ Public Class frmProjectVar
 
     End Sub
 
-    Private Sub Label3_Click(sender As Object, e As EventArgs) Handles Label4.Click
+    Private Sub Label4_Click(sender As Object, e As EventArgs) Handles Label4.Click
 
     End Sub
 

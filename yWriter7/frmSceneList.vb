@@ -179,7 +179,7 @@ Friend Class frmSceneList
         cSettingsW.StoreWindowSettings("SceneList", Me)
     End Sub
 
-    Private Sub ListView1_DoubleClick(eventSender As Object, eventArgs As EventArgs) Handles ListScenes.DoubleClick
+    Private Sub ListScenes_DoubleClick(eventSender As Object, eventArgs As EventArgs) Handles ListScenes.DoubleClick
         Try
             If ListScenes.FocusedItem Is Nothing Then
                 Exit Sub

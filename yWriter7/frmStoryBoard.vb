@@ -400,13 +400,13 @@ Friend Class frmStoryBoard
         End Try
     End Sub
 
-    Private Sub frmNewSB_ClientSizeChanged(sender As Object, e As EventArgs) Handles Me.ClientSizeChanged
+    Private Sub frmStoryBoard_ClientSizeChanged(sender As Object, e As EventArgs) Handles Me.ClientSizeChanged
         ' Skips resizes that happen during drawing.
         If SuppressChange <> 0 Then Exit Sub
         RefreshStoryboard()
     End Sub
 
-    Private Sub frmNewSB_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmStoryBoard_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' Only a user close raises ClosedForm; closes by the application or by Windows do not.
         If e.CloseReason = CloseReason.UserClosing Then
             RaiseEvent ClosedForm()
@@ -488,7 +488,7 @@ Friend Class frmStoryBoard
         End Try
     End Sub
 
-    Private Sub frmNewSB_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmStoryBoard_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         DeleteHandlers()
         SaveFormSettings()
     End Sub
@@ -499,7 +499,7 @@ Friend Class frmStoryBoard
         cSettings.sSet("CardSize", CardSize)
     End Sub
 
-    Private Sub frmNewSB_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmStoryBoard_Load(sender As Object, e As EventArgs) Handles Me.Load
         cSettingsW.ReadWindowSettings("StoryBoard5", Me, True)
         CardSize = cSettings.sGet("CardSize", 1)
         TopRow = 1
@@ -674,10 +674,10 @@ Friend Class frmStoryBoard
         TopRow = e.NewValue
         DrawStoryboardOnScreen()
     End Sub
-    Private Sub picSB_Click(sender As Object, e As EventArgs) Handles picStoryBoard.Click
+    Private Sub picStoryBoard_Click(sender As Object, e As EventArgs) Handles picStoryBoard.Click
     End Sub
 
-    Private Sub picSB_DoubleClick(sender As Object, e As EventArgs) Handles picStoryBoard.DoubleClick
+    Private Sub picStoryBoard_DoubleClick(sender As Object, e As EventArgs) Handles picStoryBoard.DoubleClick
         Try
             ' Uses the column from the last MouseMove and ignores the row. A double click anywhere
             ' in a column opens that column's scene.
@@ -691,9 +691,9 @@ Friend Class frmStoryBoard
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
-    Private Sub picSB_MouseClick(sender As Object, e As MouseEventArgs) Handles picStoryBoard.MouseClick
+    Private Sub picStoryBoard_MouseClick(sender As Object, e As MouseEventArgs) Handles picStoryBoard.MouseClick
     End Sub
-    Private Sub picSB_MouseDown(sender As Object, e As MouseEventArgs) Handles picStoryBoard.MouseDown
+    Private Sub picStoryBoard_MouseDown(sender As Object, e As MouseEventArgs) Handles picStoryBoard.MouseDown
 
         ' Gated on the project flag, which the Enable editing item writes through when clicked.
         If Not cProject.EnableStoryboardEdits Then
@@ -747,7 +747,7 @@ Friend Class frmStoryBoard
         End If
     End Sub
 
-    Private Sub picSB_MouseMove(sender As Object, e As MouseEventArgs) Handles picStoryBoard.MouseMove
+    Private Sub picStoryBoard_MouseMove(sender As Object, e As MouseEventArgs) Handles picStoryBoard.MouseMove
         ' Kept current during a drag as well. MouseUp and the context menu use these values, not
         ' the mouse-up coordinates.
         XYToColRow(e.X, e.Y, MouseCol, MouseRow)
@@ -850,7 +850,7 @@ Friend Class frmStoryBoard
         Return colSceneIDs.Item(SceneIndex)
     End Function
 
-    Private Sub picSB_MouseUp(sender As Object, e As MouseEventArgs) Handles picStoryBoard.MouseUp
+    Private Sub picStoryBoard_MouseUp(sender As Object, e As MouseEventArgs) Handles picStoryBoard.MouseUp
 
         Try
             If DraggingCard Then
@@ -1234,7 +1234,7 @@ Friend Class frmStoryBoard
 
     End Sub
 
-    Private Sub DisableDraggingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EnableEditingToolStripMenuItem.Click
+    Private Sub EnableEditingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EnableEditingToolStripMenuItem.Click
         ' CheckOnClick has already toggled Checked by the time this runs.
         cProject.EnableStoryboardEdits = EnableEditingToolStripMenuItem.Checked
     End Sub

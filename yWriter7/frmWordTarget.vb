@@ -221,7 +221,7 @@ Friend Class frmWordTarget
 
     End Sub
 
-    Private Sub txtEndCount_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtWordsToWrite.TextChanged
+    Private Sub txtWordsToWrite_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtWordsToWrite.TextChanged
         Recalc()
     End Sub
     Private Sub txtStartCount_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtStartCount.TextChanged

@@ -164,7 +164,7 @@ Public Class frmYWColours
         PreviewCurrentColour()
     End Sub
 
-    Private Sub cmdThemes_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbThemes.SelectedIndexChanged
+    Private Sub cmbThemes_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbThemes.SelectedIndexChanged
 
     End Sub
 
