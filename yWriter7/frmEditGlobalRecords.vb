@@ -134,33 +134,31 @@ Public Class frmEditGlobalRecords
 
     Private Sub cmdMakeAChildOfB_Click(sender As Object, e As EventArgs) Handles cmdMakeAChildOfB.Click
 
-        ' cRecordA holds the record chosen in the B combo and cRecordB the one chosen in the A
-        ' combo. The same swap applies in the handlers below.
-        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
-        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
+        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
+        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
 
-        If IsNothing(cRecordA) Then Exit Sub
         If IsNothing(cRecordB) Then Exit Sub
+        If IsNothing(cRecordA) Then Exit Sub
 
         ' The "Make Parent of A" button lands here: the A-side record gets the B-side record's key
         ' as its parent.
-        cRecordB.ParentKey = cRecordA.Key
-        lblParentA.Text = cRecordA.Key
+        cRecordA.ParentKey = cRecordB.Key
+        lblParentA.Text = cRecordB.Key
 
         cGlobalRecords.Save(GLOBALRECORDS_FILE)
     End Sub
 
     Private Sub cmdUnlink_Click(sender As Object, e As EventArgs) Handles cmdUnlink.Click
 
-        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
-        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
+        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
+        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
 
-        If IsNothing(cRecordA) Then Exit Sub
         If IsNothing(cRecordB) Then Exit Sub
+        If IsNothing(cRecordA) Then Exit Sub
 
         ' Both parent links are cleared, whichever side held the link.
-        cRecordA.ParentKey = ""
         cRecordB.ParentKey = ""
+        cRecordA.ParentKey = ""
         lblParentA.Text = ""
         lblParentB.Text = ""
 
@@ -169,32 +167,32 @@ Public Class frmEditGlobalRecords
 
     Private Sub cmdMakeBChildOfA_Click(sender As Object, e As EventArgs) Handles cmdMakeBChildOfA.Click
 
-        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
-        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
+        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
+        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
 
-        If IsNothing(cRecordA) Then Exit Sub
         If IsNothing(cRecordB) Then Exit Sub
+        If IsNothing(cRecordA) Then Exit Sub
 
-        cRecordA.ParentKey = cRecordB.Key
-        lblParentB.Text = cRecordB.Key
+        cRecordB.ParentKey = cRecordA.Key
+        lblParentB.Text = cRecordA.Key
 
         cGlobalRecords.Save(GLOBALRECORDS_FILE)
     End Sub
 
     Private Sub cmdSaveFields_Click(sender As Object, e As EventArgs) Handles cmdSaveFields.Click
-        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
-        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
+        Dim cRecordB As clsGlobalRecord = TryCast(cmbRecordB.SelectedItem, clsGlobalRecord)
+        Dim cRecordA As clsGlobalRecord = TryCast(cmbRecordA.SelectedItem, clsGlobalRecord)
 
         ' A side with no selection is skipped, but Save still writes the whole collection.
-        If Not IsNothing(cRecordA) Then
-            cRecordA.Bio = rtbBioB.Text
-            cRecordA.Desc = rtbDescB.Text
-            cRecordA.Notes = rtbNotesB.Text
-        End If
         If Not IsNothing(cRecordB) Then
-            cRecordB.Bio = rtbBioA.Text
-            cRecordB.Desc = rtbDescA.Text
-            cRecordB.Notes = rtbNotesA.Text
+            cRecordB.Bio = rtbBioB.Text
+            cRecordB.Desc = rtbDescB.Text
+            cRecordB.Notes = rtbNotesB.Text
+        End If
+        If Not IsNothing(cRecordA) Then
+            cRecordA.Bio = rtbBioA.Text
+            cRecordA.Desc = rtbDescA.Text
+            cRecordA.Notes = rtbNotesA.Text
         End If
         cGlobalRecords.Save(GLOBALRECORDS_FILE)
     End Sub
