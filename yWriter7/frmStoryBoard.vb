@@ -717,10 +717,9 @@ Friend Class frmStoryBoard
                     DrawCard(G, 0, 0, cProject.SceneByID(DraggingID))
                     'create the cursor
                     DragIcon = B.GetHicon
-                    Dim Crs As New Cursor(DragIcon)
-                    DragCursor = Crs
+                    DragCursor = New Cursor(DragIcon)
                     'apply the cursor to the picturebox
-                    picStoryBoard.Cursor = Crs
+                    picStoryBoard.Cursor = DragCursor
                     'erase the card on the storyboard
                     G.Dispose()
                     B.Dispose()
@@ -785,10 +784,9 @@ Friend Class frmStoryBoard
             ' (ColWidth 164, RowHeight 105), X 100 gives Floor(6 / 164) + 1 = 1, and Y 150 gives
             ' CInt((150 + 52.5 - 30) / 105) = CInt(1.64) = 2.
             Col = CInt(Math.Floor((X - LeftMargin - ColGap) / ColWidth)) + 1
-            ' The 30 equals TopMargin. Changing one without the other moves hit-testing away from
-            ' where cards are drawn. Results are relative to the view: add LeftCol - 1 or TopRow -
-            ' 1 to get the absolute column or row.
-            Row = CInt(((Y + RowHeight / 2 - 30) / RowHeight))
+            ' Results are relative to the view: add LeftCol - 1 or TopRow - 1 to get the absolute
+            ' column or row.
+            Row = CInt(((Y + RowHeight / 2 - TopMargin) / RowHeight))
 
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
