@@ -125,8 +125,8 @@ Public Class clsGridRows
                 Remove = False
             End If
         Else
-            If cCol.Contains(R.Key) Then
-                Dim CI As LibLorbeto.clsCollection(Of LibLorbetoControls.CustomControls.clsRow).clsItem = cCol(R.Key)
+            If cCol.Contains(R.Key.ToLower) Then
+                Dim CI As LibLorbeto.clsCollection(Of LibLorbetoControls.CustomControls.clsRow).clsItem = cCol(R.Key.ToLower)
                 cCol.Remove(CI)
                 Remove = True
                 If Not Suppressed() Then

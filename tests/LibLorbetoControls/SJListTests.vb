@@ -115,4 +115,15 @@ Public Class SJListTests
             Assert.Equal(New String() {"2"}, L.SelectedKeys())
         End Using
     End Sub
+
+    ' The list's rows are kept with lower-cased keys; a row whose key has capitals is still found
+    ' when it is removed.
+    <Fact>
+    Public Sub GridRows_Remove_KeyWithCapitals()
+        Dim Rows As New clsGridRows
+        Dim R As New clsRow("first", "AB")
+        Rows.Add(R)
+        Assert.True(Rows.Remove(R))
+        Assert.Equal(0, Rows.Count)
+    End Sub
 End Class
