@@ -102,6 +102,9 @@ Public Class clsGridRows
     Public Overloads Function Remove(ByVal Index As Integer) As Boolean
         Try
             MyBase.Remove(Index)
+            If Not Suppressed() Then
+                RenumberRows()
+            End If
             Return True
         Catch ex As Exception
             Return False
@@ -121,6 +124,9 @@ Public Class clsGridRows
             If index >= 0 Then
                 cCol.RemoveAt(index)
                 Remove = True
+                If Not Suppressed() Then
+                    RenumberRows()
+                End If
             Else
                 Remove = False
             End If

@@ -126,4 +126,18 @@ Public Class SJListTests
         Assert.True(Rows.Remove(R))
         Assert.Equal(0, Rows.Count)
     End Sub
+
+    ' Removing a row by position, or a keyless row, renumbers the rows after it.
+    <Fact>
+    Public Sub GridRows_Remove_Renumbers()
+        Dim Rows As New clsGridRows
+        Dim A As New clsRow("a"), B As New clsRow("b"), C As New clsRow("c")
+        Rows.Add(A)
+        Rows.Add(B)
+        Rows.Add(C)
+        Assert.True(Rows.Remove(0))
+        Assert.Equal(1, C.Index)
+        Assert.True(Rows.Remove(B))
+        Assert.Equal(0, C.Index)
+    End Sub
 End Class
