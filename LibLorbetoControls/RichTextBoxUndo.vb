@@ -411,9 +411,10 @@ Public Class RichTextBoxUndo
                         Select Case KeyCode
                             'We only want to update the last restorable item if the cursor is moving without typing
                             Case Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.PageUp, Keys.PageDown, Keys.Home, Keys.End, Keys.Escape, Keys.ControlKey, Keys.Alt, Keys.F1 To Keys.F12
-                                ' With Shift held these keys extend the selection, so the typing
-                                ' run stays open.
-                                If MyComputer.Keyboard.ShiftKeyDown Then
+                                ' With Shift held these keys extend the selection. The first one
+                                ' still closes the typing run, at the caret before the selection
+                                ' begins; later ones only extend the selection.
+                                If MyComputer.Keyboard.ShiftKeyDown AndAlso Me.SelectionLength > 0 Then
                                     Exit Select
                                 End If
                                 UpdateLastRestorableItem()
@@ -468,7 +469,8 @@ Public Class RichTextBoxUndo
                                 Dim handled As Boolean = False
                                 ' Ctrl with any key except V or X is marked handled, so it opens
                                 ' no typing item. Ctrl+V and Ctrl+X fall through because they
-                                ' change the text.
+                                ' change the text. Shift alone is handled too: it types nothing
+                                ' and replaces no selection.
                                 If MyComputer.Keyboard.CtrlKeyDown Then
                                     Select Case KeyCode
                                             'ctrl+v ctrl+x handed in default
@@ -478,7 +480,7 @@ Public Class RichTextBoxUndo
                                             'ctrl+c do nothing
                                     End Select
                                 ElseIf MyComputer.Keyboard.ShiftKeyDown Then
-                                    'do nothing shift+ are handled in keyup event
+                                    handled = (KeyCode = Keys.ShiftKey)
                                 ElseIf MyComputer.Keyboard.AltKeyDown Then
                                     'do nothing
                                 End If

@@ -318,9 +318,10 @@ Public Class RichTextBoxUndo
                     Select Case wParam
                         Case Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.PageUp, Keys.PageDown, Keys.Home, Keys.End,
                         Keys.Escape, Keys.ControlKey, Keys.Alt, Keys.F1 To Keys.F12
-                            ' With Shift held, arrows and similar keys only extend the selection,
-                            ' so the typing run stays open.
-                            If Not MyComputer.Keyboard.ShiftKeyDown Then
+                            ' With Shift held, arrows and similar keys extend the selection. The
+                            ' first one still closes the typing run, at the caret before the
+                            ' selection begins; later ones only extend the selection.
+                            If Not MyComputer.Keyboard.ShiftKeyDown OrElse MyBase.SelectionLength = 0 Then
                                 UpdateLastRestorableItem()
                             End If
                         Case Keys.Return, Keys.Enter
@@ -362,6 +363,8 @@ Public Class RichTextBoxUndo
                                 End Select
                             Else
                                 If MyComputer.Keyboard.ShiftKeyDown Then
+                                    ' Shift alone types nothing and replaces no selection.
+                                    OK = (wParam = Keys.ShiftKey)
                                 Else
                                     If MyComputer.Keyboard.AltKeyDown Then
 
