@@ -7,7 +7,7 @@ Public Class RichTextBoxUndo
 
     #Region "Rich Edit 3.0+ EM_STREAMIN / EM_STREAMOUT"
         ' Callbacks for sending messages
-        Private Delegate Function EditStreamCallback(ByVal dwCookie As System.IO.MemoryStream, ByVal pbBuff As Integer, ByVal cb As Integer, <System.Runtime.InteropServices.Out()> ByRef pcb As Integer) As Integer
+        Private Delegate Function EditStreamCallback(ByVal dwCookie As System.IO.MemoryStream, ByVal pbBuff As IntPtr, ByVal cb As Integer, <System.Runtime.InteropServices.Out()> ByRef pcb As Integer) As Integer
 
         ''' <summary>
         ''' Used only to load msftedit.dll into the process, so the RICHEDIT50W window class exists
@@ -163,11 +163,11 @@ Public Class RichTextBoxUndo
         ''' the cookie stream. Setting pcb to cb reports every byte as taken, and returning 0 lets
         ''' the stream continue.
         ''' </summary>
-        Private Function EditStreamProc(ByVal dwCookie As System.IO.MemoryStream, ByVal pbBuff As Integer, ByVal cb As Integer, <System.Runtime.InteropServices.Out()> ByRef pcb As Integer) As Integer
+        Private Function EditStreamProc(ByVal dwCookie As System.IO.MemoryStream, ByVal pbBuff As IntPtr, ByVal cb As Integer, <System.Runtime.InteropServices.Out()> ByRef pcb As Integer) As Integer
             pcb = cb
             ' cb - 1 is the upper bound, so a zero-length chunk gives an empty array.
             Dim buffer = New Byte(cb - 1) {}
-            System.Runtime.InteropServices.Marshal.Copy(New IntPtr(pbBuff), buffer, 0, cb)
+            System.Runtime.InteropServices.Marshal.Copy(pbBuff, buffer, 0, cb)
             dwCookie.Write(buffer, 0, cb)
             Return 0
         End Function

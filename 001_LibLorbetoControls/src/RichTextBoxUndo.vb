@@ -122,19 +122,19 @@ Public Class RichTextBoxUndo
         Return RTF
 
     End Function
-    Private Delegate Function EditStreamCallback(ByVal dwCookie As System.IO.MemoryStream, ByVal pbBuff As Int32, ByVal cb As Int32, ByRef pcb As Int32) As Int32
+    Private Delegate Function EditStreamCallback(ByVal dwCookie As System.IO.MemoryStream, ByVal pbBuff As IntPtr, ByVal cb As Int32, ByRef pcb As Int32) As Int32
 
     ''' <summary>
     ''' Called once per chunk of output. Setting pcb to cb reports the whole chunk as consumed, and
     ''' returning 0 lets streaming continue.
     ''' </summary>
-    Private Function EditStreamProc(ByVal dwCookie As System.IO.MemoryStream, ByVal pbBuff As Int32, ByVal cb As Int32, ByRef pcb As Int32) As Int32
+    Private Function EditStreamProc(ByVal dwCookie As System.IO.MemoryStream, ByVal pbBuff As IntPtr, ByVal cb As Int32, ByRef pcb As Int32) As Int32
 
         Dim Buff() As Byte
 
         pcb = cb
         ReDim Buff(cb - 1)
-        Marshal.Copy(CType(pbBuff, IntPtr), Buff, 0, cb)
+        Marshal.Copy(pbBuff, Buff, 0, cb)
         dwCookie.Write(Buff, 0, cb)
         Return 0
     End Function
