@@ -328,13 +328,13 @@ Protected moChannelColor As Color = Color.Empty
 
 		Dim pc As Single = 0
 
-		' With a RealRange of 0 the thumb stays at the track start instead of dividing by zero.
-		If RealRange <> 0 Then pc = moValue / RealRange
+		' With a RealRange of Minimum the thumb stays at the track start instead of dividing by zero.
+		If RealRange <> Minimum Then pc = (moValue - Minimum) / (RealRange - Minimum)
 
 		Dim newthumbleft As Single = pc * PixelRange
 
-		' The Single is rounded into the Integer field. With Value 45, RealRange 90 and a
-		' PixelRange of 144, the thumb sits 72 pixels into the track.
+		' The Single is rounded into the Integer field. With Value 45, Minimum 0, RealRange 90 and
+		' a PixelRange of 144, the thumb sits 72 pixels into the track.
 		moThumbLeft = newthumbleft
 
 	End Sub
@@ -582,8 +582,9 @@ Protected moChannelColor As Color = Color.Empty
 				moThumbLeft = newthumbleft
 
 				' This maps pixels back to a value, the reverse of SetThumbLeft. With thumb 72,
-				' PixelRange 144 and RealRange 91 it gives 45.5, which rounds to 46 when assigned.
-				Dim myoldval As Single = moThumbLeft / PixelRange * RealRange
+				' PixelRange 144, Minimum 0 and RealRange 91 it gives 45.5, which rounds to 46 when
+				' assigned. The track's left end is Minimum.
+				Dim myoldval As Single = Minimum + moThumbLeft / PixelRange * (RealRange - Minimum)
 
 				moValue = myoldval
 
