@@ -326,10 +326,16 @@ Public Class RichTextBoxUndo
                             End If
                         Case Keys.Return, Keys.Enter
                             ' The text recorded here is replaced by the span up to the caret when
-                            ' the run ends.
+                            ' the run ends. A selection it replaces is recorded as a deletion first.
+                            If MyBase.SelectionLength > 0 Then
+                                Me.AddRestorableItem(EditType.Deleted, MyBase.SelectionStart, MyBase.SelectedText)
+                            End If
                             Me.AddRestorableItem(EditType.Inserted, MyBase.SelectionStart, vbCrLf)
                             Me.IsTyping = True
                         Case Keys.Space
+                            If MyBase.SelectionLength > 0 Then
+                                Me.AddRestorableItem(EditType.Deleted, MyBase.SelectionStart, MyBase.SelectedText)
+                            End If
                             Me.AddRestorableItem(EditType.Inserted, MyBase.SelectionStart, Space(1))
                             Me.IsTyping = True
                         Case Keys.Back
