@@ -420,11 +420,11 @@ Public Class RichTextBoxUndo
                                 UpdateLastRestorableItem()
                                 'Finished typing
                             Case System.Windows.Forms.Keys.Enter, Keys.Return
-                                ' Setting IsTyping makes the AddRestorableItem below close the
-                                ' previous run and capture its text first. A selection being
-                                ' replaced is recorded as Deleted before the one-character insert.
+                                ' An open run is closed and its text captured first; a run
+                                ' already closed keeps its text. A selection being replaced is
+                                ' recorded as Deleted before the one-character insert.
                                 If Me.SelectionLength = 0 Then
-                                    Me.IsTyping = True
+                                    UpdateLastRestorableItem()
                                 Else
                                     AddRestorableItem(EditType.Deleted, Me.SelectionStart, Me.SelectedText)
                                 End If
@@ -433,7 +433,7 @@ Public Class RichTextBoxUndo
                                 AddRestorableItem(EditType.Inserted, Me.SelectionStart, vbCr)
                             Case Keys.Space
                                 If Me.SelectionLength = 0 Then
-                                    Me.IsTyping = True
+                                    UpdateLastRestorableItem()
                                 Else
                                     AddRestorableItem(EditType.Deleted, Me.SelectionStart, Me.SelectedText)
                                 End If

@@ -12,6 +12,9 @@ Public Class RichTextBoxUndoTests
                 WndProc(Message.Create(Handle, &H102, New IntPtr(AscW(C)), IntPtr.Zero))
             Next
         End Sub
+        Public Sub Press(K As Keys)
+            WndProc(Message.Create(Handle, &H100, New IntPtr(K), IntPtr.Zero))
+        End Sub
     End Class
 
     ' Typing closes a run at each space, so undo takes back a word, the space, then the first word.
@@ -29,6 +32,26 @@ Public Class RichTextBoxUndoTests
             T.Undo()
             Assert.Equal("", T.Text)
             Assert.False(T.CanUndo)
+        End Using
+    End Sub
+
+    ' A run closed by moving away keeps its text: a space typed elsewhere later undoes only
+    ' itself, and the next undo takes back just the earlier word.
+    <Fact>
+    Public Sub SpaceAfterMove_UndoKeepsText()
+        Using F As New Form, T As New TypedBox
+            F.Controls.Add(T)
+            F.Show()
+            T.Text = "xyz"
+            T.SelectionStart = 0
+            T.Type("ab")
+            T.Press(Keys.End)
+            T.SelectionStart = T.TextLength
+            T.Type(" ")
+            Assert.Equal("abxyz ", T.Text)
+            T.Undo()
+            T.Undo()
+            Assert.Equal("xyz", T.Text)
         End Using
     End Sub
 
