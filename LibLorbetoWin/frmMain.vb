@@ -74,6 +74,8 @@ Friend Class frmMain
         dlg.Fill(F)
         If dlg.ShowDialog = DialogResult.OK Then
             FillSites()
+        Else
+            cSites.AddSite(F)
         End If
     End Sub
 

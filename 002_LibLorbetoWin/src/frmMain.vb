@@ -74,6 +74,8 @@ Friend Class frmMain
         If frm.ShowDialog = DialogResult.OK Then
             FillSites()
             DialogResult = Windows.Forms.DialogResult.OK
+        Else
+            FTPUpload.cSites.AddSite(Site)
         End If
 
     End Sub
