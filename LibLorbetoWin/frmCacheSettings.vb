@@ -5,12 +5,12 @@ Public Class frmCacheSettings
     ''' <summary>
     ''' Both stay 0 until SavedOK accepts input.
     ''' </summary>
-    Private _FileSize As Integer
+    Private _FileSize As Double
     Private _CacheMem As Integer
     Private MAXCACHEFILE_MB As Double = 1
     Private MAXMEM_MB As Double = Math.Round(My.Computer.Info.TotalPhysicalMemory / 1024 / 1024 / 20, 2)
 
-    ReadOnly Property FileSize As Integer
+    ReadOnly Property FileSize As Double
         Get
             FileSize = _FileSize
         End Get
@@ -66,10 +66,10 @@ Public Class frmCacheSettings
         Try
             SavedOK = True
 
-            ' CInt rounds to the nearest whole number, halves to even, so "0.5" becomes 0 and
-            ' "1.5" becomes 2; with a file limit of 1, only 1 passes. Text that is not a number
-            ' throws and goes to the Catch, which logs and reports it.
-            Dim FileSizeMB As Integer = CInt(txtFileSizeMB.Text)
+            ' The file size keeps its fraction, so "0.5" stays 0.5; the memory size goes through
+            ' CInt, which rounds to the nearest whole number, halves to even. Text that is not a
+            ' number throws and goes to the Catch, which logs and reports it.
+            Dim FileSizeMB As Double = CDbl(txtFileSizeMB.Text)
             Dim CacheMemMB As Integer = CInt(txtCacheMemMB.Text)
 
             If FileSizeMB < 0.1 Or FileSizeMB > MAXCACHEFILE_MB Then

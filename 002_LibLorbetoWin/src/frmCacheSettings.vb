@@ -5,7 +5,7 @@ Imports LibLorbetoWin.Globals.modGlobals
 
 Public Class frmCacheSettings
 
-	Private _FileSize As Integer
+	Private _FileSize As Double
 	Private _CacheMem As Integer
 
 	Private MAXCACHEFILE_MB As Double = 1
@@ -15,7 +15,7 @@ Public Class frmCacheSettings
 	Private MAXMEM_MB As Double = Math.Round((modMy.MyComputer.Info.TotalPhysicalMemory / 1024 / 1024 / 20), 2)
 
 
-	Public ReadOnly Property FileSize() As Integer
+	Public ReadOnly Property FileSize() As Double
 		Get
 
 			Return _FileSize
@@ -66,12 +66,12 @@ Public Class frmCacheSettings
 
 			SavedOK = True
 
-			' CInt rounds half to even, so "0.5" gives 0 and fails the check below, while "0.7"
-			' gives 1. Text that is not a number throws, and the error is logged and reported.
-			Dim FileSizeMB As Integer = CInt(Me.txtFileSizeMB.Text)
+			' The file size keeps its fraction, so "0.5" stays 0.5; the memory size goes through
+			' CInt, which rounds half to even. Text that is not a number throws, and the error is
+			' logged and reported.
+			Dim FileSizeMB As Double = CDbl(Me.txtFileSizeMB.Text)
 			Dim CacheMemMB As Integer = CInt(Me.txtCacheMemMB.Text)
 
-			' For an Integer, below 0.1 means 0 or negative.
 			If FileSizeMB < 0.1 Or FileSizeMB > MAXCACHEFILE_MB Then
 				MsgBox("Maximum cache file size must be between 0.1Mb and " & CStr(MAXCACHEFILE_MB) & "Mb")
 				Return False

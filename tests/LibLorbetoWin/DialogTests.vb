@@ -27,6 +27,17 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' Cache settings: a file size of half a megabyte, within the 0.1 to 1 MB its message allows,
+    ' is kept on OK, not rounded to 0 and refused.
+    <Fact>
+    Public Sub CacheSettings_HalfMegabyteFileSizeIsKept()
+        Using C As New frmCacheSettings(0.5, 1, False), Closer As Timer = MainWindow.AnswerDialogs()
+            C.Show()
+            CType(C.Controls.Find("cmdOk", True)(0), Button).PerformClick()
+            Assert.Equal(0.5, C.FileSize)
+        End Using
+    End Sub
+
     ' Help > About, Links tab: both links are drawn (under Mono a tall docked, middle-aligned link
     ' label drew its link outside itself).
     <Fact>
