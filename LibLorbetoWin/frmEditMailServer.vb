@@ -49,11 +49,15 @@ Public Class frmEditMailServer
     End Sub
 
     Private Sub cmdOk_Click(sender As Object, e As EventArgs) Handles cmdOk.Click
+        ' A port that is not a number is refused before anything is stored, and the dialog stays
+        ' open.
+        If Not IsNumeric(txtPort.Text) Then
+            MsgBox("Please enter a numeric value for the port.")
+            Exit Sub
+        End If
         cServer.Address = txtAddress.Text
         cServer.AuthorisationRqd = chkAuth.Checked
         cServer.Password = txtPassword.Text
-        ' The port text is converted implicitly, so non-numeric text throws here, before Cancelled
-        ' is set.
         cServer.Port = txtPort.Text
         cServer.SSLRqd = chkSSL.Checked
         cServer.Title = txtTitle.Text

@@ -27,6 +27,21 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' The mail server set-up with a port that is not a number: Ok is refused with a message, and
+    ' the server is left as it was.
+    <Fact>
+    Public Sub MailServerDialog_PortThatIsNotANumberIsRefused()
+        Using M As New frmEditMailServer, Closer As Timer = MainWindow.AnswerDialogs()
+            Dim Server As New LibLorbeto.TaldeFen.clsServer With {.Address = "mail.example.org"}
+            M.DataToForm(Server, False)
+            M.Show()
+            M.Controls.Find("txtAddress", True)(0).Text = "smtp.example.org"
+            M.Controls.Find("txtPort", True)(0).Text = "abc"
+            CType(M.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+            Assert.Equal("mail.example.org", Server.Address)
+        End Using
+    End Sub
+
     ' Cache settings: a file size of half a megabyte, within the 0.1 to 1 MB its message allows,
     ' is kept on OK, not rounded to 0 and refused.
     <Fact>
