@@ -739,7 +739,7 @@ L0:
                         ElseIf sLine.StartsWith("GUTINDEX-") Then
                             'GUTINDEX-ALL
                             'GUTINDEX-19
-                            Lang = sLine.Substring(10, 2)
+                            Lang = sLine.Substring(9, 2)
                         End If
                         'modify filenames until (a) a file is found (b) all possibilities exhausted
                         'We're looking for /etext94/johnns10.txt

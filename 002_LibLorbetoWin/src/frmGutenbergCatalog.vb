@@ -906,7 +906,7 @@ SkipRec:
                             ElseIf strBookBit.StartsWith("GUTINDEX-") Then
                                 ' The two characters taken become the folder suffix in "/etext" &
                                 ' strEdition for lines found by name pattern.
-                                strEdition = strBookBit.Substring(10, 2)
+                                strEdition = strBookBit.Substring(9, 2)
                             End If
 
                             ' The last space-separated word is taken as the book number, e.g. "A

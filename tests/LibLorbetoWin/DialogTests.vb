@@ -53,6 +53,20 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' Project Gutenberg catalogue, regenerated: a "GUTINDEX-19" heading gives the code "19" to
+    ' the books under it, and the parse goes on to write the catalogue.
+    <Fact>
+    Public Sub GutenbergCatalogue_HyphenHeadingGivesItsTwoCharacterCode()
+        Dim Folder As String = NetServer.TempFolder()
+        IO.File.WriteAllLines(IO.Path.Combine(Folder, "GUTINDEX.ALL"), {"<==LISTINGS==>", "GUTINDEX-19", "Some Title   weeps10"})
+        IO.File.WriteAllLines(IO.Path.Combine(Folder, "GutFiles.txt"), {"/a.txt", "/etext19/weeps10.txt", "/z.txt"})
+        Using G As New frmGutenbergCatalog(Folder, "")
+            GetType(frmGutenbergCatalog).GetMethod("ParseVer2GutindexAll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(G, Nothing)
+            Dim Catalogue As String = IO.Path.Combine(Folder, "GutIndex2.txt")
+            Assert.Contains("</etext19/weeps10.txt>", If(IO.File.Exists(Catalogue), IO.File.ReadAllText(Catalogue), ""))
+        End Using
+    End Sub
+
     ' Help > About, Links tab: both links are drawn (under Mono a tall docked, middle-aligned link
     ' label drew its link outside itself).
     <Fact>
