@@ -1516,11 +1516,11 @@ L0:
 
         ' Cleared first so a later download does not open the reader again.
         DL_ReadAfter = False 'disable auto-reader if triggers
-        sOldFile = Path.Combine(sDataPath, cFile.Fileroot(ShortFilename) & "." & cFile.ExtOnly(ShortFilename))
-        sNewFile = Path.Combine(sDataPath, LongFilename)
-        ' The short name in sDataPath is renamed to the long name, replacing any file already
-        ' there. The long name is preferred, then the short one; if neither exists, FileToRead is
-        ' left empty.
+        sOldFile = Path.Combine(DL_DownloadPath, cFile.Fileroot(ShortFilename) & "." & cFile.ExtOnly(ShortFilename))
+        sNewFile = Path.Combine(DL_DownloadPath, LongFilename)
+        ' The short name in the download folder is renamed to the long name, replacing any file
+        ' already there. The long name is preferred, then the short one; if neither exists,
+        ' FileToRead is left empty.
         If cFile.FileExists(sOldFile) Then
             cFile.EraseFile(sNewFile)
             Rename(sOldFile, sNewFile)

@@ -1784,9 +1784,9 @@ ErrHandler:
         'Read the freshly downloaded book
         DL_ReadAfter = False
 
-        ' The file under its original name in the data folder.
-        Dim strCurrFile As String = IO.Path.Combine(sDataPath, cFile.Fileroot(ShortFilename) & "." & cFile.ExtOnly(ShortFilename))
-        Dim strLongFilename As String = IO.Path.Combine(sDataPath, LongFilename)
+        ' The file under its original name in the download folder.
+        Dim strCurrFile As String = IO.Path.Combine(DL_DownloadPath, cFile.Fileroot(ShortFilename) & "." & cFile.ExtOnly(ShortFilename))
+        Dim strLongFilename As String = IO.Path.Combine(DL_DownloadPath, LongFilename)
 
         If cFile.FileExists(strCurrFile) Then
             'Rename the file so it is the original filename

@@ -67,6 +67,23 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' Project Gutenberg, Download and Read with a download folder other than the data folder: the
+    ' book saved in the download folder is the one handed to the reader.
+    <Fact>
+    Public Sub GutenbergCatalogue_BookInTheDownloadFolderIsRead()
+        Dim Books As String = NetServer.TempFolder()
+        Dim Book As String = IO.Path.Combine(Books, "Emma (GUT 158).txt")
+        IO.File.WriteAllText(Book, "Emma")
+        Using G As New frmGutenbergCatalog(NetServer.TempFolder(), ""), Closer As Timer = MainWindow.AnswerDialogs()
+            Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            GetType(frmGutenbergCatalog).GetField("DL_DownloadPath", Flags).SetValue(G, Books)
+            GetType(frmGutenbergCatalog).GetField("ShortFilename", Flags).SetValue(G, "158.txt")
+            GetType(frmGutenbergCatalog).GetField("LongFilename", Flags).SetValue(G, "Emma (GUT 158).txt")
+            GetType(frmGutenbergCatalog).GetMethod("ReadDownloadedFile", Flags).Invoke(G, Nothing)
+            Assert.Equal(Book, G.FileToRead)
+        End Using
+    End Sub
+
     ' Help > About, Links tab: both links are drawn (under Mono a tall docked, middle-aligned link
     ' label drew its link outside itself).
     <Fact>
