@@ -739,7 +739,7 @@ L0:
                         ElseIf sLine.StartsWith("GUTINDEX-") Then
                             'GUTINDEX-ALL
                             'GUTINDEX-19
-                            Lang = sLine.Substring(10, 2)
+                            Lang = sLine.Substring(9, 2)
                         End If
                         'modify filenames until (a) a file is found (b) all possibilities exhausted
                         'We're looking for /etext94/johnns10.txt
@@ -1516,11 +1516,11 @@ L0:
 
         ' Cleared first so a later download does not open the reader again.
         DL_ReadAfter = False 'disable auto-reader if triggers
-        sOldFile = Path.Combine(sDataPath, cFile.Fileroot(ShortFilename) & "." & cFile.ExtOnly(ShortFilename))
-        sNewFile = Path.Combine(sDataPath, LongFilename)
-        ' The short name in sDataPath is renamed to the long name, replacing any file already
-        ' there. The long name is preferred, then the short one; if neither exists, FileToRead is
-        ' left empty.
+        sOldFile = Path.Combine(DL_DownloadPath, cFile.Fileroot(ShortFilename) & "." & cFile.ExtOnly(ShortFilename))
+        sNewFile = Path.Combine(DL_DownloadPath, LongFilename)
+        ' The short name in the download folder is renamed to the long name, replacing any file
+        ' already there. The long name is preferred, then the short one; if neither exists,
+        ' FileToRead is left empty.
         If cFile.FileExists(sOldFile) Then
             cFile.EraseFile(sNewFile)
             Rename(sOldFile, sNewFile)

@@ -906,7 +906,7 @@ SkipRec:
                             ElseIf strBookBit.StartsWith("GUTINDEX-") Then
                                 ' The two characters taken become the folder suffix in "/etext" &
                                 ' strEdition for lines found by name pattern.
-                                strEdition = strBookBit.Substring(10, 2)
+                                strEdition = strBookBit.Substring(9, 2)
                             End If
 
                             ' The last space-separated word is taken as the book number, e.g. "A
@@ -1784,9 +1784,9 @@ ErrHandler:
         'Read the freshly downloaded book
         DL_ReadAfter = False
 
-        ' The file under its original name in the data folder.
-        Dim strCurrFile As String = IO.Path.Combine(sDataPath, cFile.Fileroot(ShortFilename) & "." & cFile.ExtOnly(ShortFilename))
-        Dim strLongFilename As String = IO.Path.Combine(sDataPath, LongFilename)
+        ' The file under its original name in the download folder.
+        Dim strCurrFile As String = IO.Path.Combine(DL_DownloadPath, cFile.Fileroot(ShortFilename) & "." & cFile.ExtOnly(ShortFilename))
+        Dim strLongFilename As String = IO.Path.Combine(DL_DownloadPath, LongFilename)
 
         If cFile.FileExists(strCurrFile) Then
             'Rename the file so it is the original filename

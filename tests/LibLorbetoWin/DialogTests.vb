@@ -27,6 +27,63 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' The mail server set-up with a port that is not a number: Ok is refused with a message, and
+    ' the server is left as it was.
+    <Fact>
+    Public Sub MailServerDialog_PortThatIsNotANumberIsRefused()
+        Using M As New frmEditMailServer, Closer As Timer = MainWindow.AnswerDialogs()
+            Dim Server As New LibLorbeto.TaldeFen.clsServer With {.Address = "mail.example.org"}
+            M.DataToForm(Server, False)
+            M.Show()
+            M.Controls.Find("txtAddress", True)(0).Text = "smtp.example.org"
+            M.Controls.Find("txtPort", True)(0).Text = "abc"
+            CType(M.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+            Assert.Equal("mail.example.org", Server.Address)
+        End Using
+    End Sub
+
+    ' Cache settings: a file size of half a megabyte, within the 0.1 to 1 MB its message allows,
+    ' is kept on OK, not rounded to 0 and refused.
+    <Fact>
+    Public Sub CacheSettings_HalfMegabyteFileSizeIsKept()
+        Using C As New frmCacheSettings(0.5, 1, False), Closer As Timer = MainWindow.AnswerDialogs()
+            C.Show()
+            CType(C.Controls.Find("cmdOk", True)(0), Button).PerformClick()
+            Assert.Equal(0.5, C.FileSize)
+        End Using
+    End Sub
+
+    ' Project Gutenberg catalogue, regenerated: a "GUTINDEX-19" heading gives the code "19" to
+    ' the books under it, and the parse goes on to write the catalogue.
+    <Fact>
+    Public Sub GutenbergCatalogue_HyphenHeadingGivesItsTwoCharacterCode()
+        Dim Folder As String = NetServer.TempFolder()
+        IO.File.WriteAllLines(IO.Path.Combine(Folder, "GUTINDEX.ALL"), {"<==LISTINGS==>", "GUTINDEX-19", "Some Title   weeps10"})
+        IO.File.WriteAllLines(IO.Path.Combine(Folder, "GutFiles.txt"), {"/a.txt", "/etext19/weeps10.txt", "/z.txt"})
+        Using G As New frmGutenbergCatalog(Folder, "")
+            GetType(frmGutenbergCatalog).GetMethod("ParseVer2GutindexAll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(G, Nothing)
+            Dim Catalogue As String = IO.Path.Combine(Folder, "GutIndex2.txt")
+            Assert.Contains("</etext19/weeps10.txt>", If(IO.File.Exists(Catalogue), IO.File.ReadAllText(Catalogue), ""))
+        End Using
+    End Sub
+
+    ' Project Gutenberg, Download and Read with a download folder other than the data folder: the
+    ' book saved in the download folder is the one handed to the reader.
+    <Fact>
+    Public Sub GutenbergCatalogue_BookInTheDownloadFolderIsRead()
+        Dim Books As String = NetServer.TempFolder()
+        Dim Book As String = IO.Path.Combine(Books, "Emma (GUT 158).txt")
+        IO.File.WriteAllText(Book, "Emma")
+        Using G As New frmGutenbergCatalog(NetServer.TempFolder(), ""), Closer As Timer = MainWindow.AnswerDialogs()
+            Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            GetType(frmGutenbergCatalog).GetField("DL_DownloadPath", Flags).SetValue(G, Books)
+            GetType(frmGutenbergCatalog).GetField("ShortFilename", Flags).SetValue(G, "158.txt")
+            GetType(frmGutenbergCatalog).GetField("LongFilename", Flags).SetValue(G, "Emma (GUT 158).txt")
+            GetType(frmGutenbergCatalog).GetMethod("ReadDownloadedFile", Flags).Invoke(G, Nothing)
+            Assert.Equal(Book, G.FileToRead)
+        End Using
+    End Sub
+
     ' Help > About, Links tab: both links are drawn (under Mono a tall docked, middle-aligned link
     ' label drew its link outside itself).
     <Fact>
