@@ -124,7 +124,7 @@ Partial Friend Class frmMain
                     cLog.AddIfTrue(EXTRALOGGING, "DoFind looking in chapter " & Ch.Title & " scene #" & ScIndex + 1)
                     If SStr.Length > 0 Then
                         cFind.SetText(SStr)
-                        If SearchSceneIndex = initsearch Then
+                        If ChIndex = SearchChapterIndex AndAlso ScIndex = initsearch Then
                             Ptr = cFind.Find(False)
                         Else
                             Ptr = cFind.Find(True) 'find from start of scene

@@ -460,4 +460,36 @@ Public Class FrmMainCommandTests
         Assert.Contains(CStr(Today.AddDays(5)), Html)
     End Sub
 
+    ''' <summary>
+    ''' Find "looked", then Find Next twice: the next scene of the chapter and the first scene of a
+    ''' later chapter are each searched from their start, though the scene left holds more text.
+    ''' </summary>
+    <Fact>
+    Public Sub FindNext_SearchesEachFollowingSceneFromItsStart()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Ch1 As clsChapter = P.Chapters.ChapterByIndex(1)
+        P.SceneByChIDAndIndex(Ch1.ID, 1).Markup = "Edmund came to the town and looked at the wet night."
+        P.SceneByChIDAndIndex(Ch1.ID, 2).Markup = "He looked in."
+        Dim Ch2 As clsChapter = P.Chapters.ChapterByIndex(2)
+        P.SceneByChIDAndIndex(Ch2.ID, 1).Markup = "In the morning the rain had stopped and Edmund looked out."
+        Dim Ch3 As Integer = P.AddNewChapter
+        P.SceneByID(P.AddNewScene(Ch3)).Markup = "He looked up."
+        Assert.True(P.CriticalSave)
+        MainWindow.WithMainWindow(P.FileWithPath,
+            Sub(frm)
+                Using MainWindow.AnswerDialogs()
+                    frm.mnuFindLooked.PerformClick()
+                    Assert.StartsWith("Edmund came", frm.txtBody.Text)
+                    frm.ToolStripItemFindNext.PerformClick()
+                    Assert.Equal("He looked in.", frm.txtBody.Text.TrimEnd)
+                    Assert.Equal("looked", frm.txtBody.SelectedText)
+                    frm.ToolStripItemFindNext.PerformClick()
+                    Assert.StartsWith("In the morning", frm.txtBody.Text)
+                    frm.ToolStripItemFindNext.PerformClick()
+                    Assert.Equal("He looked up.", frm.txtBody.Text.TrimEnd)
+                    Assert.Equal("looked", frm.txtBody.SelectedText)
+                End Using
+            End Sub)
+    End Sub
+
 End Class
