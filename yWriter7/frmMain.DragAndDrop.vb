@@ -614,7 +614,8 @@ Partial Friend Class frmMain
 
     Private Sub SJLProjectNotes_MouseDoubleclick(sender As Object, e As MouseEventArgs) Handles SJLProjectNotes.MouseDoubleclick
         ' Edits the note whose ID is held in lblNoteTitle.Tag, which need not be the row under the
-        ' pointer.
+        ' pointer. An empty Tag means no note is shown, so there is nothing to edit.
+        If CStr(lblNoteTitle.Tag) = "" Then Exit Sub
         Dim n As LibYW7.clsNote = cProject.NoteByID(CInt(lblNoteTitle.Tag))
         EditNote(n)
     End Sub

@@ -378,6 +378,8 @@ Partial Class frmMain
     End Sub
 
     Private Sub lblNoteTitle_Click(sender As Object, e As EventArgs) Handles lblNoteTitle.Click
+        ' An empty Tag means no note is shown, so there is nothing to edit.
+        If CStr(lblNoteTitle.Tag) = "" Then Exit Sub
         Dim cNote As clsNote = cProject.NoteByID(CInt(lblNoteTitle.Tag))
         EditNote(cNote)
     End Sub

@@ -492,4 +492,21 @@ Public Class FrmMainCommandTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A click on the note title, or a double-click in the note list, with no note shown (the
+    ''' project has none) opens nothing and throws nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub NoteTitleClick_WithNoNoteShown_DoesNothing()
+        Dim file As String = ProjectTests.SmallProject(ProjectTests.NewFolder()).FileWithPath
+        MainWindow.WithMainWindow(file,
+            Sub(frm)
+                Assert.Equal("", CStr(frm.lblNoteTitle.Tag))
+                Using MainWindow.AnswerDialogs()
+                    RunHandler(frm, "lblNoteTitle_Click", frm.lblNoteTitle, EventArgs.Empty)
+                    RunHandler(frm, "SJLProjectNotes_MouseDoubleclick", frm.SJLProjectNotes, New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0))
+                End Using
+            End Sub)
+    End Sub
+
 End Class
