@@ -228,6 +228,7 @@ Friend Class frmPickChapters
             cPickOpts.UsePreset = True
             cPickOpts.UseAllPresets = False
             UsePreset(cmbPresets.Text)
+            If Me.DialogResult = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
         ElseIf optAllPresets.Checked Then
             cPickOpts.PauseBatch = False
             cPickOpts.UsePreset = True
@@ -473,8 +474,8 @@ Friend Class frmPickChapters
 
     ''' <summary>
     ''' Reads the preset named in cmbPresets. Its AKA entries are chapter IDs as text, and blank
-    ''' entries are skipped. A non-numeric entry throws, which is logged and shown to the user, and
-    ''' leaves the list partly filled.
+    ''' entries are skipped. A non-numeric entry, a missing chapter or no preset throws, which is
+    ''' logged and shown to the user and closes the dialog with Cancel.
     ''' </summary>
     Private Sub UsePreset(Fileonly As String)
         ' Preset only seems to set the variables needed to export this selected range, so much shorter than the original
@@ -515,6 +516,8 @@ Friend Class frmPickChapters
             End If
         Catch ex As Exception
             LogAndShow(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            ' A failed preset sets Cancel, as the OK handler's own checks do, so nothing is exported.
+            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End Try
 
     End Sub

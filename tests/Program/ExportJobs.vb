@@ -42,6 +42,29 @@ Public Class ExportJobTests
         P.Clear()
     End Sub
 
+    ' OK in Presets mode with no preset chosen shows the error and does not close as OK.
+    <Fact>
+    Public Sub PresetPickerWithNoPresetDoesNotCloseAsOK()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Result As DialogResult
+        Using Picker As New yWriter7.frmPickChapters(P, New clsPickOpts)
+            Dim CloseMessage As New Timer With {.Interval = 200}
+            AddHandler CloseMessage.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(F) F IsNot Picker).ToList.ForEach(Sub(F) F.Close())
+            AddHandler Picker.Shown,
+                Sub() Picker.BeginInvoke(
+                    Sub()
+                        Picker.optPresets.Checked = True
+                        CloseMessage.Start()
+                        Picker.cmdOk.PerformClick()
+                        CloseMessage.Stop()
+                        Picker.BeginInvoke(Sub() If Picker.Visible Then Picker.cmdCancel.PerformClick())
+                    End Sub)
+            Result = Picker.ShowDialog()
+        End Using
+        Assert.NotEqual(DialogResult.OK, Result)
+        P.Clear()
+    End Sub
+
     ' An ebook exporter file whose Tag Filter is Tag (its ExporterTags set, as its window saves
     ' it). Neither epub nor mobi: the export stops at the HTML that Calibre would convert.
     Private Shared Sub SaveExporter(P As clsProject, Name As String, Tag As String)
