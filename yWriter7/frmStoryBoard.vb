@@ -913,7 +913,7 @@ Friend Class frmStoryBoard
                         SourceScene.BelongsToChID = TargetChapterID
 
                         'and insert in new place
-                        modChapterScenes.InsertSceneIDBeforeIndex(cProject, TargetChapterID, DraggingID, TargetSceneIndex)
+                        modChapterScenes.InsertSceneBeforeID(cProject, TargetChapterID, DraggingID, DropID)
                         If SourceChapterID <> TargetChapterID Then
                             ' Any RefreshStoryboard reached while the source chapter's save event
                             ' runs returns early. Only the target chapter's save below can lead to

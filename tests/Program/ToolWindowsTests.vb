@@ -43,4 +43,23 @@ Public Class ToolWindowsTests
         End Using
     End Sub
 
+    ' On the storyboard a card dropped on a later scene of its own chapter goes in before that
+    ' scene, as it does in another chapter. Medium cards: column c starts at x 94 + 164 (c - 1),
+    ' the viewpoint's row 2 at y 135.
+    <Fact>
+    Public Sub StoryboardCardDroppedOnALaterSceneGoesBeforeIt()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Ch As clsChapter = P.Chapters.ChapterByIndex(1)
+        Dim IDs As Integer() = {Ch(1), Ch(2), P.AddNewScene(Ch.ID)}
+        P.EnableStoryboardEdits = True
+        Using F As New yWriter7.frmStoryBoard(P)
+            F.Show()
+            Dim Mouse = Sub(Name As String, X As Integer) GetType(Control).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.picStoryBoard, {New MouseEventArgs(MouseButtons.Left, 1, X, 145, 0)})
+            Mouse("OnMouseDown", 114)
+            Mouse("OnMouseMove", 442)
+            Mouse("OnMouseUp", 442)
+        End Using
+        Assert.Equal({IDs(1), IDs(0), IDs(2)}, {Ch(1), Ch(2), Ch(3)})
+    End Sub
+
 End Class
