@@ -407,7 +407,7 @@ Public Class frmGutenbergCatalog
         ExitForm()
     End Sub
 
-    Private Sub cmdWebCat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdWEBGutIndex.Click
+    Private Sub cmdWebCat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim sWww As New LibLorbeto.clsWww
         MsgBox("Your web browser will now open with the Gutenberg index displayed." & vbCrLf & _
         "Download the files 'LS-R' (NOT LS-lR!) " & _
@@ -739,7 +739,7 @@ L0:
                         ElseIf sLine.StartsWith("GUTINDEX-") Then
                             'GUTINDEX-ALL
                             'GUTINDEX-19
-                            Lang = sLine.Substring(9, 2)
+                            Lang = Strings.Right(sLine, 2)
                         End If
                         'modify filenames until (a) a file is found (b) all possibilities exhausted
                         'We're looking for /etext94/johnns10.txt

@@ -193,6 +193,11 @@ Friend Class frmPickChapters
         cPickOpts.PickedFilename = ""
         cPickOpts.UsePreset = False
         cPickOpts.UseAllPresets = False
+        ' As with OK, the ebook box, exporter and viewpoint shown now replace any earlier choice.
+        cPickOpts.RunCalibre = chkShowMobiEpubSelect.Checked
+        cPickOpts.EbookExporterName = If(cPickOpts.RunCalibre, cmbEbookExporters.Text, "")
+        If cPickOpts.RunCalibre Then cPickOpts.EbookRecipeName = cPickOpts.EbookExporterName
+        cPickOpts.VPID = CType(cmbVP.SelectedItem, clsCharacter).ID
         FillSelectedIDs()
         cPickOpts.colTags = cCol.ArrayToCollection(Me.txtTags.Text.Split(" "))
         Me.DialogResult = System.Windows.Forms.DialogResult.OK

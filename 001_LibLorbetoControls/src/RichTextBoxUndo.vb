@@ -271,6 +271,7 @@ Public Class RichTextBoxUndo
     Private Sub UndoRestorableItem(RestorableItem As RestorableItem)
         Try
             MyBase.SelectionStart = RestorableItem.Position
+            MyBase.SelectionLength = 0
 
             Select Case RestorableItem.EditType
                 Case EditType.Inserted

@@ -487,7 +487,7 @@ Public Class frmGutenbergCatalog
         Call ExitForm()
     End Sub
 
-    Private Sub cmdWebCat_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles cmdWEBGutIndex.Click
+    Private Sub cmdWebCat_Click(eventSender As System.Object, eventArgs As System.EventArgs)
 
         MsgBox("Your web browser will now open with the Gutenberg index displayed." & vbCrLf & "Download the files 'LS-R' (NOT LS-lR!) and 'GUTINDEX.ALL' and save them to " & sDataPath & vbCrLf & "Afterwards, click Regen Catalogue to create a catalogue from the data.")
 
@@ -904,9 +904,9 @@ SkipRec:
                                 strEdition = Strings.Right(strBookBit, 2)
 
                             ElseIf strBookBit.StartsWith("GUTINDEX-") Then
-                                ' The two characters taken become the folder suffix in "/etext" &
+                                ' The last two characters become the folder suffix in "/etext" &
                                 ' strEdition for lines found by name pattern.
-                                strEdition = strBookBit.Substring(9, 2)
+                                strEdition = Strings.Right(strBookBit, 2)
                             End If
 
                             ' The last space-separated word is taken as the book number, e.g. "A

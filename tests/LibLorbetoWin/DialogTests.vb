@@ -53,18 +53,39 @@ Public Class DialogTests
         End Using
     End Sub
 
-    ' Project Gutenberg catalogue, regenerated: a "GUTINDEX-19" heading gives the code "19" to
-    ' the books under it, and the parse goes on to write the catalogue.
+    ' Project Gutenberg catalogue, regenerated: a "GUTINDEX-19" or "GUTINDEX-2019" heading gives
+    ' the code "19" to the books under it, and the parse goes on to write the catalogue.
     <Fact>
     Public Sub GutenbergCatalogue_HyphenHeadingGivesItsTwoCharacterCode()
-        Dim Folder As String = NetServer.TempFolder()
-        IO.File.WriteAllLines(IO.Path.Combine(Folder, "GUTINDEX.ALL"), {"<==LISTINGS==>", "GUTINDEX-19", "Some Title   weeps10"})
-        IO.File.WriteAllLines(IO.Path.Combine(Folder, "GutFiles.txt"), {"/a.txt", "/etext19/weeps10.txt", "/z.txt"})
-        Using G As New frmGutenbergCatalog(Folder, "")
-            GetType(frmGutenbergCatalog).GetMethod("ParseVer2GutindexAll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(G, Nothing)
-            Dim Catalogue As String = IO.Path.Combine(Folder, "GutIndex2.txt")
-            Assert.Contains("</etext19/weeps10.txt>", If(IO.File.Exists(Catalogue), IO.File.ReadAllText(Catalogue), ""))
+        For Each Heading As String In {"GUTINDEX-19", "GUTINDEX-2019"}
+            Dim Folder As String = NetServer.TempFolder()
+            IO.File.WriteAllLines(IO.Path.Combine(Folder, "GUTINDEX.ALL"), {"<==LISTINGS==>", Heading, "Some Title   weeps10"})
+            IO.File.WriteAllLines(IO.Path.Combine(Folder, "GutFiles.txt"), {"/a.txt", "/etext19/weeps10.txt", "/z.txt"})
+            Using G As New frmGutenbergCatalog(Folder, "")
+                GetType(frmGutenbergCatalog).GetMethod("ParseVer2GutindexAll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(G, Nothing)
+                Dim Catalogue As String = IO.Path.Combine(Folder, "GutIndex2.txt")
+                Assert.Contains("</etext19/weeps10.txt>", If(IO.File.Exists(Catalogue), IO.File.ReadAllText(Catalogue), ""))
+            End Using
+        Next
+    End Sub
+
+    ' Project Gutenberg catalogue, the index's Web button: one click asks once, not through a
+    ' second handler as well.
+    <Fact>
+    Public Sub GutenbergCatalogue_IndexWebButtonAsksOnce()
+        Dim Asked As Integer = 0
+        Using G As New frmGutenbergCatalog(NetServer.TempFolder(), ""), Closer As New Timer With {.Interval = 200}
+            AddHandler Closer.Tick, Sub()
+                                        Dim Dlg As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(F) F.Modal)
+                                        If Dlg IsNot Nothing Then Asked += 1 : Dlg.Close()
+                                    End Sub
+            Closer.Start()
+            G.Show()
+            Dim Web = CType(G.Controls.Find("cmdWEBGutIndex", True)(0), Button)
+            CType(Web.Parent.Parent.Parent, TabControl).SelectedTab = CType(Web.Parent.Parent, TabPage)
+            Web.PerformClick()
         End Using
+        Assert.Equal(1, Asked)
     End Sub
 
     ' Project Gutenberg, Download and Read with a download folder other than the data folder: the

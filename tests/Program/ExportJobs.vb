@@ -65,6 +65,22 @@ Public Class ExportJobTests
         P.Clear()
     End Sub
 
+    ' All takes the ebook box, exporter and viewpoint the picker shows, as OK does, not those the
+    ' options held before it opened.
+    <Fact>
+    Public Sub PickerAllButtonTakesTheEbookBoxAndViewpointShown()
+        Dim P As clsProject = ProjectTests.SmallProject(ProjectTests.NewFolder())
+        Dim Opts As New clsPickOpts With {.RunCalibre = True, .EbookExporterName = "Old", .VPID = 5}
+        Using Picker As New yWriter7.frmPickChapters(P, Opts)
+            Picker.Show()
+            Picker.cmdAll.PerformClick()
+        End Using
+        Assert.False(Opts.RunCalibre)
+        Assert.Equal("", Opts.EbookExporterName)
+        Assert.Equal(-1, Opts.VPID)
+        P.Clear()
+    End Sub
+
     ' An ebook exporter file whose Tag Filter is Tag (its ExporterTags set, as its window saves
     ' it). Neither epub nor mobi: the export stops at the HTML that Calibre would convert.
     Private Shared Sub SaveExporter(P As clsProject, Name As String, Tag As String)

@@ -404,9 +404,8 @@ Public Class SJList
     End Function
 
     Public Function SelectedTags() As String()
-        ' The array has SelectedRows.Count + 1 slots, and the last slot stays Nothing. With
-        ' nothing selected, it holds a single Nothing.
-        Dim result(SelectedRows.Count) As String
+        ' One slot per selected row; with nothing selected, a zero-length array.
+        Dim result(SelectedRows.Count - 1) As String
         If SelectedRows.Count >= 1 Then
             For i As Integer = 0 To SelectedRows.Count - 1
                 result(i) = SelectedRows(i).Tag
